@@ -4,7 +4,7 @@ Option Explicit On
 Imports System.Data.SqlClient
 Imports ADODB
 
-Module DBCONN
+Public Module DBCONN
 
     Public strConn As String = ""
     Public DBDRIVER As String = ""

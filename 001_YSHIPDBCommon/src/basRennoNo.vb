@@ -1,7 +1,7 @@
 Imports System.Xml
 Imports System.IO
 
-Module basRennoNo
+Public Module basRennoNo
     Public Const RENNONO_CONFIG As String = "Galdenex-ship.config"
 
     ''' <summary>

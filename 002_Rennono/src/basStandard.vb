@@ -283,11 +283,16 @@ Module basStandard
     End Function
 #End Region
 
+    '// Error level passed to WriteErrorLog as its error number
+    Public Enum pErrorLvl
+        ErrorLvl1 = 1
+    End Enum
+
 #Region "WriteErrorLog"
     '*********************
     '* WriteErrorLog 異常ログ出力機能
     '*********************
-    Public Sub WriteErrorLog(ByVal sModuleName As String, ByVal sProcedureName As String, ByVal iErrorNumber As Integer, ByVal sErrorDescription As String, ByVal sErrorSource As String, ByVal sLogName As String, ByRef sErrorMsg As String, Optional ByVal aobjDB As YSHIPDB_Common.YSHIPDB = Nothing)
+    Public Sub WriteErrorLog(ByVal sModuleName As String, ByVal sProcedureName As String, ByVal iErrorNumber As Integer, ByVal sErrorDescription As String, ByVal sErrorSource As String, ByVal sLogName As String, Optional ByRef sErrorMsg As String = "", Optional ByVal aobjDB As YSHIPDB_Common.YSHIPDB = Nothing)
 
         Dim sMsg As String = ""       '// 出力するメッセージ
 

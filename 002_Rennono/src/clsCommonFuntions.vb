@@ -223,6 +223,40 @@ Public Class clsCommonFuntions
         Return True
     End Function
 
+    ''' <summary>
+    ''' Reads one sheet (1 = the first) of an .xls or .xlsx file into a table of strings, header row
+    ''' included. Each cell holds its displayed text, and a missing cell gives "".
+    ''' </summary>
+    Public Function ReadExcel(ByVal strPath As String, ByVal intSheet As Integer) As DataTable
+        Dim dt As New DataTable
+        Using fs As New IO.FileStream(strPath, IO.FileMode.Open, IO.FileAccess.Read)
+            Dim workbook As NPOI.SS.UserModel.IWorkbook = NPOI.SS.UserModel.WorkbookFactory.Create(fs)
+            Dim sheet As NPOI.SS.UserModel.ISheet = workbook.GetSheetAt(intSheet - 1)
+            Dim formatter As New NPOI.SS.UserModel.DataFormatter()
+            Dim evaluator As NPOI.SS.UserModel.IFormulaEvaluator = workbook.GetCreationHelper().CreateFormulaEvaluator()
+            For r As Integer = 0 To sheet.LastRowNum
+                Dim row As NPOI.SS.UserModel.IRow = sheet.GetRow(r)
+                Dim intCells As Integer = If(row Is Nothing, 0, Math.Max(0, CInt(row.LastCellNum)))
+                While dt.Columns.Count < intCells
+                    dt.Columns.Add(CStr(dt.Columns.Count))
+                End While
+                Dim newRow As DataRow = dt.NewRow()
+                For c As Integer = 0 To dt.Columns.Count - 1
+                    Dim cell As NPOI.SS.UserModel.ICell = If(c < intCells, row.GetCell(c), Nothing)
+                    newRow(c) = If(cell Is Nothing, "", formatter.FormatCellValue(cell, evaluator))
+                Next
+                dt.Rows.Add(newRow)
+            Next
+        End Using
+        ' Rows read before a wider row have no value in its extra columns.
+        For Each dr As DataRow In dt.Rows
+            For c As Integer = 0 To dt.Columns.Count - 1
+                If IsDBNull(dr(c)) Then dr(c) = ""
+            Next
+        Next
+        Return dt
+    End Function
+
     Public Function isValidDate(ByVal sDate As String, ByVal sDateFormat As String) As Boolean
         Try
             ' A length mismatch is rejected before parsing, because the parts are read at fixed

@@ -252,6 +252,9 @@ Module clsSystemYSHIP
 	''' Starts at 0, so a caller cannot tell a deliberate 0 from a value that was never set.
 	''' </summary>
 	Private mintFormerPage As Integer = 0
+	'FormerPage values that frmShipmentSearch reads: 5 returns to frmPrintLabel, 99 to frmMenu
+	Public Const scrShipmentSearch As Integer = 5
+	Public Const scrMenu As Integer = 99
 	Public Property FormerPage() As Integer
 		Get
 			FormerPage = mintFormerPage
