@@ -1,0 +1,101 @@
+Imports System.IO
+
+''' <summary>J14 shipping report, J16 master maintenance.</summary>
+Public Class ReportMasterTests
+
+    ''' <summary>Inserts a shipment of the provisioned shipper with one package of the given item lines.</summary>
+    Private Shared Sub AddShipment(ByVal strRef As String, ByVal strDate As String, ParamArray items() As String)
+        Ui.Scalar("INSERT INTO ShipmentT (ShipmentCH, ReferenceNumberCH, ShipDateCH, ShipperID, ShipperCH, ConsigneeNameCH, WeightUnitCH, InvoiceCurrencyCH) " &
+                  "SELECT @p0, @p0, @p1, ShipperID, ShipperCH, 'JOHN SMITH', 'LBS', 'USD' FROM ShipperT WHERE ShipperCH = 'US0001'", strRef, strDate)
+        Ui.Scalar("INSERT INTO PackageT (ShipmentID, PackageNumberCH, TrackingNumberCH, GrossWeightFL) SELECT MAX(ShipmentID), @p0, '', 2.5 FROM ShipmentT", strRef & "-1")
+        For i As Integer = 0 To items.Length - 1
+            Ui.Scalar("INSERT INTO DetailT (ShipmentID, PackageID, DetailLineIN, ItemCH, ItemNameCH, CountryOfOriginCH, QuantityShippedIN, UnitOfMeasureCH, UnitPriceFL) " &
+                      "SELECT MAX(ShipmentID), MAX(PackageID), @p0, @p1, 'NAME OF ' + @p1, 'US', 2, 'PCS', 10 FROM PackageT", i + 1, items(i))
+        Next
+    End Sub
+
+    ''' <summary>Opens a screen from the menu and waits for it.</summary>
+    Private Shared Function FromMenu(Of T As Form)(ByVal menu As frmMenu, ByVal button As String) As T
+        Ui.Click(menu, button)
+        Return Session.WaitFor(Of T)()
+    End Function
+
+    ''' <summary>Answers the next frmOutputTypeSelect with a folder and a file type, and OK.</summary>
+    Private Shared Sub AnswerOutput(ByVal strFolder As String, ByVal strRadio As String)
+        Ui.Dialogs("frmOutputTypeSelect") = Sub(f)
+                                                Ui.Ctl(Of TextBox)(f, "LocationTextBox").Text = strFolder
+                                                Ui.Ctl(Of RadioButton)(f, strRadio).Checked = True
+                                                Ui.Ctl(Of Button)(f, "OKButton").PerformClick()
+                                            End Sub
+    End Sub
+
+    Private Shared Function NewFolder() As String
+        Dim strPath As String = Path.Combine(Path.GetTempPath(), "h5out" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(strPath)
+        Return strPath
+    End Function
+
+    Private Shared Sub SetRange(ByVal report As frmReport, ByVal dtFrom As Date, ByVal dtTo As Date)
+        Ui.Run(Sub()
+                   report.dtpFrom.Value = dtFrom
+                   report.dtpTo.Value = dtTo
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ReportOfARangeWritesCsvTsvAndXlsWithOneRowPerItemLine()
+        Dim menu = Session.FirstStart()
+        AddShipment("REF-A", "20240305", "ITEM-1", "ITEM-2")
+        AddShipment("REF-B", "20240310", "ITEM-3")
+        AddShipment("REF-C", "20240401", "ITEM-4")
+        Dim report = FromMenu(Of frmReport)(menu, "btnReport")
+        SetRange(report, #3/1/2024#, #3/31/2024#)
+        Ui.Click(report, "btnSearch")
+        Dim strFolder As String = NewFolder()
+        For Each strRadio In {"CSVRadioButton", "TSVRadioButton", "ExcelRadioButton"}
+            AnswerOutput(strFolder, strRadio)
+            Ui.Click(report, "btnOutput")
+            Threading.Thread.Sleep(1100)
+        Next
+        Assert.Empty(Ui.Messages)
+
+        Dim csv = File.ReadAllLines(Directory.GetFiles(strFolder, "ShippingData_*.csv").Single(), Text.Encoding.GetEncoding("SJIS"))
+        Dim iHeader As Integer = Array.FindIndex(csv, Function(l) l.StartsWith("SHIPMENT ID,"))
+        Assert.Equal(43, csv(iHeader).Split(","c).Length)
+        Dim rows = csv.Skip(iHeader + 1).Where(Function(l) l <> "").ToArray()
+        Assert.Equal({"ITEM-1", "ITEM-2", "ITEM-3"}, rows.Select(Function(l) l.Split(","c)(36).Trim(""""c)).ToArray())
+        Assert.All(rows, Sub(l) Assert.Equal(43, l.Split(","c).Length))
+
+        Dim tsv = File.ReadAllLines(Directory.GetFiles(strFolder, "ShippingData_*.tsv").Single(), Text.Encoding.GetEncoding("SJIS"))
+        Assert.Equal(3, tsv.SkipWhile(Function(l) Not l.StartsWith("SHIPMENT ID" & vbTab)).Skip(1).Count(Function(l) l <> ""))
+
+        Using fs As New FileStream(Directory.GetFiles(strFolder, "ShippingData_*.xls").Single(), FileMode.Open, FileAccess.Read)
+            Dim sheet = New NPOI.HSSF.UserModel.HSSFWorkbook(fs).GetSheetAt(0)
+            Assert.Equal("SHIPMENT ID", sheet.GetRow(5).GetCell(0).StringCellValue)
+            Assert.Equal("ITEM-3", sheet.GetRow(8).GetCell(36).StringCellValue)
+            Assert.Null(sheet.GetRow(9))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ReportSearchChecksItsRangeAndOnlyOutputsAFoundResult()
+        Dim menu = Session.FirstStart()
+        AddShipment("REF-A", "20240305", "ITEM-1")
+        AddShipment("OTHER", "20240410", "ITEM-9")
+        Ui.Scalar("UPDATE ShipmentT SET ShipperID = ShipperID + 100 WHERE ReferenceNumberCH = 'OTHER'")
+        Dim report = FromMenu(Of frmReport)(menu, "btnReport")
+        Ui.Click(report, "btnOutput")
+        Ui.Click(report, "btnSearch")
+        SetRange(report, #3/31/2024#, #3/1/2024#)
+        Ui.Click(report, "btnSearch")
+        SetRange(report, #3/1/2024#, #3/31/2024#)
+        Ui.Click(report, "btnSearch")
+        SetRange(report, #4/1/2024#, #4/30/2024#)
+        Ui.Click(report, "btnSearch")
+        Ui.Click(report, "btnOutput")
+        Assert.Equal({ERRMSG_REPORT_NOTSEARCHED, ERRMSG_REPORT_FROMTOEMPTY, ERRMSG_REPORT_FROMEXCEEDTO, ERRMSG_REPORT_NODATA, ERRMSG_REPORT_NOTSEARCHED}, Ui.Messages.ToArray())
+        Ui.Click(report, "btnBack")
+        Session.WaitFor(Of frmMenu)()
+    End Sub
+
+End Class
