@@ -190,6 +190,8 @@ Public Class frmConsigneeMasterSelect
                                           Trim(sData(I, 7)), Trim(sData(I, 8)), Trim(sData(I, 9)), Trim(sData(I, 10)),
                                           Trim(sData(I, 11)), Trim(sData(I, 12)), Trim(sData(I, 13)))
                 Next
+                ' Mono raises CellValueChanged for the unticked boxes Rows.Add fills, so the count restarts here.
+                mIncChkCount = 0
 
                 btnOK.Enabled = True
             Else

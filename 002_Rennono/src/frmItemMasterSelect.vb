@@ -143,6 +143,8 @@ Public Class frmItemMasterSelect
                     ' index 0 gives "00001".
                     dgvResult.Rows.Add(strNo, False, Trim(sData(intRow, 0)), Trim(sData(intRow, 1)), Trim(sData(intRow, 2)), Trim(sData(intRow, 3)), Trim(sData(intRow, 4)), Trim(sData(intRow, 5)), Trim(sData(intRow, 6)), Trim(sData(intRow, 7)), Trim(sData(intRow, 8)), Trim(sData(intRow, 9)), Trim(sData(intRow, 10)))
                 Next
+                ' Mono raises CellValueChanged for the unticked boxes Rows.Add fills, so the count restarts here.
+                mIncChkCount = 0
                 btnOK.Enabled = True
             Else
                 ' With no rows OK stays disabled, so pick mode cannot return OK without an item to

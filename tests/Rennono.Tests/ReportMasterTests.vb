@@ -22,12 +22,58 @@ Public Class ReportMasterTests
 
     ''' <summary>Answers the next frmOutputTypeSelect with a folder and a file type, and OK.</summary>
     Private Shared Sub AnswerOutput(ByVal strFolder As String, ByVal strRadio As String)
-        Ui.Dialogs("frmOutputTypeSelect") = Sub(f)
+        Answer("frmOutputTypeSelect", Sub(f)
                                                 Ui.Ctl(Of TextBox)(f, "LocationTextBox").Text = strFolder
                                                 Ui.Ctl(Of RadioButton)(f, strRadio).Checked = True
                                                 Ui.Ctl(Of Button)(f, "OKButton").PerformClick()
-                                            End Sub
+                                            End Sub)
     End Sub
+
+    ''' <summary>
+    ''' Answers the next modal form of the type: the action runs after the form has shown (so the
+    ''' message boxes it raises are answered too); a form it leaves open is closed.
+    ''' </summary>
+    Private Shared Sub Answer(ByVal strForm As String, ByVal action As Action(Of Form))
+        Ui.Dialogs(strForm) = Sub(f) f.BeginInvoke(New Action(Sub()
+                                                                 action(f)
+                                                                 If f.Visible Then f.Close()
+                                                             End Sub))
+    End Sub
+
+    ''' <summary>Raises a control's Leave event, as moving the focus away from it does.</summary>
+    Private Shared Sub LeaveField(ByVal ctl As Control)
+        GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctl, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>Ticks the check box of the grid row whose given cell holds the text.</summary>
+    Private Shared Sub Tick(ByVal list As Form, ByVal intCol As Integer, ByVal strText As String)
+        Ui.Run(Sub()
+                   Dim grid = Ui.Ctl(Of DataGridView)(list, "dgvResult")
+                   grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(intCol).Value) = strText).Cells(1).Value = True
+               End Sub)
+    End Sub
+
+    Private Shared Function GridColumn(ByVal list As Form, ByVal intCol As Integer) As String()
+        Return Ui.Run(Function() Ui.Ctl(Of DataGridView)(list, "dgvResult").Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(intCol).Value)).ToArray())
+    End Function
+
+    ''' <summary>Answers the next frmImportFileSelect with a CSV file of the given lines.</summary>
+    Private Shared Sub AnswerImport(ByVal ParamArray lines() As String)
+        Dim strFile As String = Path.Combine(NewFolder(), "import.csv")
+        File.WriteAllLines(strFile, lines, Text.Encoding.GetEncoding("SJIS"))
+        Answer("frmImportFileSelect", Sub(f)
+                                                Ui.Ctl(Of TextBox)(f, "txtImportFile").Text = strFile
+                                                Ui.Ctl(Of RadioButton)(f, "rdoCSV").Checked = True
+                                                Ui.Ctl(Of Button)(f, "btnOK").Enabled = True
+                                                Ui.Ctl(Of Button)(f, "btnOK").PerformClick()
+                                            End Sub)
+    End Sub
+
+    Private Shared Function OpenMaster(Of T As Form)(ByVal button As String) As T
+        Dim hub = FromMenu(Of frmMasterMaintenance)(Session.FirstStart(), "btnMasterMaintenance")
+        Ui.Click(hub, button)
+        Return Session.WaitFor(Of T)()
+    End Function
 
     Private Shared Function NewFolder() As String
         Dim strPath As String = Path.Combine(Path.GetTempPath(), "h5out" & Guid.NewGuid().ToString("N"))
@@ -95,6 +141,58 @@ Public Class ReportMasterTests
         Ui.Click(report, "btnOutput")
         Assert.Equal({ERRMSG_REPORT_NOTSEARCHED, ERRMSG_REPORT_FROMTOEMPTY, ERRMSG_REPORT_FROMEXCEEDTO, ERRMSG_REPORT_NODATA, ERRMSG_REPORT_NOTSEARCHED}, Ui.Messages.ToArray())
         Ui.Click(report, "btnBack")
+        Session.WaitFor(Of frmMenu)()
+    End Sub
+
+    <Fact>
+    Public Sub ConsigneeMasterSearchNewEditDeleteImportAndOutput()
+        Dim list = OpenMaster(Of frmConsigneeMasterSelect)("btnConsigneeMaster")
+        Dim strAddress As String = ""
+        Answer("frmConsigneeMasterEdit", Sub(f)
+                                                   Ui.Ctl(Of TextBox)(f, "txtName").Text = "JOHN SMITH"
+                                                   Ui.Ctl(Of TextBox)(f, "txtPhone").Text = "0312345678"
+                                                   Ui.Ctl(Of TextBox)(f, "txtZip").Text = "1000005"
+                                                   LeaveField(Ui.Ctl(Of TextBox)(f, "txtZip"))
+                                                   strAddress = Ui.Ctl(Of TextBox)(f, "txtAddress1").Text & "/" & Ui.Ctl(Of TextBox)(f, "txtAddress2").Text
+                                                   Ui.Ctl(Of Button)(f, "btnSave").PerformClick()
+                                               End Sub)
+        Ui.Click(list, "btnNew")
+        Assert.Equal("TOKYO/CHIYODA-KU", strAddress)
+        Assert.Equal({"JOHN SMITH"}, GridColumn(list, 2))
+
+        Tick(list, 2, "JOHN SMITH")
+        Answer("frmConsigneeMasterEdit", Sub(f)
+                                                   Ui.Ctl(Of TextBox)(f, "txtPhone").Text = "0399999999"
+                                                   Ui.Ctl(Of Button)(f, "btnSave").PerformClick()
+                                               End Sub)
+        Ui.Click(list, "btnEdit")
+        Assert.Equal({"0399999999"}, GridColumn(list, 3))
+
+        AnswerImport("NAME,PHONE,COUNTRY,ADDRESS1,ADDRESS2,ADDRESS3,ADDRESS4,POSTAL CODE,E-MAIL,E-MAIL TYPE,LANGUAGE,KATAKANA",
+                     "ANNA BROWN,0311112222,JP,1-1 MARUNOUCHI,CHIYODA-KU,TOKYO,,1000005,anna@example.com,1,ENG,",
+                     "JOE BLACK,0322223333,JP,2-2 SHIBUYA,SHIBUYA-KU,TOKYO,,1500002,,,ENG,")
+        Ui.Click(list, "btnImport")
+        Assert.Equal({"ANNA BROWN", "JOE BLACK", "JOHN SMITH"}, GridColumn(list, 2))
+
+        Ui.Run(Sub() Ui.Ctl(Of TextBox)(list, "txtConsigneeName").Text = "JO")
+        Assert.Equal({"JOE BLACK", "JOHN SMITH"}, GridColumn(list, 2))
+        Ui.Run(Sub() Ui.Ctl(Of TextBox)(list, "txtConsigneeName").Text = "")
+
+        Tick(list, 2, "JOE BLACK")
+        Ui.Click(list, "btnDelete")
+        Assert.Equal({"ANNA BROWN", "JOHN SMITH"}, GridColumn(list, 2))
+        Assert.Equal(2, CInt(Ui.Scalar("SELECT COUNT(*) FROM AddressT a INNER JOIN ConsigneeT c ON c.AddressID = a.AddressID")))
+
+        Dim strFolder As String = NewFolder()
+        AnswerOutput(strFolder, "CSVRadioButton")
+        Ui.Click(list, "btnOutput")
+        Dim csv = File.ReadAllLines(Directory.GetFiles(strFolder, "ConsigneeList_*.csv").Single(), Text.Encoding.GetEncoding("SJIS"))
+        Assert.Equal(3, csv.Length)
+        Assert.StartsWith("""ANNA BROWN"",""0311112222"",""JP"",""1-1 MARUNOUCHI""", csv(1))
+        Assert.Equal({"2 data was taken."}, Ui.Messages.Where(Function(m) m.EndsWith("taken.")).ToArray())
+
+        Ui.Click(list, "btnBack")
+        Ui.Click(Session.WaitFor(Of frmMasterMaintenance)(), "btnBack")
         Session.WaitFor(Of frmMenu)()
     End Sub
 
