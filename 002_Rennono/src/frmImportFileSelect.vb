@@ -128,6 +128,8 @@ Public Class frmImportFileSelect
         If blnRet = True Then
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
         End If
+        ' Mono ignores Close on a disabled form, which would leave a failed import's dialog open.
+        Me.Enabled = True
         Me.Close()
     End Sub
 
