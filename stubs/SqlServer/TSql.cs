@@ -166,6 +166,7 @@ class Rewriter
     readonly IDictionary<string, Param> prms;
     readonly bool ddl;
     readonly Func<string, bool> isDateColumn;
+    readonly HashSet<int> insertDates = new();
     public bool NoLock, UpdLock;
 
     public Rewriter(List<Tok> tokens, IDictionary<string, Param> parameters, Func<string, bool> dateColumn = null)
@@ -183,6 +184,19 @@ class Rewriter
         }
         int a = Next(-1), b = Next(a);
         ddl = a >= 0 && b >= 0 && (t[a].Is("CREATE") || t[a].Is("ALTER")) && t[b].Is("TABLE");
+        // INSERT [INTO] t (columns) VALUES (...)[, (...)]: the single values that go into date columns.
+        int values = a >= 0 && t[a].Is("INSERT") && isDateColumn != null ? Find(a, t.Count, "VALUES") : -1, cols = values < 0 ? -1 : Prev(values);
+        if (cols < 0 || !t[cols].Is(")") || match[cols] < 0) return;
+        var names = Args(match[cols]);
+        for (int r = Next(values); r >= 0 && t[r].Is("(") && match[r] > r; r = Next(match[r]) is var c and >= 0 && t[c].Is(",") ? Next(c) : -1)
+        {
+            var vals = Args(r);
+            for (int k = 0; k < vals.Count && k < names.Count; k++)
+            {
+                int v = Next(vals[k].Item1 - 1);
+                if (v >= 0 && Next(v) == vals[k].Item2 && isDateColumn(t[Prev(names[k].Item2)].Text)) insertDates.Add(v);
+            }
+        }
     }
 
     public string Sql()
@@ -263,10 +277,7 @@ class Rewriter
             switch (tok.Kind)
             {
                 case K.Space: sb.Append(' '); continue;
-                case K.Str:
-                    string date = DateLiteral(tok.Text);
-                    sb.Append(TSql.Lit(date != tok.Text && DateColumn(Prev(i)) ? date : tok.Text));
-                    continue;
+                case K.Str: sb.Append(Str(tok.Text, i)); continue;
                 case K.Ident:
                     if (u == "DBO" && nx >= 0 && t[nx].Is(".")) { i = nx; continue; }
                     sb.Append(TSql.QName(tok.Text)); continue;
@@ -278,7 +289,7 @@ class Rewriter
                 case K.Num: sb.Append(tok.Text); continue;
             }
             // Words.
-            if (u.StartsWith('@') && !u.StartsWith("@@") && prms != null && prms.TryGetValue(u, out var p)) { sb.Append(p.Literal); continue; }
+            if (u.StartsWith('@') && !u.StartsWith("@@") && prms != null && prms.TryGetValue(u, out var p)) { sb.Append(p.IsText ? Str(p.Literal[1..^1].Replace("''", "'"), i) : p.Literal); continue; }
             if (u == "DBO" && nx >= 0 && t[nx].Is(".")) { i = nx; continue; }
             if (u == "TOP" && Prev(i) >= 0 && t[Prev(i)].Upper is "SELECT" or "DISTINCT" && nx >= 0 && (t[nx].Kind == K.Num || t[nx].Is("(")))
             {
@@ -409,6 +420,13 @@ class Rewriter
         int dot = pattern.IndexOf('.');
         int digits = dot < 0 ? 0 : pattern.Length - dot - 1;
         return pattern.Contains(',') ? $"FORMAT({e}, {digits})" : $"CONCAT(CAST({e} AS DECIMAL(38,{digits})))";
+    }
+
+    // Text at token i, as the ISO date SQL Server would read it where it meets a date column.
+    string Str(string s, int i)
+    {
+        string date = DateLiteral(s);
+        return TSql.Lit(date != s && (DateColumn(Prev(i)) || insertDates.Contains(i)) ? date : s);
     }
 
     // Whether a literal follows "datetime column =" (or <, >, ...), so that SQL Server would read it as a date.
