@@ -50,7 +50,7 @@ Partial Class frmLoading
         Me.MaximizeBox = False
         Me.Name = "frmLoading"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
-        Me.Text = "Galdenex-ship"
+        Me.Text = "LOADING"
         CType(Me.picLoading, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()
