@@ -292,6 +292,10 @@ Public Class frmShipmentSearch
                                            Trim(dataGridView(iRow, 9)), Trim(dataGridView(iRow, 10)))
 
                 Next iRow
+                ' Adding rows can raise CellValueChanged for their unchecked boxes: a new list starts with none checked.
+                incChkCount = 0
+                btnPrintInvoice.Enabled = False
+                btnPrintLabel.Enabled = False
 
 
             Else
