@@ -267,7 +267,6 @@ Partial Public Class frmShipmentInput
                         End With
                     End If
 
-                    If blnDetailUpdate = False Then
                         Dim lstPKGNumber As New List(Of String)
                         For Each grvRow As DataGridViewRow In dgvPackage.Rows
                             lstPKGNumber.Add(grvRow.Cells("dgvPkgCol02").Value)
@@ -287,7 +286,6 @@ Partial Public Class frmShipmentInput
                             blnDetailUpdate = True
                             blnPkgEraseFlg = True
                         End If
-                    End If
 
                     mobjShipment.ADOConnection = clsdb.cDB
                     mobjShipment.ShipmentID = Me.intShipmentID

@@ -77,12 +77,7 @@ Public Class ShipmentTests
         Assert.Equal("KENJI ITO US0001", Ui.Scalar("SELECT CONCAT(ConsigneeNameCH, ' ', ShipperCH) FROM ShipmentT WHERE ReferenceNumberCH = 'ENTRY-1'"))
 
         Assert.Equal({"ENTRY-1", "ENTRY-1"}, Find(search, Sub() search.txtReferenceNo.Text = "ENTRY-1"))
-        Ui.Run(Sub()
-                   search.dgvSearchResult.CurrentCell = search.dgvSearchResult.Rows(0).Cells(1)
-                   search.dgvSearchResult.Rows(0).Cells(1).Value = True
-               End Sub)
-        Ui.Click(search, "btnEdit")
-        input = Session.WaitFor(Of frmShipmentInput)()
+        input = EditFirst(search)
         Assert.Equal(3, Ui.Run(Function() input.dgvItem.RowCount))
         Ui.Run(Sub() input.dgvPackage.CurrentCell = input.dgvPackage.Rows(1).Cells(1))
         ShipmentEntry.Answer("frmPackageEntry", Sub(f)
@@ -110,6 +105,29 @@ Public Class ShipmentTests
         Assert.Equal("SILK SHIRT 40 JP", Ui.Scalar("SELECT CONCAT(ItemNameCH, ' ', UnitPriceFL, ' ', CountryOfOriginCH) FROM DetailT WHERE ItemCH = 'A1'"))
         Assert.Equal(3, CInt(Ui.Scalar("SELECT COUNT(*) FROM DetailT")))
         Assert.Empty(Ui.Messages)
+    End Sub
+
+    ''' <summary>Checks the first shipment listed and presses EDIT.</summary>
+    Private Shared Function EditFirst(ByVal search As frmShipmentSearch) As frmShipmentInput
+        Ui.Run(Sub()
+                   search.dgvSearchResult.CurrentCell = search.dgvSearchResult.Rows(0).Cells(1)
+                   search.dgvSearchResult.Rows(0).Cells(1).Value = True
+               End Sub)
+        Ui.Click(search, "btnEdit")
+        Return Session.WaitFor(Of frmShipmentInput)()
+    End Function
+
+    <Fact>
+    Public Sub EditThatChangesTheConsigneeAlsoSavesAnAddedPackage()
+        Session.FirstStart()
+        Dim search = ShipmentEntry.CreateSavedShipment("EDIT-1")
+        Find(search, Sub() search.txtReferenceNo.Text = "EDIT-1")
+        Dim input = EditFirst(search)
+        Ui.Run(Sub() ShipmentEntry.Tab(input.txtConsigneePhone, "0399999999"))
+        ShipmentEntry.AddPackage(input, "P2", "2.5")
+        ShipmentEntry.Save(input)
+        Assert.Equal("P1 P2", Ui.Scalar("SELECT GROUP_CONCAT(PackageNumberCH ORDER BY PackageNumberCH SEPARATOR ' ') FROM PackageT"))
+        Assert.Equal("0399999999", Ui.Scalar("SELECT ConsigneePhoneCH FROM ShipmentT"))
     End Sub
 
     <Fact>
