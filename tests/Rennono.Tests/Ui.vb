@@ -115,11 +115,11 @@ Public Module Ui
                 For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
                     f.Dispose()
                 Next
-                clsSystemYSHIP.ShipperInfo = ""
-                clsSystemYSHIP.ShipperID = ""
-                clsSystemYSHIP.WSID = ""
-                clsSystemYSHIP.WSIDCH = ""
-                clsSystemYSHIP.FormerPage = 0
+                ' The session module starts with "", 0 and False in every field.
+                For Each fi In GetType(frmLogin).Assembly.GetType("Rennono.clsSystemYSHIP").GetFields(BindingFlags.NonPublic Or BindingFlags.Static)
+                    If fi.IsLiteral Then Continue For
+                    fi.SetValue(Nothing, If(fi.FieldType Is GetType(String), CObj(""), Activator.CreateInstance(fi.FieldType)))
+                Next
             End Sub)
         Messages.Clear()
         Answers.Clear()
