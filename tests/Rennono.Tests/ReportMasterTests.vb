@@ -23,21 +23,25 @@ Public Class ReportMasterTests
     ''' <summary>Answers the next frmOutputTypeSelect with a folder and a file type, and OK.</summary>
     Private Shared Sub AnswerOutput(ByVal strFolder As String, ByVal strRadio As String)
         Answer("frmOutputTypeSelect", Sub(f)
-                                                Ui.Ctl(Of TextBox)(f, "LocationTextBox").Text = strFolder
-                                                Ui.Ctl(Of RadioButton)(f, strRadio).Checked = True
-                                                Ui.Ctl(Of Button)(f, "OKButton").PerformClick()
-                                            End Sub)
+            Ui.Ctl(Of TextBox)(f, "LocationTextBox").Text = strFolder
+            Ui.Ctl(Of RadioButton)(f, strRadio).Checked = True
+            Ui.Ctl(Of Button)(f, "OKButton").PerformClick()
+        End Sub)
     End Sub
 
     ''' <summary>
     ''' Answers the next modal form of the type: the action runs after the form has shown (so the
-    ''' message boxes it raises are answered too); a form it leaves open is closed.
+    ''' message boxes it raises are answered too); a form it leaves open is cancelled.
     ''' </summary>
     Private Shared Sub Answer(ByVal strForm As String, ByVal action As Action(Of Form))
         Ui.Dialogs(strForm) = Sub(f) f.BeginInvoke(New Action(Sub()
-                                                                 action(f)
-                                                                 If f.Visible Then f.Close()
-                                                             End Sub))
+            Try
+                action(f)
+            Catch ex As Exception
+                Ui.Messages.Add(strForm & " answer failed: " & ex.ToString())
+            End Try
+            If f.Visible Then f.DialogResult = DialogResult.Cancel
+        End Sub))
     End Sub
 
     ''' <summary>Raises a control's Leave event, as moving the focus away from it does.</summary>
@@ -48,9 +52,9 @@ Public Class ReportMasterTests
     ''' <summary>Ticks the check box of the grid row whose given cell holds the text.</summary>
     Private Shared Sub Tick(ByVal list As Form, ByVal intCol As Integer, ByVal strText As String)
         Ui.Run(Sub()
-                   Dim grid = Ui.Ctl(Of DataGridView)(list, "dgvResult")
-                   grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(intCol).Value) = strText).Cells(1).Value = True
-               End Sub)
+            Dim grid = Ui.Ctl(Of DataGridView)(list, "dgvResult")
+            grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(intCol).Value) = strText).Cells(1).Value = True
+        End Sub)
     End Sub
 
     Private Shared Function GridColumn(ByVal list As Form, ByVal intCol As Integer) As String()
@@ -62,11 +66,11 @@ Public Class ReportMasterTests
         Dim strFile As String = Path.Combine(NewFolder(), "import.csv")
         File.WriteAllLines(strFile, lines, Text.Encoding.GetEncoding("SJIS"))
         Answer("frmImportFileSelect", Sub(f)
-                                                Ui.Ctl(Of TextBox)(f, "txtImportFile").Text = strFile
-                                                Ui.Ctl(Of RadioButton)(f, "rdoCSV").Checked = True
-                                                Ui.Ctl(Of Button)(f, "btnOK").Enabled = True
-                                                Ui.Ctl(Of Button)(f, "btnOK").PerformClick()
-                                            End Sub)
+            Ui.Ctl(Of TextBox)(f, "txtImportFile").Text = strFile
+            Ui.Ctl(Of RadioButton)(f, "rdoCSV").Checked = True
+            Ui.Ctl(Of Button)(f, "btnOK").Enabled = True
+            Ui.Ctl(Of Button)(f, "btnOK").PerformClick()
+        End Sub)
     End Sub
 
     Private Shared Function OpenMaster(Of T As Form)(ByVal button As String) As T
@@ -75,17 +79,30 @@ Public Class ReportMasterTests
         Return Session.WaitFor(Of T)()
     End Function
 
+    ''' <summary>The texts on the pages of the report a viewer shows, one line each.</summary>
+    Private Shared Function ReportText(ByVal viewer As Form) As String
+        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim doc As Object = Ui.Ctl(Of Object)(viewer, "Viewer1").Document
+        Dim texts As New List(Of String)
+        For Each page In CType(doc.GetType().GetProperty("Pages", flags).GetValue(doc), IEnumerable)
+            For Each item In CType(page.GetType().GetField("Items", flags).GetValue(page), IEnumerable)
+                texts.Add(CStr(item.GetType().GetField("Text", flags).GetValue(item)))
+            Next
+        Next
+        Return String.Join(vbLf, texts)
+    End Function
+
     Private Shared Function NewFolder() As String
-        Dim strPath As String = Path.Combine(Path.GetTempPath(), "h5out" & Guid.NewGuid().ToString("N"))
+        Dim strPath As String = Path.Combine(Path.GetTempPath(), "rennono-out" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(strPath)
         Return strPath
     End Function
 
     Private Shared Sub SetRange(ByVal report As frmReport, ByVal dtFrom As Date, ByVal dtTo As Date)
         Ui.Run(Sub()
-                   report.dtpFrom.Value = dtFrom
-                   report.dtpTo.Value = dtTo
-               End Sub)
+            report.dtpFrom.Value = dtFrom
+            report.dtpTo.Value = dtTo
+        End Sub)
     End Sub
 
     <Fact>
@@ -101,7 +118,6 @@ Public Class ReportMasterTests
         For Each strRadio In {"CSVRadioButton", "TSVRadioButton", "ExcelRadioButton"}
             AnswerOutput(strFolder, strRadio)
             Ui.Click(report, "btnOutput")
-            Threading.Thread.Sleep(1100)
         Next
         Assert.Empty(Ui.Messages)
 
@@ -149,22 +165,22 @@ Public Class ReportMasterTests
         Dim list = OpenMaster(Of frmConsigneeMasterSelect)("btnConsigneeMaster")
         Dim strAddress As String = ""
         Answer("frmConsigneeMasterEdit", Sub(f)
-                                                   Ui.Ctl(Of TextBox)(f, "txtName").Text = "JOHN SMITH"
-                                                   Ui.Ctl(Of TextBox)(f, "txtPhone").Text = "0312345678"
-                                                   Ui.Ctl(Of TextBox)(f, "txtZip").Text = "1000005"
-                                                   LeaveField(Ui.Ctl(Of TextBox)(f, "txtZip"))
-                                                   strAddress = Ui.Ctl(Of TextBox)(f, "txtAddress1").Text & "/" & Ui.Ctl(Of TextBox)(f, "txtAddress2").Text
-                                                   Ui.Ctl(Of Button)(f, "btnSave").PerformClick()
-                                               End Sub)
+            Ui.Ctl(Of TextBox)(f, "txtName").Text = "JOHN SMITH"
+            Ui.Ctl(Of TextBox)(f, "txtPhone").Text = "0312345678"
+            Ui.Ctl(Of TextBox)(f, "txtZip").Text = "1000005"
+            LeaveField(Ui.Ctl(Of TextBox)(f, "txtZip"))
+            strAddress = Ui.Ctl(Of TextBox)(f, "txtAddress1").Text & "/" & Ui.Ctl(Of TextBox)(f, "txtAddress2").Text
+            Ui.Ctl(Of Button)(f, "btnSave").PerformClick()
+        End Sub)
         Ui.Click(list, "btnNew")
         Assert.Equal("TOKYO/CHIYODA-KU", strAddress)
         Assert.Equal({"JOHN SMITH"}, GridColumn(list, 2))
 
         Tick(list, 2, "JOHN SMITH")
         Answer("frmConsigneeMasterEdit", Sub(f)
-                                                   Ui.Ctl(Of TextBox)(f, "txtPhone").Text = "0399999999"
-                                                   Ui.Ctl(Of Button)(f, "btnSave").PerformClick()
-                                               End Sub)
+            Ui.Ctl(Of TextBox)(f, "txtPhone").Text = "0399999999"
+            Ui.Ctl(Of Button)(f, "btnSave").PerformClick()
+        End Sub)
         Ui.Click(list, "btnEdit")
         Assert.Equal({"0399999999"}, GridColumn(list, 3))
 
@@ -189,11 +205,109 @@ Public Class ReportMasterTests
         Dim csv = File.ReadAllLines(Directory.GetFiles(strFolder, "ConsigneeList_*.csv").Single(), Text.Encoding.GetEncoding("SJIS"))
         Assert.Equal(3, csv.Length)
         Assert.StartsWith("""ANNA BROWN"",""0311112222"",""JP"",""1-1 MARUNOUCHI""", csv(1))
-        Assert.Equal({"2 data was taken."}, Ui.Messages.Where(Function(m) m.EndsWith("taken.")).ToArray())
+        Assert.Equal({"2 data was taken.", "Are you sure you want to delete the selected line?"}, Ui.Messages.ToArray())
 
         Ui.Click(list, "btnBack")
         Ui.Click(Session.WaitFor(Of frmMasterMaintenance)(), "btnBack")
         Session.WaitFor(Of frmMenu)()
+    End Sub
+
+    <Fact>
+    Public Sub ItemMasterSearchNewWithOriginPickerEditDeleteImportAndOutput()
+        Dim list = OpenMaster(Of frmItemMasterSelect)("btnItemMaster")
+        Answer("frmItemMasterEdit", Sub(f)
+            Ui.Ctl(Of TextBox)(f, "txtItemCode").Text = "ITEM01"
+            Ui.Ctl(Of TextBox)(f, "txtItemName").Text = "T-SHIRT"
+            Ui.Ctl(Of TextBox)(f, "txtGrossWeight").Text = "1.5"
+            Ui.Ctl(Of ComboBox)(f, "cmbWeightUnit").SelectedValue = "LBS"
+            Ui.Ctl(Of TextBox)(f, "txtUnitPrice").Text = "12.5"
+            Ui.Ctl(Of TextBox)(f, "txtUnitMeasure").Text = "PCS"
+            Ui.Ctl(Of ComboBox)(f, "cmbCurrency").SelectedValue = "USD"
+            Answer("frmOriginMasterSelect", Sub(o)
+                Ui.Ctl(Of TextBox)(o, "txtCountryCode").Text = "J"
+                Ui.Ctl(Of TextBox)(o, "txtCountryName").Text = "JAP"
+                Ui.Ctl(Of Button)(o, "btnOK").PerformClick()
+            End Sub)
+            Ui.Ctl(Of Button)(f, "btnSearch").PerformClick()
+            Ui.Ctl(Of Button)(f, "btnSave").PerformClick()
+        End Sub)
+        Ui.Click(list, "btnNew")
+        Assert.Equal({"ITEM01/T-SHIRT/JP/12.50/LBS/1.5/US0001"}, Ui.Run(Function() Ui.Ctl(Of DataGridView)(list, "dgvResult").Rows.Cast(Of DataGridViewRow)().Select(Function(r) String.Join("/", {2, 3, 4, 5, 8, 9, 10}.Select(Function(c) CStr(r.Cells(c).Value)))).ToArray()))
+
+        Tick(list, 2, "ITEM01")
+        Answer("frmItemMasterEdit", Sub(f)
+            Ui.Ctl(Of TextBox)(f, "txtItemName").Text = "POLO SHIRT"
+            Ui.Ctl(Of Button)(f, "btnSave").PerformClick()
+        End Sub)
+        Ui.Click(list, "btnEdit")
+        Assert.Equal({"POLO SHIRT"}, GridColumn(list, 3))
+
+        AnswerImport("ITEM CODE,ITEM NAME,ORIGIN,ITEM VALUE,UNIT MEASURE,CURRENCY,WT UNIT,GROSS WEIGHT",
+                     "ITEM02,CAP,CN,8,PCS,USD,LBS,0.3",
+                     "ITEM03,SOCKS,US,3,PR,USD,LBS,0.1")
+        Ui.Click(list, "btnImport")
+        Assert.Equal({"ITEM01", "ITEM02", "ITEM03"}, GridColumn(list, 2))
+
+        Ui.Run(Sub() Ui.Ctl(Of TextBox)(list, "txtItemName").Text = "CA")
+        Assert.Equal({"ITEM02"}, GridColumn(list, 2))
+        Ui.Run(Sub() Ui.Ctl(Of TextBox)(list, "txtItemName").Text = "")
+
+        Tick(list, 2, "ITEM03")
+        Ui.Click(list, "btnDelete")
+        Assert.Equal({"ITEM01", "ITEM02"}, GridColumn(list, 2))
+
+        Dim strFolder As String = NewFolder()
+        AnswerOutput(strFolder, "TSVRadioButton")
+        Ui.Click(list, "btnOutPut")
+        Dim tsv = File.ReadAllLines(Directory.GetFiles(strFolder, "ItemList_*.tsv").Single(), Text.Encoding.GetEncoding("SJIS"))
+        Assert.Equal({"ITEM01", "ITEM02"}, tsv.Skip(1).Select(Function(l) l.Split(CChar(vbTab))(0)).ToArray())
+        Assert.Equal({"2 data was taken.", "Are you sure you want to delete the selected line?"}, Ui.Messages.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub MasterImportErrorsShowTheMasterErrorReportAndAFatalOneSavesNothing()
+        Dim list = OpenMaster(Of frmConsigneeMasterSelect)("btnConsigneeMaster")
+        Dim reports As New List(Of String)
+        Dim header = "NAME,PHONE,COUNTRY,ADDRESS1,ADDRESS2,ADDRESS3,ADDRESS4,POSTAL CODE,E-MAIL,E-MAIL TYPE,LANGUAGE,KATAKANA"
+        AnswerImport(header, "ANNA BROWN,0311112222,JP,1-1 MARUNOUCHI,CHIYODA-KU,,,1000005,,,ENG,", "JOE BLACK,0322223333,JP,,SHIBUYA-KU,,,1500002,,,ENG,")
+        Answer("frmErrorReportViewer", Sub(f) reports.Add(ReportText(f)))
+        Ui.Click(list, "btnImport")
+        Assert.Equal(0, CInt(Ui.Scalar("SELECT COUNT(*) FROM ConsigneeT")))
+        Assert.Contains("3" & vbLf & "ADDRESS1" & vbLf & "ADDRESS1 was not entered." & vbLf & "Fatal Error", reports(0))
+
+        ' A minor error (an unknown postal code) is reported, and OK to "Countinue?" saves the row with 9999999.
+        AnswerImport(header, "JOE BLACK,0322223333,JP,2-2 SHIBUYA,SHIBUYA-KU,,,1234567,,,ENG,")
+        Answer("frmErrorReportViewer", Sub(f) reports.Add(ReportText(f)))
+        Ui.Click(list, "btnImport")
+        Assert.Contains("[1234567] was converted into [9999999].", reports(1))
+        Assert.Equal({"JOE BLACK"}, GridColumn(list, 2))
+        Assert.Equal("9999999", Ui.Scalar("SELECT PostalNumberCH FROM AddressT a INNER JOIN ConsigneeT c ON c.AddressID = a.AddressID"))
+        Assert.Equal({"Please correct the error, and try again.", "Countinue?", "1 data was taken."}, Ui.Messages.ToArray())
+
+        ' The item import checks the code against the shipper's items and the origin against CountryT.
+        Ui.Click(list, "btnBack")
+        Ui.Click(Session.WaitFor(Of frmMasterMaintenance)(), "btnItemMaster")
+        Dim items = Session.WaitFor(Of frmItemMasterSelect)()
+        AnswerImport("ITEM CODE,ITEM NAME,ORIGIN,ITEM VALUE,UNIT MEASURE,CURRENCY,WT UNIT,GROSS WEIGHT", "ITEM02,CAP,CN,8,PCS,USD,LBS,0.3", "ITEM02,CAP,XX,8,PCS,USD,LBS,0.3")
+        Answer("frmErrorReportViewer", Sub(f) reports.Add(ReportText(f)))
+        Ui.Click(items, "btnImport")
+        Assert.Contains("ORIGIN is not entered correctly. Value[XX]", reports(2))
+        Assert.Contains("ITEM CODE is duplicated.", reports(2))
+        Assert.Equal(0, CInt(Ui.Scalar("SELECT COUNT(*) FROM ItemT")))
+    End Sub
+
+    <Fact>
+    Public Sub NewConsigneeWithAnUnknownJapanesePostalCodeTakes9999999()
+        Dim list = OpenMaster(Of frmConsigneeMasterSelect)("btnConsigneeMaster")
+        Dim strZip As String = ""
+        Answer("frmConsigneeMasterEdit", Sub(f)
+            Ui.Ctl(Of TextBox)(f, "txtZip").Text = "1234567"
+            LeaveField(Ui.Ctl(Of TextBox)(f, "txtZip"))
+            strZip = Ui.Ctl(Of TextBox)(f, "txtZip").Text
+        End Sub)
+        Ui.Click(list, "btnNew")
+        Assert.Equal("9999999", strZip)
+        Assert.Equal({"The input POSTAL CODE is not correct. It converts it into 9999999."}, Ui.Messages.ToArray())
     End Sub
 
 End Class

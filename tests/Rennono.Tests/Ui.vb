@@ -21,6 +21,9 @@ Public Module Ui
     Private mThread As Thread
     Private mHost As Control
     Private ReadOnly mConfig As String = "Galdenex-ship.config"
+    ''' <summary>Message boxes and dialogs answered here; CloseAll disposes them on the UI thread, since Mono's
+    ''' finalizer thread fails to dispose a form that has an owner and so stops the run's end.</summary>
+    Private ReadOnly mAnswered As New List(Of Form)
 
     Private Sub EnsureThread()
         If mHost IsNot Nothing Then Return
@@ -39,6 +42,7 @@ Public Module Ui
         mThread.IsBackground = True
         mThread.Start()
         ready.WaitOne()
+        AddHandler AppDomain.CurrentDomain.DomainUnload, Sub(s, e) CloseAll()
     End Sub
 
     ''' <summary>Runs an action on the UI thread, then lets the forms it opened settle.</summary>
@@ -75,6 +79,7 @@ Public Module Ui
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If Not f.Visible Then Continue For
             Dim name As String = f.GetType().Name
+            If name = "MessageBoxForm" OrElse (Dialogs.ContainsKey(name) AndAlso f.Modal) Then mAnswered.Add(f)
             If name = "MessageBoxForm" Then
                 Dim text = CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
                 Messages.Add(text)
@@ -112,9 +117,10 @@ Public Module Ui
     Public Sub CloseAll()
         EnsureThread()
         Run(Sub()
-                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                For Each f As Form In Application.OpenForms.Cast(Of Form)().Concat(mAnswered).ToList()
                     f.Dispose()
                 Next
+                mAnswered.Clear()
                 ' The session module starts with "", 0 and False in every field.
                 For Each fi In GetType(frmLogin).Assembly.GetType("Rennono.clsSystemYSHIP").GetFields(BindingFlags.NonPublic Or BindingFlags.Static)
                     If fi.IsLiteral Then Continue For
