@@ -520,7 +520,7 @@ Public Class frmBackupReload
                 cols = cols & "[ItemID],[ItemCH],[ShipperID],[ItemNameCH],[GrossWeightFL],[WeightUnitCH],[OriginOfCountryCH],[UnitPriceFL],"
                 cols = cols & "[ItemCurrencyCH],[UnitOfMeasureCH],[CreatorNameCH],[CreatedDT],[DeletionTimeCH],[LogNameCH]"
             Case "MappingBodyT"
-                cols = cols & "[MappingBodyID],[MappingHeaderID],[DetailColLineIN],[StructureKE1ID],[ImportOrder],[SeparatorCH],[CreatorNameCH],"
+                cols = cols & "[MappingBodyID],[MappingHeaderID],[DetailColLineIN],[StructureKE1ID],[ImportOrder],[SeparatorCH],[FixedValueVC],[CreatorNameCH],"
                 cols = cols & "[CreatedDT],[DeletionTimeCH],[LogNameCH]"
             Case "MappingHeaderT"
                 cols = cols & "[MappingHeaderID],[MappingHeaderCH],[MappingHeaderNameCH],[BranchID],[CategoryCH],[FileTypeCH],[ProvinceCH],"
@@ -560,7 +560,9 @@ Public Class frmBackupReload
         ' the server is this PC. Closing here still shows the menu through FormClosing.
         If mDBServer <> "localhost" Then
             MessageBox.Show($"Please use this function from database PC on Multi Account mode.")
-            Me.Close()
+            ' Mono raises Shown inside Show, while the menu that opened this screen is still closing;
+            ' closing afterwards lets FormClosing show a new menu.
+            Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
             Exit Sub
         End If
 

@@ -4,7 +4,7 @@ Imports System.IO
 Public Class ReportMasterTests
 
     ''' <summary>Inserts a shipment of the provisioned shipper with one package of the given item lines.</summary>
-    Private Shared Sub AddShipment(ByVal strRef As String, ByVal strDate As String, ParamArray items() As String)
+    Friend Shared Sub AddShipment(ByVal strRef As String, ByVal strDate As String, ParamArray items() As String)
         Ui.Scalar("INSERT INTO ShipmentT (ShipmentCH, ReferenceNumberCH, ShipDateCH, ShipperID, ShipperCH, ConsigneeNameCH, WeightUnitCH, InvoiceCurrencyCH) " &
                   "SELECT @p0, @p0, @p1, ShipperID, ShipperCH, 'JOHN SMITH', 'LBS', 'USD' FROM ShipperT WHERE ShipperCH = 'US0001'", strRef, strDate)
         Ui.Scalar("INSERT INTO PackageT (ShipmentID, PackageNumberCH, TrackingNumberCH, GrossWeightFL) SELECT MAX(ShipmentID), @p0, '', 2.5 FROM ShipmentT", strRef & "-1")
@@ -31,16 +31,16 @@ Public Class ReportMasterTests
 
     ''' <summary>
     ''' Answers the next modal form of the type: the action runs after the form has shown (so the
-    ''' message boxes it raises are answered too); a form it leaves open is cancelled.
+    ''' message boxes it raises are answered too); a form it leaves open without a result is cancelled.
     ''' </summary>
-    Private Shared Sub Answer(ByVal strForm As String, ByVal action As Action(Of Form))
+    Friend Shared Sub Answer(ByVal strForm As String, ByVal action As Action(Of Form))
         Ui.Dialogs(strForm) = Sub(f) f.BeginInvoke(New Action(Sub()
             Try
                 action(f)
             Catch ex As Exception
                 Ui.Messages.Add(strForm & " answer failed: " & ex.ToString())
             End Try
-            If f.Visible Then f.DialogResult = DialogResult.Cancel
+            If f.Visible AndAlso f.DialogResult = DialogResult.None Then f.DialogResult = DialogResult.Cancel
         End Sub))
     End Sub
 
@@ -92,7 +92,7 @@ Public Class ReportMasterTests
         Return String.Join(vbLf, texts)
     End Function
 
-    Private Shared Function NewFolder() As String
+    Friend Shared Function NewFolder() As String
         Dim strPath As String = Path.Combine(Path.GetTempPath(), "rennono-out" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(strPath)
         Return strPath
