@@ -141,7 +141,14 @@ namespace GalteNex
 			// 親アプリが終了していなければ終了を待つ
 			if (objProcess != null)
 			{
-				if (!objProcess.WaitForExit(exitWaitTime))
+				// Mono's WaitForExit returns at once for a process this one did not start, so the
+				// wait polls HasExited until the wait time is over.
+				System.DateTime waitEnd = System.DateTime.Now.AddMilliseconds(exitWaitTime);
+				while (!objProcess.HasExited && System.DateTime.Now < waitEnd)
+				{
+					System.Threading.Thread.Sleep(100);
+				}
+				if (!objProcess.HasExited)
 				{
 					Microsoft.VisualBasic.Interaction.MsgBox("Cannot stop application", Microsoft.VisualBasic.MsgBoxStyle.OkOnly, null);
 					throw new System.Exception("Cannot stop application.");
