@@ -23,12 +23,17 @@ Public Class frmReport
         lblCount.Text = ""
     End Sub
 
+    ''' <summary>
+    ''' A new date drops the last search, since the output's FROM and TO lines are read from the pickers.
+    ''' </summary>
     Private Sub dtpFrom_ValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles dtpFrom.ValueChanged
         dtpFrom.CustomFormat = clsSystemYSHIP.DateFormat
+        msData = Nothing
     End Sub
 
     Private Sub dtpTo_ValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles dtpTo.ValueChanged
         dtpTo.CustomFormat = clsSystemYSHIP.DateFormat
+        msData = Nothing
     End Sub
 
     Private Sub dtpFrom_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles dtpFrom.KeyDown

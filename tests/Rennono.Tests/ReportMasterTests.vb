@@ -153,9 +153,9 @@ Public Class ReportMasterTests
         SetRange(report, #3/1/2024#, #3/31/2024#)
         Ui.Click(report, "btnSearch")
         SetRange(report, #4/1/2024#, #4/30/2024#)
-        Ui.Click(report, "btnSearch")
         Ui.Click(report, "btnOutput")
-        Assert.Equal({ERRMSG_REPORT_NOTSEARCHED, ERRMSG_REPORT_FROMTOEMPTY, ERRMSG_REPORT_FROMEXCEEDTO, ERRMSG_REPORT_NODATA, ERRMSG_REPORT_NOTSEARCHED}, Ui.Messages.ToArray())
+        Ui.Click(report, "btnSearch")
+        Assert.Equal({ERRMSG_REPORT_NOTSEARCHED, ERRMSG_REPORT_FROMTOEMPTY, ERRMSG_REPORT_FROMEXCEEDTO, ERRMSG_REPORT_NOTSEARCHED, ERRMSG_REPORT_NODATA}, Ui.Messages.ToArray())
         Ui.Click(report, "btnBack")
         Session.WaitFor(Of frmMenu)()
     End Sub
