@@ -387,7 +387,7 @@ Public Class frmSendData
                     .Close()
                 End With
             End If
-            strURI = ConfigurationManager.AppSettings("UPLOAD_URL") & "?wsid=" & clsSystemYSHIP.WSIDCH & "&pass=" & System.Web.HttpUtility.UrlEncode(strServerSendPass)
+            strURI = ConfigurationManager.AppSettings("UPLOAD_URL") & "?wsid=" & clsSystemYSHIP.WSIDCH & "&pass=" & System.Net.WebUtility.UrlEncode(strServerSendPass)
 
             ' UploadFile sends the file as a multipart POST. HTTP and network failures raise
             ' WebException, which the handler below catches.
@@ -398,7 +398,7 @@ Public Class frmSendData
             ' message become plain characters.
             strResponseRawData = System.Text.Encoding.UTF8.GetString(rsResponse)
 
-            arrData = checkResponse(System.Web.HttpUtility.HtmlDecode(strResponseRawData))
+            arrData = checkResponse(System.Net.WebUtility.HtmlDecode(strResponseRawData))
 
             Dim strErrorCode As String = arrData(0)
 
