@@ -75,7 +75,7 @@ Public Class PrintSendTests
     End Function
 
     Private Shared Function Pages(ByVal strText As String) As Integer
-        Return strText.TrimEnd(vbFormFeed(0)).Split(vbFormFeed(0)).Length
+        Return strText.Split(vbFormFeed(0)).Count(Function(p) p.Trim() <> "")
     End Function
 
     ''' <summary>
@@ -116,6 +116,24 @@ Public Class PrintSendTests
         Ui.Click(print, "btnPrint")
         Ui.Click(print, "btnBack")
         Return Session.WaitFor(Of frmMenu)()
+    End Function
+
+    ''' <summary>Menu → SEND DATA → SEND → BACK; returns the package count the dialog showed as ready.</summary>
+    Private Shared Function Send(ByVal menu As frmMenu) As String
+        Dim strReady As String = ""
+        Ui.Dialogs("frmSendData") = Sub(f) Later(f, Sub()
+                                                        strReady = Ui.Ctl(Of Label)(f, "lblSendPkgNum").Text
+                                                        Ui.Ctl(Of Button)(f, "btnSend").PerformClick()
+                                                        Ui.Ctl(Of Button)(f, "btnBack").PerformClick()
+                                                    End Sub)
+        Ui.Click(menu, "btnSendData")
+        Return strReady
+    End Function
+
+    Private Shared Function History(ByVal strTrackingNo As String) As String(,)
+        Dim api As New TRKAPI(System.Configuration.ConfigurationManager.AppSettings("TRKAPI_URL") & "?userid=u&passwd=p&lang=en&display=xml&trackingid=" & strTrackingNo)
+        api.getAPIResponse()
+        Return api.getTrackingHistory()
     End Function
 
 #End Region
@@ -174,22 +192,15 @@ Public Class PrintSendTests
         menu = PrintAll(menu)
         Assert.Equal("2", Ui.Run(Function() menu.lblOrdNotTransmittedNum.Text))
 
-        Dim strReady As String = ""
-        Ui.Dialogs("frmSendData") = Sub(f) Later(f, Sub()
-                                                        strReady = Ui.Ctl(Of Label)(f, "lblSendPkgNum").Text
-                                                        Ui.Ctl(Of Button)(f, "btnSend").PerformClick()
-                                                        Ui.Ctl(Of Button)(f, "btnBack").PerformClick()
-                                                    End Sub)
-        Ui.Click(menu, "btnSendData")
-        Assert.Equal("3", strReady)
+        Assert.Equal("3", Send(menu))
         Assert.Contains("Data transmission have been completed.", Ui.Messages)
         Assert.Equal(3, Count("SELECT COUNT(*) FROM SendLogT"))
         Assert.Equal("0", Ui.Run(Function() menu.lblOrdNotTransmittedNum.Text))
         Assert.Equal("0", Ui.Run(Function() menu.lblPkgNotTransmittedNum.Text))
-        ' The carrier now knows the packages.
-        Dim api As New TRKAPI(ConfigurationUrl("TRKAPI_URL") & "?userid=u&passwd=p&lang=en&display=xml&trackingid=" & Tracking("H4T-2"))
-        api.getAPIResponse()
-        Assert.Equal("A1", api.getTrackingHistory()(2, 0))
+        ' The carrier holds the files: it knows the packages, as TRKAPI reads them (column, row) with one empty row more.
+        Dim rows = History(Tracking("H4T-2"))
+        Assert.Equal({"006001", "Shipped", "A1", DateTime.Today.ToString("yyyyMMdd"), "LAX"}, {rows(0, 0), rows(1, 0), rows(2, 0), rows(3, 0), rows(6, 0)})
+        Assert.Equal(2, rows.GetLength(1))
     End Sub
 
     <Fact>
@@ -197,11 +208,7 @@ Public Class PrintSendTests
         Dim menu = Start("0")
         AddShipment("H4K", 1)
         menu = PrintAll(menu)
-        Ui.Dialogs("frmSendData") = Sub(f) Later(f, Sub()
-                                                        Ui.Ctl(Of Button)(f, "btnSend").PerformClick()
-                                                        Ui.Ctl(Of Button)(f, "btnBack").PerformClick()
-                                                    End Sub)
-        Ui.Click(menu, "btnSendData")
+        Send(menu)
         AddShipment("H4L", 1)
         menu = PrintAll(menu)
         Dim search = SearchAll(menu)
@@ -222,13 +229,164 @@ Public Class PrintSendTests
         Next
         Assert.Equal({"Shipped", "Tracking number not found"}, status.ToArray())
         Assert.Single(rows)
-        Assert.Contains("LAX", rows(0))
-        Assert.Contains("Shipped", rows(0))
+        Assert.StartsWith("LAX|" & DateTime.Today.ToString("MM/dd/yyyy") & " ", rows(0))
+        Assert.Contains("|Shipped", rows(0))
     End Sub
 
-    Private Shared Function ConfigurationUrl(ByVal strKey As String) As String
-        Return System.Configuration.ConfigurationManager.AppSettings(strKey)
-    End Function
+#End Region
+
+#Region "Label printing branches"
+
+    <Fact>
+    Public Sub PreviewPrintedFromTheViewerLogsThePackages()
+        Dim menu = Start("0")
+        AddShipment("H4V", 1)
+        Dim since As DateTime = DateTime.Now.AddSeconds(-1)
+        Ui.Click(menu, "btnPrintLabel")
+        Dim print = Session.WaitFor(Of frmPrintLabel)()
+        Ui.Run(Sub()
+                   print.rdoBatchPrint.Checked = True
+                   print.chkPreview.Checked = True
+               End Sub)
+        Dim intLogged As Integer = -1
+        Ui.Dialogs("frmLTTrackingLabelViewer") = Sub(f) Later(f, Sub()
+                                                                    intLogged = Count("SELECT COUNT(*) FROM ScanLogT")
+                                                                    ClickViewerPrint(f)
+                                                                    f.Close()
+                                                                End Sub)
+        Ui.Click(print, "btnPrint")
+        Assert.Equal(0, intLogged)
+        Assert.Contains(Tracking("H4V-1"), Printed(since, "H4V"))
+        Assert.Equal(1, Count("SELECT COUNT(*) FROM ScanLogT"))
+    End Sub
+
+    <Fact>
+    Public Sub LaserLabelsStartAtTheChosenPositionOfTheSheet()
+        Dim menu = Start()
+        AddShipment("H4P", 2)
+        Dim since As DateTime = DateTime.Now.AddSeconds(-1)
+        Ui.Click(menu, "btnPrintLabel")
+        Dim print = Session.WaitFor(Of frmPrintLabel)()
+        Ui.Dialogs("frmChoosePrintStartPosition") = Sub(f) Later(f, Sub()
+                                                                       Ui.Ctl(Of Button)(f, "btnPosition4").PerformClick()
+                                                                       Ui.Ctl(Of Button)(f, "btnOK").PerformClick()
+                                                                   End Sub)
+        Ui.Click(print, "btnPrint")
+        ' Four labels a sheet: from the last slot the second label goes to a new sheet.
+        Assert.Equal(2, Pages(Printed(since, "H4P")))
+        Assert.Equal(2, Count("SELECT COUNT(*) FROM ScanLogT"))
+    End Sub
+
+    <Fact>
+    Public Sub PackingListFollowsTheChosenSortKeyAndOrder()
+        Dim menu = Start()
+        AddShipment("H4E", 1)
+        AddShipment("H4F", 1)
+        Call New clsCommonFuntions().SetConfigValue2("app", "PackingList", "value", "true")
+        Dim search = SearchAll(menu)
+        Ui.Run(Sub()
+                   search.cmbPrtOrd.SelectedItem = "REFERENCE NUMBER"
+                   search.rdoDESC.Checked = True
+               End Sub)
+        Dim since As DateTime = DateTime.Now.AddSeconds(-1)
+        Ui.Click(search, "btnPrintLabel")
+        Dim text = Printed(since, "PACKING LIST")
+        Assert.True(text.IndexOf("CONSIGNEE H4F") < text.IndexOf("CONSIGNEE H4E"), text)
+        Assert.Equal("REFERENCE NUMBER", YSHIPDB_Common.basRennoNo.GetConfigValue("app", "SortKey", "value"))
+    End Sub
+
+    <Fact>
+    Public Sub ScanPrintsTheScannedReferenceRefusesAWrongOneAndReprints()
+        Dim menu = Start("0")
+        AddShipment("H4C", 2)
+        Dim since As DateTime = DateTime.Now.AddSeconds(-1)
+        Ui.Click(menu, "btnPrintLabel")
+        Dim print = Session.WaitFor(Of frmPrintLabel)()
+        Dim rows As New List(Of Integer)
+        Dim strScanned As String = ""
+        Ui.Dialogs("frmScanPrint") = Sub(f) Later(f, Sub()
+                                                        Dim grid = Ui.Ctl(Of DataGridView)(f, "dgvScanData")
+                                                        Scan(f, "H4C")
+                                                        strScanned = Ui.Ctl(Of Label)(f, "lblTrackingNO").Text
+                                                        rows.Add(grid.Rows.Count)
+                                                        Scan(f, "H4X")
+                                                        rows.Add(grid.Rows.Count)
+                                                        Ui.Ctl(Of CheckBox)(f, "chkReprint").Checked = True
+                                                        Ui.Dialogs("frmReprint") = Sub(r) Later(r, Sub()
+                                                                                                      Dim list = Ui.Ctl(Of DataGridView)(r, "dgvResult")
+                                                                                                      list.CurrentCell = list.Rows.Cast(Of DataGridViewRow)().First(Function(x) CStr(x.Cells(2).Value) = strScanned).Cells(0)
+                                                                                                      Ui.Ctl(Of Button)(r, "btnOK").PerformClick()
+                                                                                                  End Sub)
+                                                        Scan(f, "H4C")
+                                                        Ui.Ctl(Of Button)(f, "btnBack").PerformClick()
+                                                    End Sub)
+        Ui.Click(print, "btnPrint")
+        Assert.Equal({1, 1}, rows.ToArray())
+        Assert.Equal({"There is no data."}, Ui.Messages.ToArray())
+        Dim text = Printed(since, strScanned, 2)
+        Assert.Equal(2, Pages(text))
+        Assert.Matches("PRINT COUNT\s+1", text)
+        Assert.Equal(2, Count("SELECT COUNT(*) FROM ScanLogT WHERE PackageID = (SELECT PackageID FROM PackageT WHERE TrackingNumberCH = @p0)", strScanned))
+    End Sub
+
+#End Region
+
+#Region "Send data, TRKAPI and tracking numbers"
+
+    <Fact>
+    Public Sub SendDataRefusesAScannedShipmentWithoutItems()
+        Dim menu = Start("0")
+        AddShipment("H4N", 1, False)
+        menu = PrintAll(menu)
+        Dim blnOpened As Boolean = False
+        Ui.Dialogs("frmSendData") = Sub(f)
+                                        blnOpened = True
+                                        f.Close()
+                                    End Sub
+        Ui.Click(menu, "btnSendData")
+        Assert.False(blnOpened)
+        Assert.StartsWith("Following shipment information doesn't have item information.", Ui.Messages.Single())
+        Assert.Contains("Reference#: H4N", Ui.Messages.Single())
+        Assert.Equal(0, Count("SELECT COUNT(*) FROM SendLogT"))
+    End Sub
+
+    <Fact>
+    Public Sub TrkapiGivesTheErrorRowForAnUnknownNumberAndNothingWhenTheServiceFails()
+        Dim rows = History("999999999990")
+        Assert.Equal(2, rows.GetLength(1))
+        Assert.StartsWith("ERR", rows(2, 0))
+        Assert.Equal("Tracking number not found", rows(1, 0))
+        Dim api As New TRKAPI(System.Configuration.ConfigurationManager.AppSettings("TRKAPI_URL") & "?userid=u&passwd=p&trackingid=999999999990")
+        api.getAPIResponse()
+        Assert.Null(api.getTrackingHistory())
+    End Sub
+
+    <Fact>
+    Public Sub GetTrackingNosRunsFromTheFirstRangeIntoTheSecond()
+        Ui.Reset()
+        Dim db As New YSHIPDB_Common.YSHIPDB(True)
+        db.ConnectLocalDB()
+        Dim cf As New clsCommonFuntions
+        Dim strStamp As String = DateTime.Now.Ticks.ToString()
+        Try
+            ' A workstation the carrier has not seen gets a block of 1000 numbers; it takes all but one.
+            clsSystemYSHIP.WSIDCH = "R" & strStamp
+            Dim first = cf.GetTrackingNos(db.cDB, 999)
+            ' Another workstation takes the next block, so the first one's next block lies further on.
+            clsSystemYSHIP.WSIDCH = "Q" & strStamp
+            Dim other = cf.GetTrackingNos(db.cDB, 1)
+            clsSystemYSHIP.WSIDCH = "R" & strStamp
+            Dim nos = cf.GetTrackingNos(db.cDB, 3)
+            Assert.True(nos.All(AddressOf HasCheckDigit), String.Join(" ", nos))
+            Dim base = nos.Select(Function(n) CLng(n.Substring(0, 11))).ToArray()
+            Assert.Equal(CLng(first(998).Substring(0, 11)) + 1, base(0))
+            Assert.True(base(1) > CLng(other(0).Substring(0, 11)), String.Join(" ", nos))
+            Assert.Equal(base(1) + 1, base(2))
+        Finally
+            db.Disconnect()
+            clsSystemYSHIP.WSIDCH = ""
+        End Try
+    End Sub
 
 #End Region
 

@@ -18,6 +18,11 @@ Public Module Ui
     ''' <summary>Handlers for modal forms by type name, run once when such a form is visible.</summary>
     Public ReadOnly Dialogs As New Dictionary(Of String, Action(Of Form))
 
+    ''' <summary>
+    ''' Modal forms given to a handler. CloseAll disposes them, inner ones first: left to Mono's finalizer, a closed
+    ''' dialog whose owner is garbage too can fail on that owner's fonts and end the test run.
+    ''' </summary>
+    Private ReadOnly mHandled As New List(Of Form)
     Private mThread As Thread
     Private mHost As Control
     Private ReadOnly mConfig As String = "Galdenex-ship.config"
@@ -85,6 +90,7 @@ Public Module Ui
             ElseIf Dialogs.ContainsKey(name) AndAlso f.Modal Then
                 Dim handler = Dialogs(name)
                 Dialogs.Remove(name)
+                mHandled.Add(f)
                 handler(f)
             End If
         Next
@@ -112,9 +118,11 @@ Public Module Ui
     Public Sub CloseAll()
         EnsureThread()
         Run(Sub()
-                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                mHandled.Reverse()
+                For Each f As Form In mHandled.Concat(Application.OpenForms.Cast(Of Form)()).ToList()
                     f.Dispose()
                 Next
+                mHandled.Clear()
                 clsSystemYSHIP.ShipperInfo = ""
                 clsSystemYSHIP.ShipperID = ""
                 clsSystemYSHIP.WSID = ""
