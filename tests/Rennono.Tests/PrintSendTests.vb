@@ -290,7 +290,7 @@ Public Class PrintSendTests
                End Sub)
         Dim since As DateTime = DateTime.Now.AddSeconds(-1)
         Ui.Click(search, "btnPrintLabel")
-        Dim text = Printed(since, "PACKING LIST")
+        Dim text = Printed(since, "CONSIGNEE H4E")
         Assert.True(text.IndexOf("CONSIGNEE H4F") < text.IndexOf("CONSIGNEE H4E"), text)
         Assert.Equal("REFERENCE NUMBER", YSHIPDB_Common.basRennoNo.GetConfigValue("app", "SortKey", "value"))
     End Sub
