@@ -536,7 +536,7 @@ Public Class frmImportResult
                 'Laser Printer
                 If GetConfigValue("app", "PackingList", "value") = "true" Then
                     'Packing List is printed by Leaser Printer A4 Sze
-                    Call frmPrint.BatchLaserPackingList(String.Join(",", lngPkgID), chkPreview.Checked, GetConfigValue("app", "PackingList", "value"), GetConfigValue("app", "PrintOrder", "value"))
+                    Call frmPrint.BatchLaserPackingList(String.Join(",", lngPkgID), chkPreview.Checked, GetConfigValue("app", "SortKey", "value"), GetConfigValue("app", "PrintOrder", "value"))
                 Else
                     ' On the laser label path the user picks the position on the sheet where
                     ' printing starts.
