@@ -153,7 +153,7 @@ Partial Public Class frmImportData
 
             headerList = {"SHIP TO NAME", "SHIP TO ADDRESS1", "SHIP TO ADDRESS2", "SHIP TO ADDRESS3",
                           "SHIP TO ADDRESS4", "SHIP TO PHONE", "SHIP TO POSTAL CODE", "SHIP TO E-MAIL",
-                          "REMARK1", "REMARK2", "ITME NAME", "UNIT MEASURE", "KATAKANA"}
+                          "REMARK1", "REMARK2", "ITEM NAME", "UNIT MEASURE", "KATAKANA"}
             layoutName = dgvLayout.CurrentRow.Cells(1).Value
             ' Contains is a substring test on the list entries, so a layout name that is part of
             ' an entry also counts as text. For example, "SHIP TO ADDRESS" matches "SHIP TO

@@ -59,16 +59,82 @@ Public Class ImportTests
         Ui.Click(form, "btnSelect")
     End Sub
 
+    ''' <summary>Makes an input column current in the left grid and a layout item current in the right one.</summary>
+    Private Shared Sub Pick(ByVal import As frmImportData, ByVal intColumn As Integer, ByVal strItem As String)
+        Ui.Run(Sub()
+                   import.dgvInputData.CurrentCell = import.dgvInputData.Rows(intColumn).Cells(0)
+                   import.dgvLayout.CurrentCell = import.dgvLayout.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = strItem).Cells(0)
+               End Sub)
+    End Sub
+
+    Private Shared Sub Connect(ByVal import As frmImportData, ByVal intColumn As Integer, ByVal strItem As String)
+        Pick(import, intColumn, strItem)
+        Ui.Click(import, "btnConnect")
+    End Sub
+
+    Private Shared Function Mapped(ByVal import As frmImportData, ByVal strItem As String) As String
+        Return Ui.Run(Function() CStr(import.dgvLayout.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = strItem).Cells(2).Value))
+    End Function
+
     <Fact>
-    Public Sub BaseCsvImportListsEveryPackage()
+    Public Sub NewPatternMappedByHandIsSavedUnderItsNameAndImports()
+        Dim strHeader = "ORDER NO|DATE|CUSTOMER|STREET|CITY|TEL|ZIP|BOX|SKU|DESCRIPTION|SIZE|QTY|PRICE|WEIGHT"
+        Dim strLine = "{0}|06/01/2025|TARO YAMADA|1-1 MARUNOUCHI|CHIYODA-KU|0312345678|1000005|{1}|SKU1|COTTON SHIRT|XL|2|10.5|1.5"
+        Dim rows As New List(Of String()) From {strHeader.Split("|"c)}
+        For Each strKey In {"ORD-1 P1", "ORD-1 P2", "ORD-2 P1"}
+            rows.Add(String.Format(strLine, strKey.Split(" "c)).Split("|"c))
+        Next
         Dim import = OpenImport()
-        Ui.Run(Sub() import.cmbPattern.SelectedIndex = 1)
-        SelectFile(import, WriteFile(TwoShipments(), "csv"))
-        Assert.Equal("REF-A", Ui.Run(Function() import.dgvLayout.Rows(0).Cells(2).Value))
+        Ui.Run(Sub()
+                   import.cmbPattern.SelectedIndex = 0
+                   import.cmbType.Text = "TSV"
+                   import.nudStartLine.Value = 2
+               End Sub)
+        SelectFile(import, WriteFile(rows, "tsv"))
+
+        Connect(import, 0, "REFERENCE NO.")
+        Ui.Click(import, "btnClearAll")
+        Assert.Equal("", Mapped(import, "REFERENCE NO."))
+        For Each item In {"REFERENCE NO.", "SHIPPING DATE", "SHIP TO NAME", "SHIP TO ADDRESS1", "SHIP TO ADDRESS2", "REMARK1"}.Select(Function(s, i) New With {s, i})
+            Connect(import, item.i, item.s)
+        Next
+        ' The phone went to REMARK1 by mistake: DELETE>> frees it for SHIP TO PHONE.
+        Pick(import, 0, "REMARK1")
+        Ui.Click(import, "btnDelete")
+        Assert.Equal("", Mapped(import, "REMARK1"))
+        For Each item In {"SHIP TO PHONE", "SHIP TO POSTAL CODE", "PACKAGE ID", "ITEM CODE", "ITEM NAME"}.Select(Function(s, i) New With {s, i})
+            Connect(import, item.i + 5, item.s)
+        Next
+        ' ADD the size to the item name, with a space.
+        Ui.Dialogs("frmSeparatorSelect") = Sub(f) CType(f, frmSeparatorSelect).btnSpace.PerformClick()
+        Pick(import, 10, "ITEM NAME")
+        Ui.Click(import, "btnAdd")
+        Assert.Equal("COTTON SHIRT XL", Mapped(import, "ITEM NAME"))
+        For Each item In {"PCS", "ITEM VALUE", "PACKAGE GWT"}.Select(Function(s, i) New With {s, i})
+            Connect(import, item.i + 11, item.s)
+        Next
+        ' FIX the pay term to All Prepaid (3).
+        Ui.Dialogs("frmFixedValueInput") = Sub(f)
+                                               Dim fix = CType(f, frmFixedValueInput)
+                                               fix.cmbSelect.SelectedIndex = 3
+                                               fix.btnAdd.PerformClick()
+                                           End Sub
+        Pick(import, 0, "PAY TERM")
+        Ui.Click(import, "btnFix")
+        Assert.Equal("3", Mapped(import, "PAY TERM"))
+
+        Ui.Dialogs("frmImportEntry") = Sub(f)
+                                           CType(f, frmImportEntry).txtPatternName.Text = "MY TSV"
+                                           CType(f, frmImportEntry).btnSave.PerformClick()
+                                       End Sub
+        Ui.Dialogs("frmErrorReportViewer") = Sub(f) f.Close()
         Ui.Click(import, "btnImport")
         Dim result = Session.WaitFor(Of frmImportResult)()
         Assert.Equal({"3", "0"}, Ui.Run(Function() {result.txtPrintable.Text, result.txtError.Text}))
-        Assert.Empty(Ui.Messages)
+        Assert.Equal({"Countinue?"}, Ui.Messages)
+        Assert.Equal("1|2|15", Ui.Scalar("SELECT CONCAT(FileTypeCH, '|', DataStartLineIN, '|', (SELECT COUNT(*) FROM MappingBodyT b WHERE b.MappingHeaderID = h.MappingHeaderID)) FROM MappingHeaderT h WHERE MappingHeaderNameCH = 'MY TSV'"))
+        Assert.Equal("COTTON SHIRT XL|3", Ui.Scalar("SELECT DISTINCT CONCAT(d.ItemNameCH, '|', s.PaymentTermCH) FROM tmpDetailT d JOIN tmpShipmentT s ON s.ShipmentID = d.ShipmentID"))
+        Assert.Equal("ORD-1:2,ORD-2:1", Ui.Scalar("SELECT GROUP_CONCAT(CONCAT(ReferenceNumberCH, ':', (SELECT COUNT(*) FROM tmpPackageT p WHERE p.ShipmentID = s.ShipmentID)) ORDER BY ReferenceNumberCH) FROM tmpShipmentT s"))
     End Sub
 
     ''' <summary>The texts on the pages of a report the stand-in made (its pages are internal).</summary>
