@@ -70,6 +70,8 @@ Partial Public Class frmImportData
     End Sub
 
     Private Sub cmbPattern_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbPattern.SelectedIndexChanged
+        ' Mono raises this event with no selection when the selected pattern is removed; Windows does not.
+        If cmbPattern.SelectedIndex < 0 Then Exit Sub
         btnDeletePattern.Enabled = False
         cmbType.Enabled = True
         txtFile.Clear()

@@ -137,6 +137,48 @@ Public Class ImportTests
         Assert.Equal("ORD-1:2,ORD-2:1", Ui.Scalar("SELECT GROUP_CONCAT(CONCAT(ReferenceNumberCH, ':', (SELECT COUNT(*) FROM tmpPackageT p WHERE p.ShipmentID = s.ShipmentID)) ORDER BY ReferenceNumberCH) FROM tmpShipmentT s"))
     End Sub
 
+    <Fact>
+    Public Sub PatternFileIsImportedUsedOutputAndDeleted()
+        ' An EXCEL pattern starting at line 2: column i to the i-th ENG layout item (ID 12 is the JPN
+        ' KATAKANA), and REMARK2 (ID 21) fixed to GIFT.
+        Dim lines As New List(Of String) From {"""FileType"",""DataStartLineIN"",""DetailColLineIN"",""StructureKE1ID"",""ImportOrder"",""SeparatorCH"",""FixedValueVC"""}
+        For i As Integer = 0 To 30
+            If i <> 19 Then lines.Add(String.Format("""2"",""2"",""{0}"",""{1}"",""1"","""",""""", i, If(i < 11, i + 1, i + 2)))
+        Next
+        lines.Add("""2"",""2"",""9999"",""21"",""1"","""",""GIFT""")
+        Dim strPattern As String = Path.Combine(Path.GetTempPath(), "h2pattern_" & Guid.NewGuid().ToString("N") & ".csv")
+        File.WriteAllLines(strPattern, lines)
+
+        Dim import = OpenImport()
+        Ui.Dialogs("frmImportFileSelect") = Sub(f)
+                                                Dim sel = CType(f, frmImportFileSelect)
+                                                sel.txtPatternName.Text = "XLS PATTERN"
+                                                sel.txtImportFile.Text = strPattern
+                                                sel.btnOK.Enabled = True
+                                                sel.BeginInvoke(New Action(AddressOf sel.btnOK.PerformClick))
+                                            End Sub
+        Ui.Click(import, "btnImportPattern")
+        Assert.Equal({"31 data was taken."}, Ui.Messages)
+        Ui.Run(Sub() import.cmbPattern.Text = "XLS PATTERN")
+        Assert.Equal("EXCEL", Ui.Run(Function() import.cmbType.Text))
+        SelectFile(import, WriteFile(TwoShipments(), "xlsx"))
+        Assert.Equal({"REF-A", "GIFT", "P1"}, {Mapped(import, "REFERENCE NO."), Mapped(import, "REMARK2"), Mapped(import, "PACKAGE ID")})
+
+        Dim strOut As String = Path.Combine(Path.GetTempPath(), "h2out_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(strOut)
+        Ui.Dialogs("frmOutputTypeSelect") = Sub(f)
+                                                Dim output = CType(f, frmOutputTypeSelect)
+                                                output.LocationTextBox.Text = strOut
+                                                output.OKButton.PerformClick()
+                                            End Sub
+        Ui.Click(import, "btnOutPutPattern")
+        Assert.Equal(lines.OrderBy(Function(s) s), File.ReadAllLines(Directory.GetFiles(strOut, "PatternList_*.csv").Single()).OrderBy(Function(s) s))
+
+        Ui.Click(import, "btnDeletePattern")
+        Assert.Equal(0, CInt(Ui.Scalar("SELECT COUNT(*) FROM MappingHeaderT")) + CInt(Ui.Scalar("SELECT COUNT(*) FROM MappingBodyT")))
+        Assert.Equal({"NEW PATTERN", 4}, Ui.Run(Function() New Object() {import.cmbPattern.Text, import.cmbPattern.Items.Count}))
+    End Sub
+
     ''' <summary>The texts on the pages of a report the stand-in made (its pages are internal).</summary>
     Private Shared Function ReportTexts(ByVal doc As Object) As List(Of String)
         Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
