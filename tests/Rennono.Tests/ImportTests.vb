@@ -7,7 +7,7 @@ Public Class ImportTests
     ''' <summary>One line of the BASE layout (31 columns, the order of frmImportData's layout grid).</summary>
     Private Shared Function Row(ByVal strRef As String, ByVal strPkg As String, ByVal strItem As String, Optional ByVal strDate As String = "06/01/2025",
                                 Optional ByVal strPayTerm As String = "3") As String()
-        Return {strRef, strDate, "N", "1", "TARO YAMADA", "1-1 MARUNOUCHI", "CHIYODA-KU", "", "", "0312345678", "1000005",
+        Return {strRef, strDate, "N", "1", "TARO O'HARA", "1-1 MARUNOUCHI", "CHIYODA-KU", "", "", "0312345678", "1000005",
                 "LBS", "USD", strPayTerm, "0", "", "", "", "R1", "", strPkg, "", "1.5", "0", "0",
                 strItem, "COTTON SHIRT", "US", "2", "EA", "10.5"}
     End Function
@@ -215,6 +215,17 @@ Public Class ImportTests
         Assert.Contains("PAY TERM is not entered correctly. Value: []", report)
         Assert.Equal({"3", "2"}, Ui.Run(Function() {result.txtPrintable.Text, result.txtError.Text}))
         Assert.Equal({"REF-C", "REF-D"}, Refs(result))
+        ' The error list goes to a CSV file.
+        Dim strOut As String = Path.Combine(Path.GetTempPath(), "h2out_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(strOut)
+        Ui.Click(result, "btnOutputErrorList")
+        Dim output = Session.WaitFor(Of frmOutputTypeSelect)()
+        Ui.Run(Sub() output.LocationTextBox.Text = strOut)
+        Ui.Click(output, "OKButton")
+        Assert.Equal({"""Reference No."",""Error Item"",""Error Message""",
+                      """REF-C"",""SHIPPING DATE"",""SHIPPING DATE is not entered with accurate date. Value: [13/45/2025]""",
+                      """REF-D"",""PAY TERM"",""PAY TERM is not entered correctly. Value: []"""},
+                     File.ReadAllLines(Directory.GetFiles(strOut, "DataErrorList_*.csv").Single()))
 
         ' EDIT REF-D: the pay term is chosen on the shipment screen, which returns to the result.
         Ui.Run(Sub() result.dgvResult.Rows(1).Cells(1).Value = True)
@@ -230,7 +241,7 @@ Public Class ImportTests
         Ui.Click(result, "btnDelete")
         Assert.Equal({"4", "0"}, Ui.Run(Function() {result.txtPrintable.Text, result.txtError.Text}))
         Ui.Click(result, "btnSave")
-        Assert.Equal("REF-A,REF-B,REF-D", Ui.Scalar("SELECT GROUP_CONCAT(ReferenceNumberCH ORDER BY ReferenceNumberCH) FROM ShipmentT WHERE ShipperCH = 'US0001'"))
+        Assert.Equal("REF-A,REF-B,REF-D", Ui.Scalar("SELECT GROUP_CONCAT(ReferenceNumberCH ORDER BY ReferenceNumberCH) FROM ShipmentT WHERE ShipperCH = 'US0001' AND ConsigneeNameCH = 'TARO O''HARA'"))
         Assert.Equal(4, CInt(Ui.Scalar("SELECT COUNT(*) FROM PackageT")))
         Assert.Equal(4, CInt(Ui.Scalar("SELECT COUNT(*) FROM DetailT")))
     End Sub
