@@ -465,7 +465,7 @@ Public Class clsErrorCheck
                 strSqlErr = strSqlErr + "INSERT INTO tmpImportErrorT (ShipperID,LineNoIN,ReferenceNumberCH, ShipDateCH, StructureKE1ID,ErrorMessageCH,ErrorTypeCH,LogNameCH) "
                 strSqlErr += "VALUES (^^" & clsSystemYSHIP.ShipperID & "^^,^^" & intLineNoIN & "^^,N^^" & strRefNo & "^^,^^" & strShpDate & "^^,^^"
                 strSqlErr += strNoticeKE1ID & "^^,^^[1] was set as a default value.^^,^^1^^,^^" & clsSystemYSHIP.WSIDCH & "^^);"
-                strNotice = "0"
+                strNotice = "1"
                 Exit Sub
             End If
         End If

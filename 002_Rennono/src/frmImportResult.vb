@@ -133,7 +133,8 @@ Public Class frmImportResult
         ' to decide whether to close the form.
         If clsSystemYSHIP.FormerPage = 0 AndAlso blnFirstLoad Then
             'データ取り込み時に自動的にエラーレポートを出力する
-            OutputActiveErrorReport()
+            ' Posted, as Windows raises Shown: Mono raises it inside Show, while the import screen is still closing.
+            BeginInvoke(New MethodInvoker(AddressOf OutputActiveErrorReport))
             blnFirstLoad = False
         End If
     End Sub

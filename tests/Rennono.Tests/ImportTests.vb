@@ -3,6 +3,22 @@ Imports System.Reflection
 
 ''' <summary>J5 import shipping data, J6 patterns, J7 import result; the error checks they rest on.</summary>
 Public Class ImportTests
+    Implements IDisposable
+
+    ''' <summary>Modal forms the tests answered: the program leaves them undisposed, and Mono's finalizer fails on forms.</summary>
+    Private ReadOnly mAnswered As New List(Of Form)
+
+    ''' <summary>Answers the next modal form of that type as a user would.</summary>
+    Private Sub Answer(ByVal strForm As String, ByVal handler As Action(Of Form))
+        Ui.Dialogs(strForm) = Sub(f)
+                                  mAnswered.Add(f)
+                                  handler(f)
+                              End Sub
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Ui.Run(Sub() mAnswered.ForEach(Sub(f) f.Dispose()))
+    End Sub
 
     ''' <summary>One line of the BASE layout (31 columns, the order of frmImportData's layout grid).</summary>
     Private Shared Function Row(ByVal strRef As String, ByVal strPkg As String, ByVal strItem As String, Optional ByVal strDate As String = "06/01/2025",
@@ -49,13 +65,13 @@ Public Class ImportTests
     End Function
 
     ''' <summary>Presses SELECT and picks the file in Mono's open-file dialog.</summary>
-    Private Shared Sub SelectFile(ByVal form As frmImportData, ByVal strPath As String)
-        Ui.Dialogs("DialogForm") = Sub(f)
-                                       Dim dlg = f.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
-                                       Dim fld = Function(n As String) GetType(FileDialog).GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlg)
-                                       CType(fld("fileNameComboBox"), ComboBox).Text = strPath
-                                       CType(fld("openSaveButton"), Button).PerformClick()
-                                   End Sub
+    Private Sub SelectFile(ByVal form As frmImportData, ByVal strPath As String)
+        Answer("DialogForm", Sub(f)
+            Dim dlg = f.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+            Dim fld = Function(n As String) GetType(FileDialog).GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlg)
+            CType(fld("fileNameComboBox"), ComboBox).Text = strPath
+            CType(fld("openSaveButton"), Button).PerformClick()
+        End Sub)
         Ui.Click(form, "btnSelect")
     End Sub
 
@@ -106,7 +122,7 @@ Public Class ImportTests
             Connect(import, item.i + 5, item.s)
         Next
         ' ADD the size to the item name, with a space.
-        Ui.Dialogs("frmSeparatorSelect") = Sub(f) CType(f, frmSeparatorSelect).btnSpace.PerformClick()
+        Answer("frmSeparatorSelect", Sub(f) CType(f, frmSeparatorSelect).btnSpace.PerformClick())
         Pick(import, 10, "ITEM NAME")
         Ui.Click(import, "btnAdd")
         Assert.Equal("COTTON SHIRT XL", Mapped(import, "ITEM NAME"))
@@ -114,20 +130,20 @@ Public Class ImportTests
             Connect(import, item.i + 11, item.s)
         Next
         ' FIX the pay term to All Prepaid (3).
-        Ui.Dialogs("frmFixedValueInput") = Sub(f)
-                                               Dim fix = CType(f, frmFixedValueInput)
-                                               fix.cmbSelect.SelectedIndex = 3
-                                               fix.btnAdd.PerformClick()
-                                           End Sub
+        Answer("frmFixedValueInput", Sub(f)
+            Dim fix = CType(f, frmFixedValueInput)
+            fix.cmbSelect.SelectedIndex = 3
+            fix.btnAdd.PerformClick()
+        End Sub)
         Pick(import, 0, "PAY TERM")
         Ui.Click(import, "btnFix")
         Assert.Equal("3", Mapped(import, "PAY TERM"))
 
-        Ui.Dialogs("frmImportEntry") = Sub(f)
-                                           CType(f, frmImportEntry).txtPatternName.Text = "MY TSV"
-                                           CType(f, frmImportEntry).btnSave.PerformClick()
-                                       End Sub
-        Ui.Dialogs("frmErrorReportViewer") = Sub(f) f.Close()
+        Answer("frmImportEntry", Sub(f)
+            CType(f, frmImportEntry).txtPatternName.Text = "MY TSV"
+            CType(f, frmImportEntry).btnSave.PerformClick()
+        End Sub)
+        Answer("frmErrorReportViewer", Sub(f) f.Close())
         Ui.Click(import, "btnImport")
         Dim result = Session.WaitFor(Of frmImportResult)()
         Assert.Equal({"3", "0"}, Ui.Run(Function() {result.txtPrintable.Text, result.txtError.Text}))
@@ -150,13 +166,13 @@ Public Class ImportTests
         File.WriteAllLines(strPattern, lines)
 
         Dim import = OpenImport()
-        Ui.Dialogs("frmImportFileSelect") = Sub(f)
-                                                Dim sel = CType(f, frmImportFileSelect)
-                                                sel.txtPatternName.Text = "XLS PATTERN"
-                                                sel.txtImportFile.Text = strPattern
-                                                sel.btnOK.Enabled = True
-                                                sel.BeginInvoke(New Action(AddressOf sel.btnOK.PerformClick))
-                                            End Sub
+        Answer("frmImportFileSelect", Sub(f)
+            Dim sel = CType(f, frmImportFileSelect)
+            sel.txtPatternName.Text = "XLS PATTERN"
+            sel.txtImportFile.Text = strPattern
+            sel.btnOK.Enabled = True
+            sel.BeginInvoke(New Action(AddressOf sel.btnOK.PerformClick))
+        End Sub)
         Ui.Click(import, "btnImportPattern")
         Assert.Equal({"31 data was taken."}, Ui.Messages)
         Ui.Run(Sub() import.cmbPattern.Text = "XLS PATTERN")
@@ -166,17 +182,110 @@ Public Class ImportTests
 
         Dim strOut As String = Path.Combine(Path.GetTempPath(), "h2out_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(strOut)
-        Ui.Dialogs("frmOutputTypeSelect") = Sub(f)
-                                                Dim output = CType(f, frmOutputTypeSelect)
-                                                output.LocationTextBox.Text = strOut
-                                                output.OKButton.PerformClick()
-                                            End Sub
+        Answer("frmOutputTypeSelect", Sub(f)
+            Dim output = CType(f, frmOutputTypeSelect)
+            output.LocationTextBox.Text = strOut
+            output.OKButton.PerformClick()
+        End Sub)
         Ui.Click(import, "btnOutPutPattern")
         Assert.Equal(lines.OrderBy(Function(s) s), File.ReadAllLines(Directory.GetFiles(strOut, "PatternList_*.csv").Single()).OrderBy(Function(s) s))
 
         Ui.Click(import, "btnDeletePattern")
         Assert.Equal(0, CInt(Ui.Scalar("SELECT COUNT(*) FROM MappingHeaderT")) + CInt(Ui.Scalar("SELECT COUNT(*) FROM MappingBodyT")))
         Assert.Equal({"NEW PATTERN", 4}, Ui.Run(Function() New Object() {import.cmbPattern.Text, import.cmbPattern.Items.Count}))
+    End Sub
+
+    <Fact>
+    Public Sub FatalErrorSendsTheUserBackToTheImportScreen()
+        Dim rows = TwoShipments()
+        rows.Add(Row("", "P1", "ITEM01"))
+        Dim import = OpenImport()
+        Ui.Run(Sub() import.cmbPattern.SelectedIndex = 2)
+        SelectFile(import, WriteFile(rows, "tsv"))
+        Answer("frmErrorReportViewer", Sub(f) f.Close())
+        Ui.Click(import, "btnImport")
+        Session.WaitFor(Of frmImportData)()
+        Assert.Equal({"Please correct the error, and try again."}, Ui.Messages)
+        Assert.Equal(0, CInt(Ui.Scalar("SELECT COUNT(*) FROM tmpShipmentT")) + CInt(Ui.Scalar("SELECT COUNT(*) FROM tmpImportErrorT")))
+    End Sub
+
+    ''' <summary>A fresh database and the session the import checks read (shipper 1, MM/dd/yyyy, JP destination).</summary>
+    Private Shared Function CheckSession() As clsErrorCheck
+        Ui.Reset()
+        clsSystemYSHIP.ShipperID = "1"
+        clsSystemYSHIP.WSIDCH = Session.WSID
+        clsSystemYSHIP.DateFormat = "MM/dd/yyyy"
+        clsSystemYSHIP.DestinationCountry = "JP"
+        Return New clsErrorCheck()
+    End Function
+
+    ''' <summary>Runs the error rows the checks built, as the import does, and lists them by line: "type message".</summary>
+    Private Shared Function Logged(ByVal strSqlErr As String) As String()
+        If strSqlErr <> "" Then Ui.Scalar(YSHIPDB_Common.DBCONN.gCheckSQL(strSqlErr))
+        Return Convert.ToString(Ui.Scalar("SELECT GROUP_CONCAT(CONCAT(ErrorTypeCH, ' ', ErrorMessageCH) ORDER BY LineNoIN, ErrorMessageCH SEPARATOR '|') FROM tmpImportErrorT")).Split("|"c)
+    End Function
+
+    <Fact>
+    Public Sub ShippingDateCheckRejectsEachMalformedDate()
+        Dim chk = CheckSession()
+        Dim strErr As String = ""
+        Dim strFuture As String = Now.Date.AddDays(31).ToString("MM/dd/yyyy")
+        Dim dates = {"", "06-01-2025", "0601/2025", "02/30/2025", strFuture, "06/01/2025"}
+        For i As Integer = 0 To dates.Length - 1
+            chk.CheckDate(dates(i), "REF", i, "2", strErr)
+        Next
+        Assert.Equal({"", "", "", "", Now.Date.AddDays(31).ToString("yyyyMMdd"), "20250601"}, dates)
+        Assert.Equal({"2 SHIPPING DATE is not entered.",
+                      "2 SHIPPING DATE includes prohibited characters. Value: [06-01-2025]",
+                      "2 SHIPPING DATE is not entered with accurate date. Value: [0601/2025]",
+                      "2 SHIPPING DATE is not entered with accurate date. Value: [02/30/2025]",
+                      "2 Please enter a date within 30 days from today for SHIPPING DATE. Value: [" & strFuture & "]"}, Logged(strErr))
+    End Sub
+
+    <Fact>
+    Public Sub ReferenceAlreadySavedTooLongOrWithBadCharactersIsFatal()
+        Dim chk = CheckSession()
+        Ui.Scalar("INSERT INTO ShipmentT (ReferenceNumberCH, ShipDateCH, ShipperID) VALUES ('REF-A', '20250601', 1)")
+        Dim db As New YSHIPDB_Common.YSHIPDB(True)
+        db.ConnectLocalDB()
+        Dim strErr As String = ""
+        chk.CheckReferenceNo("REF-A", 1, "1", strErr, db.cDB, "20250601")
+        chk.CheckReferenceNo("REF-A", 2, "1", strErr, db.cDB, "20250602")
+        chk.CheckReferenceNo(New String("X"c, 37), 3, "1", strErr, db.cDB, "20250601")
+        chk.CheckReferenceNo("REF?A", 4, "1", strErr, db.cDB, "20250601")
+        db.Disconnect()
+        Assert.Equal({"0 REFERENCE NO. is already registered.[REF-A]",
+                      "0 REFERENCE NO. is exceeding the digits. Value: [" & New String("X"c, 37) & "]",
+                      "0 REFERENCE NO. includes prohibited characters. Value: [REF?A]"}, Logged(strErr))
+    End Sub
+
+    <Fact>
+    Public Sub ChecksCorrectOrDefaultValuesAndSayWhat()
+        Dim chk = CheckSession()
+        Dim strErr As String = ""
+        ' An e-mail without ADVANCED NOTICE turns the notice on, and ADVANCED TYPE defaults to 1.
+        Dim strNotice As String = "", strType As String = ""
+        chk.CheckConsigneeEmail("TARO@EXAMPLE.COM", strNotice, "16", "REF", 1, "17", strErr, "")
+        chk.CheckNotifyType(strType, "TARO@EXAMPLE.COM", "REF", 2, "18", strErr, "")
+        ' PCS keeps its whole part; a fraction below 1 is an error. ITEM VALUE and weights round up.
+        Dim pcs = {"2.7", "0.5"}, strValue As String = "10.555", strGWT As String = "1.25", strVWT As String = ""
+        chk.CheckPCS(pcs(0), "REF", 3, "30", strErr, "")
+        chk.CheckPCS(pcs(1), "REF", 4, "30", strErr, "")
+        chk.CheckItemValue(strValue, "REF", 5, "32", strErr, "")
+        chk.CheckWeight(strGWT, "24", strVWT, "REF", 6, "25", strErr, "")
+        ' A JP postal code loses its hyphen; one not in the list becomes 9999999.
+        Dim zips = {"100-0005", "1234567"}
+        chk.CheckConsigneePostalCode(zips(0), "REF", 7, "11", strErr, Nothing, New List(Of String) From {"1000005"}, "")
+        chk.CheckConsigneePostalCode(zips(1), "REF", 8, "11", strErr, Nothing, New List(Of String) From {"1000005"}, "")
+        Assert.Equal({"1", "1", "2", "0", "10.56", "1.3", "1000005", "9999999"}, {strNotice, strType, pcs(0), pcs(1), strValue, strGWT, zips(0), zips(1)})
+        Assert.Equal({"1 [1] was set as a default value.", "1 [1] was set as a default value.",
+                      "2 PCS is not entered correctly. Value: [0.5]",
+                      "1 The input POSTAL CODE is not correct. It converts it into 9999999."}, Logged(strErr))
+    End Sub
+
+    <Fact>
+    Public Sub CheckSqlQuotesBetweenCaretPairsAndDoublesApostrophes()
+        Assert.Equal("WHERE A = N'O''HARA' AND B = ''", YSHIPDB_Common.DBCONN.gCheckSQL("WHERE A = N^^O'HARA^^ AND B = ^^^^"))
     End Sub
 
     ''' <summary>The texts on the pages of a report the stand-in made (its pages are internal).</summary>
@@ -204,10 +313,10 @@ Public Class ImportTests
         Ui.Run(Sub() import.cmbPattern.SelectedIndex = 1)
         SelectFile(import, WriteFile(rows, "csv"))
         Dim report As List(Of String) = Nothing
-        Ui.Dialogs("frmErrorReportViewer") = Sub(f)
-                                                 report = ReportTexts(CType(f, frmErrorReportViewer).Viewer1.Document)
-                                                 f.Close()
-                                             End Sub
+        Answer("frmErrorReportViewer", Sub(f)
+            report = ReportTexts(CType(f, frmErrorReportViewer).Viewer1.Document)
+            f.Close()
+        End Sub)
         Ui.Click(import, "btnImport")
         Dim result = Session.WaitFor(Of frmImportResult)()
         Ui.Pump(1000)
@@ -259,10 +368,10 @@ Public Class ImportTests
         Ui.Click(import, "btnImport")
         Dim result = Session.WaitFor(Of frmImportResult)()
         Dim texts As List(Of String) = Nothing
-        Ui.Dialogs("frmErrorReportViewer") = Sub(f)
-                                                 texts = ReportTexts(CType(f, frmErrorReportViewer).Viewer1.Document)
-                                                 f.Close()
-                                             End Sub
+        Answer("frmErrorReportViewer", Sub(f)
+            texts = ReportTexts(CType(f, frmErrorReportViewer).Viewer1.Document)
+            f.Close()
+        End Sub)
         Ui.Run(Sub() result.chkPreview.Checked = True)
         Ui.Click(result, "btnPrint")
         ' REF-B was saved first (lower ShipmentID), yet REFERENCE NUMBER ASC puts REF-A first.
