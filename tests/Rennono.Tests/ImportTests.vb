@@ -92,6 +92,23 @@ Public Class ImportTests
         Return Ui.Run(Function() CStr(import.dgvLayout.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = strItem).Cells(2).Value))
     End Function
 
+    ''' <summary>The texts on the pages of a report the stand-in made (its pages are internal).</summary>
+    Private Shared Function ReportTexts(ByVal doc As Object) As List(Of String)
+        Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim texts As New List(Of String)
+        For Each page In CType(doc.GetType().GetProperty("Pages", flags).GetValue(doc), IEnumerable)
+            For Each item In CType(page.GetType().GetField("Items", flags).GetValue(page), IEnumerable)
+                texts.Add(CStr(item.GetType().GetField("Text", flags).GetValue(item)))
+            Next
+        Next
+        Return texts
+    End Function
+
+    Private Shared Function Refs(ByVal result As frmImportResult) As String()
+        Return Ui.Run(Function() result.dgvResult.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(2).Value)).ToArray())
+    End Function
+
+    ''' <summary>J5: a TSV mapped by hand into a NEW PATTERN, saved under a name and imported.</summary>
     <Fact>
     Public Sub NewPatternMappedByHandIsSavedUnderItsNameAndImports()
         Dim strHeader = "ORDER NO|DATE|CUSTOMER|STREET|CITY|TEL|ZIP|BOX|SKU|DESCRIPTION|SIZE|QTY|PRICE|WEIGHT"
@@ -153,6 +170,7 @@ Public Class ImportTests
         Assert.Equal("ORD-1:2,ORD-2:1", Ui.Scalar("SELECT GROUP_CONCAT(CONCAT(ReferenceNumberCH, ':', (SELECT COUNT(*) FROM tmpPackageT p WHERE p.ShipmentID = s.ShipmentID)) ORDER BY ReferenceNumberCH) FROM tmpShipmentT s"))
     End Sub
 
+    ''' <summary>J6: pattern IMPORT, use (with an .xlsx), OUTPUT and DELETE.</summary>
     <Fact>
     Public Sub PatternFileIsImportedUsedOutputAndDeleted()
         ' An EXCEL pattern starting at line 2: column i to the i-th ENG layout item (ID 12 is the JPN
@@ -193,6 +211,82 @@ Public Class ImportTests
         Ui.Click(import, "btnDeletePattern")
         Assert.Equal(0, CInt(Ui.Scalar("SELECT COUNT(*) FROM MappingHeaderT")) + CInt(Ui.Scalar("SELECT COUNT(*) FROM MappingBodyT")))
         Assert.Equal({"NEW PATTERN", 4}, Ui.Run(Function() New Object() {import.cmbPattern.Text, import.cmbPattern.Items.Count}))
+    End Sub
+
+    ''' <summary>J7: errors in the result and its report, error list, EDIT, DELETE, SAVE.</summary>
+    <Fact>
+    Public Sub ResultShowsErrorsThenEditDeleteAndSave()
+        Dim rows = TwoShipments()
+        rows.Add(Row("REF-C", "P1", "ITEM01", "13/45/2025"))
+        rows.Add(Row("REF-D", "P1", "ITEM01", strPayTerm:=""))
+        Dim import = OpenImport()
+        Ui.Run(Sub() import.cmbPattern.SelectedIndex = 1)
+        SelectFile(import, WriteFile(rows, "csv"))
+        Dim report As List(Of String) = Nothing
+        Answer("frmErrorReportViewer", Sub(f)
+            report = ReportTexts(CType(f, frmErrorReportViewer).Viewer1.Document)
+            f.Close()
+        End Sub)
+        Ui.Click(import, "btnImport")
+        Dim result = Session.WaitFor(Of frmImportResult)()
+        Ui.Pump(1000)
+        Assert.Contains("SHIPPING DATE is not entered with accurate date. Value: [13/45/2025]", report)
+        Assert.Contains("PAY TERM is not entered correctly. Value: []", report)
+        Assert.Equal({"3", "2"}, Ui.Run(Function() {result.txtPrintable.Text, result.txtError.Text}))
+        Assert.Equal({"REF-C", "REF-D"}, Refs(result))
+        ' The error list goes to a CSV file.
+        Dim strOut As String = Path.Combine(Path.GetTempPath(), "h2out_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(strOut)
+        Ui.Click(result, "btnOutputErrorList")
+        Dim output = Session.WaitFor(Of frmOutputTypeSelect)()
+        Ui.Run(Sub() output.LocationTextBox.Text = strOut)
+        Ui.Click(output, "OKButton")
+        Assert.Equal({"""Reference No."",""Error Item"",""Error Message""",
+                      """REF-C"",""SHIPPING DATE"",""SHIPPING DATE is not entered with accurate date. Value: [13/45/2025]""",
+                      """REF-D"",""PAY TERM"",""PAY TERM is not entered correctly. Value: []"""},
+                     File.ReadAllLines(Directory.GetFiles(strOut, "DataErrorList_*.csv").Single()))
+
+        ' EDIT REF-D: the pay term is chosen on the shipment screen, which returns to the result.
+        Ui.Run(Sub() result.dgvResult.Rows(1).Cells(1).Value = True)
+        Ui.Click(result, "btnEdit")
+        Dim input = Session.WaitFor(Of frmShipmentInput)()
+        Ui.Run(Sub() input.cmbPayTerm.Text = "3: All Prepaid")
+        Ui.Click(input, "btnSave")
+        result = Session.WaitFor(Of frmImportResult)()
+        Assert.Equal({"REF-C"}, Refs(result))
+
+        ' DELETE REF-C, then SAVE what is left.
+        Ui.Run(Sub() result.dgvResult.Rows(0).Cells(1).Value = True)
+        Ui.Click(result, "btnDelete")
+        Assert.Equal({"4", "0"}, Ui.Run(Function() {result.txtPrintable.Text, result.txtError.Text}))
+        Ui.Click(result, "btnSave")
+        Assert.Equal("REF-A,REF-B,REF-D", Ui.Scalar("SELECT GROUP_CONCAT(ReferenceNumberCH ORDER BY ReferenceNumberCH) FROM ShipmentT WHERE ShipperCH = 'US0001' AND ConsigneeNameCH = 'TARO O''HARA'"))
+        Assert.Equal(4, CInt(Ui.Scalar("SELECT COUNT(*) FROM PackageT")))
+        Assert.Equal(4, CInt(Ui.Scalar("SELECT COUNT(*) FROM DetailT")))
+    End Sub
+
+    <Fact>
+    Public Sub PrintFromResultShowsThePackingListInTheChosenSortOrder()
+        Dim import = OpenImport()
+        Dim config As New clsCommonFuntions()
+        config.SetConfigValue("app", "PackingList", "value", "true")
+        config.SetConfigValue("app", "SortKey", "value", "REFERENCE NUMBER")
+        Ui.Run(Sub() import.cmbPattern.SelectedIndex = 1)
+        Dim rows = TwoShipments()
+        rows.Reverse(1, 3)
+        SelectFile(import, WriteFile(rows, "csv"))
+        Ui.Click(import, "btnImport")
+        Dim result = Session.WaitFor(Of frmImportResult)()
+        Dim texts As List(Of String) = Nothing
+        Answer("frmErrorReportViewer", Sub(f)
+            texts = ReportTexts(CType(f, frmErrorReportViewer).Viewer1.Document)
+            f.Close()
+        End Sub)
+        Ui.Run(Sub() result.chkPreview.Checked = True)
+        Ui.Click(result, "btnPrint")
+        ' REF-B was saved first (lower ShipmentID), yet REFERENCE NUMBER ASC puts REF-A first.
+        Assert.Equal({"REF-A", "REF-B"}, texts.Where(Function(t) t.StartsWith("REF-")).ToArray())
+        Assert.Equal(0, CInt(Ui.Scalar("SELECT COUNT(*) FROM PackageT WHERE TrackingNumberCH = ''")))
     End Sub
 
     <Fact>
@@ -286,97 +380,6 @@ Public Class ImportTests
     <Fact>
     Public Sub CheckSqlQuotesBetweenCaretPairsAndDoublesApostrophes()
         Assert.Equal("WHERE A = N'O''HARA' AND B = ''", YSHIPDB_Common.DBCONN.gCheckSQL("WHERE A = N^^O'HARA^^ AND B = ^^^^"))
-    End Sub
-
-    ''' <summary>The texts on the pages of a report the stand-in made (its pages are internal).</summary>
-    Private Shared Function ReportTexts(ByVal doc As Object) As List(Of String)
-        Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
-        Dim texts As New List(Of String)
-        For Each page In CType(doc.GetType().GetProperty("Pages", flags).GetValue(doc), IEnumerable)
-            For Each item In CType(page.GetType().GetField("Items", flags).GetValue(page), IEnumerable)
-                texts.Add(CStr(item.GetType().GetField("Text", flags).GetValue(item)))
-            Next
-        Next
-        Return texts
-    End Function
-
-    Private Shared Function Refs(ByVal result As frmImportResult) As String()
-        Return Ui.Run(Function() result.dgvResult.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(2).Value)).ToArray())
-    End Function
-
-    <Fact>
-    Public Sub ResultShowsErrorsThenEditDeleteAndSave()
-        Dim rows = TwoShipments()
-        rows.Add(Row("REF-C", "P1", "ITEM01", "13/45/2025"))
-        rows.Add(Row("REF-D", "P1", "ITEM01", strPayTerm:=""))
-        Dim import = OpenImport()
-        Ui.Run(Sub() import.cmbPattern.SelectedIndex = 1)
-        SelectFile(import, WriteFile(rows, "csv"))
-        Dim report As List(Of String) = Nothing
-        Answer("frmErrorReportViewer", Sub(f)
-            report = ReportTexts(CType(f, frmErrorReportViewer).Viewer1.Document)
-            f.Close()
-        End Sub)
-        Ui.Click(import, "btnImport")
-        Dim result = Session.WaitFor(Of frmImportResult)()
-        Ui.Pump(1000)
-        Assert.Contains("SHIPPING DATE is not entered with accurate date. Value: [13/45/2025]", report)
-        Assert.Contains("PAY TERM is not entered correctly. Value: []", report)
-        Assert.Equal({"3", "2"}, Ui.Run(Function() {result.txtPrintable.Text, result.txtError.Text}))
-        Assert.Equal({"REF-C", "REF-D"}, Refs(result))
-        ' The error list goes to a CSV file.
-        Dim strOut As String = Path.Combine(Path.GetTempPath(), "h2out_" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(strOut)
-        Ui.Click(result, "btnOutputErrorList")
-        Dim output = Session.WaitFor(Of frmOutputTypeSelect)()
-        Ui.Run(Sub() output.LocationTextBox.Text = strOut)
-        Ui.Click(output, "OKButton")
-        Assert.Equal({"""Reference No."",""Error Item"",""Error Message""",
-                      """REF-C"",""SHIPPING DATE"",""SHIPPING DATE is not entered with accurate date. Value: [13/45/2025]""",
-                      """REF-D"",""PAY TERM"",""PAY TERM is not entered correctly. Value: []"""},
-                     File.ReadAllLines(Directory.GetFiles(strOut, "DataErrorList_*.csv").Single()))
-
-        ' EDIT REF-D: the pay term is chosen on the shipment screen, which returns to the result.
-        Ui.Run(Sub() result.dgvResult.Rows(1).Cells(1).Value = True)
-        Ui.Click(result, "btnEdit")
-        Dim input = Session.WaitFor(Of frmShipmentInput)()
-        Ui.Run(Sub() input.cmbPayTerm.Text = "3: All Prepaid")
-        Ui.Click(input, "btnSave")
-        result = Session.WaitFor(Of frmImportResult)()
-        Assert.Equal({"REF-C"}, Refs(result))
-
-        ' DELETE REF-C, then SAVE what is left.
-        Ui.Run(Sub() result.dgvResult.Rows(0).Cells(1).Value = True)
-        Ui.Click(result, "btnDelete")
-        Assert.Equal({"4", "0"}, Ui.Run(Function() {result.txtPrintable.Text, result.txtError.Text}))
-        Ui.Click(result, "btnSave")
-        Assert.Equal("REF-A,REF-B,REF-D", Ui.Scalar("SELECT GROUP_CONCAT(ReferenceNumberCH ORDER BY ReferenceNumberCH) FROM ShipmentT WHERE ShipperCH = 'US0001' AND ConsigneeNameCH = 'TARO O''HARA'"))
-        Assert.Equal(4, CInt(Ui.Scalar("SELECT COUNT(*) FROM PackageT")))
-        Assert.Equal(4, CInt(Ui.Scalar("SELECT COUNT(*) FROM DetailT")))
-    End Sub
-
-    <Fact>
-    Public Sub PrintFromResultShowsThePackingListInTheChosenSortOrder()
-        Dim import = OpenImport()
-        Dim config As New clsCommonFuntions()
-        config.SetConfigValue("app", "PackingList", "value", "true")
-        config.SetConfigValue("app", "SortKey", "value", "REFERENCE NUMBER")
-        Ui.Run(Sub() import.cmbPattern.SelectedIndex = 1)
-        Dim rows = TwoShipments()
-        rows.Reverse(1, 3)
-        SelectFile(import, WriteFile(rows, "csv"))
-        Ui.Click(import, "btnImport")
-        Dim result = Session.WaitFor(Of frmImportResult)()
-        Dim texts As List(Of String) = Nothing
-        Answer("frmErrorReportViewer", Sub(f)
-            texts = ReportTexts(CType(f, frmErrorReportViewer).Viewer1.Document)
-            f.Close()
-        End Sub)
-        Ui.Run(Sub() result.chkPreview.Checked = True)
-        Ui.Click(result, "btnPrint")
-        ' REF-B was saved first (lower ShipmentID), yet REFERENCE NUMBER ASC puts REF-A first.
-        Assert.Equal({"REF-A", "REF-B"}, texts.Where(Function(t) t.StartsWith("REF-")).ToArray())
-        Assert.Equal(0, CInt(Ui.Scalar("SELECT COUNT(*) FROM PackageT WHERE TrackingNumberCH = ''")))
     End Sub
 
 End Class
