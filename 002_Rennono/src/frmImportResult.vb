@@ -133,7 +133,8 @@ Public Class frmImportResult
         ' to decide whether to close the form.
         If clsSystemYSHIP.FormerPage = 0 AndAlso blnFirstLoad Then
             'データ取り込み時に自動的にエラーレポートを出力する
-            OutputActiveErrorReport()
+            ' Posted, as Windows raises Shown: Mono raises it inside Show, while the import screen is still closing.
+            BeginInvoke(New MethodInvoker(AddressOf OutputActiveErrorReport))
             blnFirstLoad = False
         End If
     End Sub
@@ -536,7 +537,7 @@ Public Class frmImportResult
                 'Laser Printer
                 If GetConfigValue("app", "PackingList", "value") = "true" Then
                     'Packing List is printed by Leaser Printer A4 Sze
-                    Call frmPrint.BatchLaserPackingList(String.Join(",", lngPkgID), chkPreview.Checked, GetConfigValue("app", "PackingList", "value"), GetConfigValue("app", "PrintOrder", "value"))
+                    Call frmPrint.BatchLaserPackingList(String.Join(",", lngPkgID), chkPreview.Checked, GetConfigValue("app", "SortKey", "value"), GetConfigValue("app", "PrintOrder", "value"))
                 Else
                     ' On the laser label path the user picks the position on the sheet where
                     ' printing starts.

@@ -18,12 +18,14 @@ Public Module Ui
     ''' <summary>Handlers for modal forms by type name, run once when such a form is visible.</summary>
     Public ReadOnly Dialogs As New Dictionary(Of String, Action(Of Form))
 
+    ''' <summary>
+    ''' Modal forms given to a handler. CloseAll disposes them, inner ones first: left to Mono's finalizer, a closed
+    ''' dialog whose owner is garbage too can fail on that owner's fonts and end the test run.
+    ''' </summary>
+    Private ReadOnly mHandled As New List(Of Form)
     Private mThread As Thread
     Private mHost As Control
     Private ReadOnly mConfig As String = "Galdenex-ship.config"
-    ''' <summary>Message boxes and dialogs answered here; CloseAll disposes them on the UI thread, since Mono's
-    ''' finalizer thread fails to dispose a form that has an owner and so stops the run's end.</summary>
-    Private ReadOnly mAnswered As New List(Of Form)
 
     Private Sub EnsureThread()
         If mHost IsNot Nothing Then Return
@@ -42,7 +44,6 @@ Public Module Ui
         mThread.IsBackground = True
         mThread.Start()
         ready.WaitOne()
-        AddHandler AppDomain.CurrentDomain.DomainUnload, Sub(s, e) CloseAll()
     End Sub
 
     ''' <summary>Runs an action on the UI thread, then lets the forms it opened settle.</summary>
@@ -79,7 +80,6 @@ Public Module Ui
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If Not f.Visible Then Continue For
             Dim name As String = f.GetType().Name
-            If name = "MessageBoxForm" OrElse (Dialogs.ContainsKey(name) AndAlso f.Modal) Then mAnswered.Add(f)
             If name = "MessageBoxForm" Then
                 Dim text = CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
                 Messages.Add(text)
@@ -90,6 +90,7 @@ Public Module Ui
             ElseIf Dialogs.ContainsKey(name) AndAlso f.Modal Then
                 Dim handler = Dialogs(name)
                 Dialogs.Remove(name)
+                mHandled.Add(f)
                 handler(f)
             End If
         Next
@@ -117,10 +118,11 @@ Public Module Ui
     Public Sub CloseAll()
         EnsureThread()
         Run(Sub()
-                For Each f As Form In Application.OpenForms.Cast(Of Form)().Concat(mAnswered).ToList()
+                mHandled.Reverse()
+                For Each f As Form In mHandled.Concat(Application.OpenForms.Cast(Of Form)()).ToList()
                     f.Dispose()
                 Next
-                mAnswered.Clear()
+                mHandled.Clear()
                 ' The session module starts with "", 0 and False in every field.
                 For Each fi In GetType(frmLogin).Assembly.GetType("Rennono.clsSystemYSHIP").GetFields(BindingFlags.NonPublic Or BindingFlags.Static)
                     If fi.IsLiteral Then Continue For
