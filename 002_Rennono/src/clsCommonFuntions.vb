@@ -225,7 +225,8 @@ Public Class clsCommonFuntions
 
     ''' <summary>
     ''' Reads one sheet (1 = the first) of an .xls or .xlsx file into a table of strings, header row
-    ''' included. Each cell holds its displayed text, and a missing cell gives "".
+    ''' included. Each cell holds its displayed text (a date in the workstation's date format), and a
+    ''' missing cell gives "".
     ''' </summary>
     Public Function ReadExcel(ByVal strPath As String, ByVal intSheet As Integer) As DataTable
         Dim dt As New DataTable
@@ -243,7 +244,14 @@ Public Class clsCommonFuntions
                 Dim newRow As DataRow = dt.NewRow()
                 For c As Integer = 0 To dt.Columns.Count - 1
                     Dim cell As NPOI.SS.UserModel.ICell = If(c < intCells, row.GetCell(c), Nothing)
-                    newRow(c) = If(cell Is Nothing, "", formatter.FormatCellValue(cell, evaluator))
+                    If cell Is Nothing Then
+                        newRow(c) = ""
+                    ElseIf cell.CellType = NPOI.SS.UserModel.CellType.Numeric AndAlso NPOI.SS.UserModel.DateUtil.IsCellDateFormatted(cell) AndAlso clsSystemYSHIP.DateFormat <> "" Then
+                        ' A date cell reads as the workstation's date format, which the import checks expect.
+                        newRow(c) = cell.DateCellValue.ToString(clsSystemYSHIP.DateFormat, Globalization.CultureInfo.InvariantCulture)
+                    Else
+                        newRow(c) = formatter.FormatCellValue(cell, evaluator)
+                    End If
                 Next
                 dt.Rows.Add(newRow)
             Next

@@ -44,7 +44,16 @@ Public Class ImportTests
             For r As Integer = 0 To rows.Count - 1
                 Dim xrow = sheet.CreateRow(r)
                 For c As Integer = 0 To rows(r).Length - 1
-                    xrow.CreateCell(c).SetCellValue(rows(r)(c))
+                    Dim dtValue As DateTime
+                    If DateTime.TryParseExact(rows(r)(c), "MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, dtValue) Then
+                        ' Dates go in as date cells, as a user's spreadsheet holds them.
+                        Dim cell = xrow.CreateCell(c)
+                        cell.SetCellValue(dtValue)
+                        cell.CellStyle = book.CreateCellStyle()
+                        cell.CellStyle.DataFormat = 14
+                    Else
+                        xrow.CreateCell(c).SetCellValue(rows(r)(c))
+                    End If
                 Next
             Next
             Using fs As New FileStream(strPath, FileMode.Create)
@@ -196,7 +205,7 @@ Public Class ImportTests
         Ui.Run(Sub() import.cmbPattern.Text = "XLS PATTERN")
         Assert.Equal("EXCEL", Ui.Run(Function() import.cmbType.Text))
         SelectFile(import, WriteFile(TwoShipments(), "xlsx"))
-        Assert.Equal({"REF-A", "GIFT", "P1"}, {Mapped(import, "REFERENCE NO."), Mapped(import, "REMARK2"), Mapped(import, "PACKAGE ID")})
+        Assert.Equal({"REF-A", "06/01/2025", "GIFT", "P1"}, {Mapped(import, "REFERENCE NO."), Mapped(import, "SHIPPING DATE"), Mapped(import, "REMARK2"), Mapped(import, "PACKAGE ID")})
 
         Dim strOut As String = Path.Combine(Path.GetTempPath(), "h2out_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(strOut)
