@@ -5,19 +5,14 @@ Imports System.Reflection
 Public Class ImportTests
     Implements IDisposable
 
-    ''' <summary>Modal forms the tests answered: the program leaves them undisposed, and Mono's finalizer fails on forms.</summary>
-    Private ReadOnly mAnswered As New List(Of Form)
-
     ''' <summary>Answers the next modal form of that type as a user would.</summary>
     Private Sub Answer(ByVal strForm As String, ByVal handler As Action(Of Form))
-        Ui.Dialogs(strForm) = Sub(f)
-                                  mAnswered.Add(f)
-                                  handler(f)
-                              End Sub
+        Ui.Dialogs(strForm) = handler
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Ui.Run(Sub() mAnswered.ForEach(Sub(f) f.Dispose()))
+        ' The program leaves the answered dialogs undisposed, and Mono's finalizer fails on forms.
+        Ui.CloseAll()
     End Sub
 
     ''' <summary>One line of the BASE layout (31 columns, the order of frmImportData's layout grid).</summary>

@@ -13,8 +13,6 @@ Public Module Ui
 
     ''' <summary>Texts of the message boxes answered since the last Reset.</summary>
     Public ReadOnly Messages As New List(Of String)
-    ''' <summary>Answers for the next message boxes; when empty, Yes/OK is given.</summary>
-    Public ReadOnly Answers As New Queue(Of DialogResult)
     ''' <summary>Handlers for modal forms by type name, run once when such a form is visible.</summary>
     Public ReadOnly Dialogs As New Dictionary(Of String, Action(Of Form))
 
@@ -29,6 +27,8 @@ Public Module Ui
 
     Private Sub EnsureThread()
         If mHost IsNot Nothing Then Return
+        ' Mono's file dialog falls back to the Desktop folder and stops on a message box when it is missing.
+        Directory.CreateDirectory(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "Desktop"))
         Dim ready As New ManualResetEvent(False)
         mThread = New Thread(Sub()
                                  mHost = New Control()
@@ -84,9 +84,7 @@ Public Module Ui
                 Dim text = CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
                 Messages.Add(text)
                 Dim buttons = CType(f.GetType().GetField("msgbox_buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), MessageBoxButtons)
-                Dim answer As DialogResult = If(Answers.Count > 0, Answers.Dequeue(),
-                    If(buttons = MessageBoxButtons.YesNo OrElse buttons = MessageBoxButtons.YesNoCancel, DialogResult.Yes, DialogResult.OK))
-                f.DialogResult = answer
+                f.DialogResult = If(buttons = MessageBoxButtons.YesNo OrElse buttons = MessageBoxButtons.YesNoCancel, DialogResult.Yes, DialogResult.OK)
             ElseIf Dialogs.ContainsKey(name) AndAlso f.Modal Then
                 Dim handler = Dialogs(name)
                 Dialogs.Remove(name)
@@ -130,7 +128,6 @@ Public Module Ui
                 Next
             End Sub)
         Messages.Clear()
-        Answers.Clear()
         Dialogs.Clear()
     End Sub
 
