@@ -153,9 +153,9 @@ Module basStandard
 
 #Region "Variables"
     Public Const TEXT_BOX_FOCUS_COLOR As Integer = &HC0FFFF
-    Public Const TEXT_BOX_BACK_COLOR As Integer = &H80000005
+    Public Const TEXT_BOX_BACK_COLOR As Integer = &HFFFFFF
     Public Const TEXT_BOX_MANDATORY_COLOR As Integer = &HC0C0FF
-    Public Const TEXT_BOX_WHITE_COLOR As Integer = &H80000005
+    Public Const TEXT_BOX_WHITE_COLOR As Integer = &HFFFFFF
     Public Const TEXT_BOX_DISABLE_COLOR As Integer = &HE0E0E0
 
     Private clsTxtStandard() As clsTextBoxStandard

@@ -50,10 +50,10 @@ Friend Class clsTextBoxNumeric
 				If VB.Len(TextBox.Text) = 0 Then
 					TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(&HC0C0FF)
 				Else
-					TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+					TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(&HFFFFFF)
 				End If
 			Case Else
-				TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+				TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(&HFFFFFF)
 		End Select
 	End Sub
 	

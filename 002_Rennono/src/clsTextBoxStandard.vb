@@ -28,10 +28,10 @@ Friend Class clsTextBoxStandard
 				If VB.Len(TextBox.Text) = 0 Then
 					TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(&HC0C0FF)
 				Else
-					TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+					TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(&HFFFFFF)
 				End If
 			Case Else
-				TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+				TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(&HFFFFFF)
 		End Select
 		
 		If InStr(1, CStr(TextBox.Tag), "*", CompareMethod.Text) <= 0 Then

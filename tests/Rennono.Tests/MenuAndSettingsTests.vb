@@ -155,4 +155,17 @@ Public Class MenuAndSettingsTests
         Assert.Empty(Ui.Messages)
     End Sub
 
+    ''' <summary>An optional text box (System setting's DATABASE INFO) is white, the window colour, on opening and after focus leaves it.</summary>
+    <Fact>
+    Public Sub OptionalTextBoxIsWhiteOnOpeningAndAfterFocusLeavesIt()
+        Ui.Click(Session.FirstStart(), "btnSystemSetting")
+        Dim f = Session.WaitFor(Of frmSystemSetting)()
+        Dim colours = Ui.Run(Function()
+                                 Dim opened = f.txtDateBase.BackColor.ToArgb()
+                                 ReportMasterTests.LeaveField(f.txtDateBase)
+                                 Return {opened, f.txtDateBase.BackColor.ToArgb()}
+                             End Function)
+        Assert.Equal({Color.White.ToArgb(), Color.White.ToArgb()}, colours)
+    End Sub
+
 End Class

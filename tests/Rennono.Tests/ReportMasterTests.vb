@@ -45,7 +45,7 @@ Public Class ReportMasterTests
     End Sub
 
     ''' <summary>Raises a control's Leave event, as moving the focus away from it does.</summary>
-    Private Shared Sub LeaveField(ByVal ctl As Control)
+    Friend Shared Sub LeaveField(ByVal ctl As Control)
         GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctl, {EventArgs.Empty})
     End Sub
 
