@@ -377,7 +377,7 @@ Public Class frmPrintLabel
         Dim cDB As YSHIPDB_Common.YSHIPDB = New YSHIPDB_Common.YSHIPDB(True)
         Dim rsGet As ADODB.Recordset = Nothing
         Dim objCommonFunc As New clsCommonFuntions
-        Dim strShipperName As String = CompanyName, strPayTerms As String = ""
+        Dim strShipperName As String = clsSystemYSHIP.CompanyName, strPayTerms As String = ""
 
         Try
             cDB.ConnectLocalDB()

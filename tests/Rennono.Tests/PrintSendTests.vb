@@ -8,13 +8,13 @@ Public Class PrintSendTests
 #Region "Helpers"
 
     ''' <summary>
-    ''' First start, then (for a thermal printer, label type "0") the label type saved for the workstation and a new
-    ''' login, as the program reads it at the menu.
+    ''' First start, then (for a thermal printer, label type "0", or a company name) the label type and company name
+    ''' saved for the workstation and a new login, as the program reads them at the login.
     ''' </summary>
-    Private Shared Function Start(Optional ByVal strLabelType As String = "1") As frmMenu
+    Private Shared Function Start(Optional ByVal strLabelType As String = "1", Optional ByVal strCompanyName As String = "") As frmMenu
         Dim menu = Session.FirstStart()
-        If strLabelType = "1" Then Return menu
-        Ui.Scalar("UPDATE WorkStationT SET LabelTypeCH = @p0 WHERE WSIDCH = @p1", strLabelType, Session.WSID)
+        If strLabelType = "1" AndAlso strCompanyName = "" Then Return menu
+        Ui.Scalar("UPDATE WorkStationT SET LabelTypeCH = @p0, CompanyNameCH = @p1 WHERE WSIDCH = @p2", strLabelType, strCompanyName, Session.WSID)
         Ui.CloseAll()
         Session.TypeLogin(Session.StartLogin(), Session.WSID, Session.PASSWORD)
         menu = Session.WaitFor(Of frmMenu)()
@@ -279,7 +279,7 @@ Public Class PrintSendTests
 
     <Fact>
     Public Sub PackingListFollowsTheChosenSortKeyAndOrder()
-        Dim menu = Start()
+        Dim menu = Start(strCompanyName:="WEST COAST TRADING")
         AddShipment("H4E", 1)
         AddShipment("H4F", 1)
         Call New clsCommonFuntions().SetConfigValue2("app", "PackingList", "value", "true")
@@ -292,6 +292,8 @@ Public Class PrintSendTests
         Ui.Click(search, "btnPrintLabel")
         Dim text = Printed(since, "CONSIGNEE H4E")
         Assert.True(text.IndexOf("CONSIGNEE H4F") < text.IndexOf("CONSIGNEE H4E"), text)
+        ' SHIPPER is the logged-in workstation's company name.
+        Assert.Matches("SHIPPER.*\n\s*WEST COAST TRADING\b", text)
         Assert.Equal("REFERENCE NUMBER", YSHIPDB_Common.basRennoNo.GetConfigValue("app", "SortKey", "value"))
     End Sub
 
