@@ -3,16 +3,10 @@ Imports System.Reflection
 
 ''' <summary>J5 import shipping data, J6 patterns, J7 import result; the error checks they rest on.</summary>
 Public Class ImportTests
-    Implements IDisposable
 
     ''' <summary>Answers the next modal form of that type as a user would.</summary>
     Private Sub Answer(ByVal strForm As String, ByVal handler As Action(Of Form))
         Ui.Dialogs(strForm) = handler
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        ' The program leaves the answered dialogs undisposed, and Mono's finalizer fails on forms.
-        Ui.CloseAll()
     End Sub
 
     ''' <summary>One line of the BASE layout (31 columns, the order of frmImportData's layout grid).</summary>

@@ -16,11 +16,6 @@ Public Module Ui
     ''' <summary>Handlers for modal forms by type name, run once when such a form is visible.</summary>
     Public ReadOnly Dialogs As New Dictionary(Of String, Action(Of Form))
 
-    ''' <summary>
-    ''' Modal forms given to a handler. CloseAll disposes them, inner ones first: left to Mono's finalizer, a closed
-    ''' dialog whose owner is garbage too can fail on that owner's fonts and end the test run.
-    ''' </summary>
-    Private ReadOnly mHandled As New List(Of Form)
     Private mThread As Thread
     Private mHost As Control
     Private ReadOnly mConfig As String = "Galdenex-ship.config"
@@ -88,7 +83,6 @@ Public Module Ui
             ElseIf Dialogs.ContainsKey(name) AndAlso f.Modal Then
                 Dim handler = Dialogs(name)
                 Dialogs.Remove(name)
-                mHandled.Add(f)
                 handler(f)
             End If
         Next
@@ -116,11 +110,9 @@ Public Module Ui
     Public Sub CloseAll()
         EnsureThread()
         Run(Sub()
-                mHandled.Reverse()
-                For Each f As Form In mHandled.Concat(Application.OpenForms.Cast(Of Form)()).ToList()
+                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
                     f.Dispose()
                 Next
-                mHandled.Clear()
                 ' The session module starts with "", 0 and False in every field.
                 For Each fi In GetType(frmLogin).Assembly.GetType("Rennono.clsSystemYSHIP").GetFields(BindingFlags.NonPublic Or BindingFlags.Static)
                     If fi.IsLiteral Then Continue For
