@@ -91,7 +91,7 @@ Public Class ImportTests
     End Function
 
     ''' <summary>The texts on the pages of a report the stand-in made (its pages are internal).</summary>
-    Private Shared Function ReportTexts(ByVal doc As Object) As List(Of String)
+    Friend Shared Function ReportTexts(ByVal doc As Object) As List(Of String)
         Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
         Dim texts As New List(Of String)
         For Each page In CType(doc.GetType().GetProperty("Pages", flags).GetValue(doc), IEnumerable)

@@ -81,15 +81,7 @@ Public Class ReportMasterTests
 
     ''' <summary>The texts on the pages of the report a viewer shows, one line each.</summary>
     Private Shared Function ReportText(ByVal viewer As Form) As String
-        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-        Dim doc As Object = Ui.Ctl(Of Object)(viewer, "Viewer1").Document
-        Dim texts As New List(Of String)
-        For Each page In CType(doc.GetType().GetProperty("Pages", flags).GetValue(doc), IEnumerable)
-            For Each item In CType(page.GetType().GetField("Items", flags).GetValue(page), IEnumerable)
-                texts.Add(CStr(item.GetType().GetField("Text", flags).GetValue(item)))
-            Next
-        Next
-        Return String.Join(vbLf, texts)
+        Return String.Join(vbLf, ImportTests.ReportTexts(Ui.Ctl(Of Object)(viewer, "Viewer1").Document))
     End Function
 
     Friend Shared Function NewFolder() As String
