@@ -103,7 +103,7 @@ Public Class frmReport
             strSQL &= "PackageT.TrackingNumberCH, PackageT.PackageNumberCH, PackageT.GrossWeightFL, PackageT.VolumeWeightFL, "
             strSQL &= "(SELECT SUM(UnitPriceFL * QuantityShippedIN) FROM DetailT WHERE PackageID = PackageT.PackageID) AS ItemTotal, "
             strSQL &= "PackageT.HandlingChargeFL, "
-            strSQL &= "(SELECT SUM(UnitPriceFL * QuantityShippedIN) FROM DetailT WHERE ShipmentID = ShipmentT.ShipmentID) AS InvoiceTotal, "
+            strSQL &= "(SELECT SUM(UnitPriceFL * QuantityShippedIN) FROM DetailT WHERE ShipmentID = ShipmentT.ShipmentID) + ISNULL((SELECT SUM(HandlingChargeFL) FROM PackageT WHERE ShipmentID = ShipmentT.ShipmentID), 0) AS InvoiceTotal, "
             strSQL &= "PackageT.FreightChargeFL, "
             strSQL &= "CASE WHEN (SELECT COUNT(*) FROM ScanLogT WHERE PackageID = PackageT.PackageID) = 0 THEN 'NOT PRINTED' ELSE 'PRINTED' END, "
             strSQL &= "CASE WHEN (SELECT COUNT(*) FROM SendLogT WHERE PackageID = PackageT.PackageID) = 0 THEN 'NOT TRANSMITTED' ELSE 'TRANSMITTED' END, "

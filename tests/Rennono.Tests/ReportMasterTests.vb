@@ -101,6 +101,7 @@ Public Class ReportMasterTests
     Public Sub ReportOfARangeWritesCsvTsvAndXlsWithOneRowPerItemLine()
         Dim menu = Session.FirstStart()
         AddShipment("REF-A", "20240305", "ITEM-1", "ITEM-2")
+        Ui.Scalar("UPDATE PackageT SET HandlingChargeFL = 5 WHERE PackageNumberCH = 'REF-A-1'")
         AddShipment("REF-B", "20240310", "ITEM-3")
         AddShipment("REF-C", "20240401", "ITEM-4")
         Dim report = FromMenu(Of frmReport)(menu, "btnReport")
@@ -118,6 +119,8 @@ Public Class ReportMasterTests
         Assert.Equal(43, csv(iHeader).Split(","c).Length)
         Dim rows = csv.Skip(iHeader + 1).Where(Function(l) l <> "").ToArray()
         Assert.Equal({"ITEM-1", "ITEM-2", "ITEM-3"}, rows.Select(Function(l) l.Split(","c)(36).Trim(""""c)).ToArray())
+        ' INVOICE TOTAL: the item amounts plus the handling charges of the shipment's packages.
+        Assert.Equal({"45", "45", "20"}, rows.Select(Function(l) l.Split(","c)(32).Trim(""""c)).ToArray())
         Assert.All(rows, Sub(l) Assert.Equal(43, l.Split(","c).Length))
 
         Dim tsv = File.ReadAllLines(Directory.GetFiles(strFolder, "ShippingData_*.tsv").Single(), Text.Encoding.GetEncoding("SJIS"))
