@@ -31,10 +31,10 @@ namespace GalteNex
 			{
 				// コマンドラインを取得
 				string[] strRestartParams = System.Environment.GetCommandLineArgs();
-				// Index 0 is this program's own path, so 8 entries means at least seven real
+				// Index 0 is this program's own path, so 5 entries means at least four real
 				// arguments. Only indexes 1 to 4 are named here, and everything from index 5 on is
 				// forwarded.
-				if (strRestartParams.Length < 8)
+				if (strRestartParams.Length < 5)
 				{
 					throw new System.ArgumentException("Invalid command line parameters.");
 				}
@@ -170,6 +170,7 @@ namespace GalteNex
 				System.Exception ex1 = ex;
 				System.Console.WriteLine(ex1.Message);
 				ProjectData.ClearProjectError();
+				throw;
 			}
 
 			// 解凍フォルダを削除

@@ -124,16 +124,23 @@ Public Class GalteNexTests
         Dim strFolder As String = Install()
         Dim strExtract As String = Update(strFolder, "new")
         Dim strExe As String = Path.Combine(strExtract, "app.sh")
-        Assert.Equal("Invalid command line parameters.", RunGalteNex(strFolder, "1", "1000", strExe, strExtract, "a", "b"))
+        Assert.Equal("Invalid command line parameters.", RunGalteNex(strFolder, "1", "1000", strExe))
         Assert.Equal("Max waite time is 5 minutes.", RunGalteNex(strFolder, "1", "300001", strExe, strExtract, "a", "b", "c"))
         Assert.Equal("There is no copy files.", RunGalteNex(strFolder, "1", "1000", strExe, strExtract & "-none", "a", "b", "c"))
         Using program As Process = Process.Start("sleep", "30")
-            Assert.Equal("Cannot stop application.", RunGalteNex(strFolder, program.Id.ToString(), "500", strExe, strExtract, "a", "b", "c"))
+            Assert.Equal("Cannot stop application.", RunGalteNex(strFolder, program.Id.ToString(), "500", strExe, strExtract))
             program.Kill()
         End Using
         Assert.True(File.Exists(strExe))
         Assert.False(File.Exists(Path.Combine(strFolder, "app.sh")))
         Assert.False(File.Exists(Path.Combine(strFolder, "started.txt")))
+        ' A copy that fails is reported and keeps the extracted update
+        Dim ended As Process = Process.Start("true")
+        ended.WaitForExit()
+        File.WriteAllText(Path.Combine(strExtract, "lib"), "")
+        Directory.CreateDirectory(Path.Combine(strFolder, "lib"))
+        Assert.NotEqual("", RunGalteNex(strFolder, ended.Id.ToString(), "1000", strExe, strExtract))
+        Assert.True(File.Exists(strExe))
     End Sub
 
 End Class
