@@ -47,8 +47,7 @@ namespace GalteNex
 				catch (System.Exception ex)
 				{
 					ProjectData.SetProjectError(ex);
-					System.ArgumentException ex2 = new System.ArgumentException("Invalid process ID.", ex);
-					throw ex2;
+					throw new System.ArgumentException("Invalid process ID.", ex);
 				}
 				// 待ち時間を取得
 				int intWaitTime;
@@ -59,8 +58,7 @@ namespace GalteNex
 				catch (System.Exception ex)
 				{
 					ProjectData.SetProjectError(ex);
-					System.ArgumentException ex2 = new System.ArgumentException("Invalid wait time.", ex);
-					throw ex2;
+					throw new System.ArgumentException("Invalid wait time.", ex);
 				}
 
 				// The wait time is in milliseconds and must lie between 1 and the MAX_WAITE
@@ -86,19 +84,16 @@ namespace GalteNex
 				}
 				// アプリに渡すべきパラメータが存在する場合は文字列に格納しておく
 				string strCommandLine = "";
+				// Arguments from index 5 on are passed through to the restarted program, each
+				// wrapped in double quotes and separated by single spaces. For example, a and
+				// b c give "a" "b c". Embedded quotes are not escaped.
+				for (int i = 5; i < strRestartParams.Length; i++)
 				{
-					int loopTo = strRestartParams.Length - 1;
-					// Arguments from index 5 on are passed through to the restarted program, each
-					// wrapped in double quotes and separated by single spaces. For example, a and
-					// b c give "a" "b c". Embedded quotes are not escaped.
-					for (int i = 5; i <= loopTo; i++)
+					if (5 < i)
 					{
-						if (5 < i)
-						{
-							strCommandLine += " ";
-						}
-						strCommandLine += "\"" + strRestartParams[i] + "\"";
+						strCommandLine += " ";
 					}
+					strCommandLine += "\"" + strRestartParams[i] + "\"";
 				}
 
 				Restart(intProcessId, intWaitTime, strExePath, strCommandLine);
@@ -106,9 +101,8 @@ namespace GalteNex
 			catch (System.Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				System.Exception ex2 = ex;
-				Microsoft.VisualBasic.Interaction.MsgBox(ex2.Message, Microsoft.VisualBasic.MsgBoxStyle.OkOnly, null);
-				System.Console.Write(ex2.Message);
+				Microsoft.VisualBasic.Interaction.MsgBox(ex.Message, Microsoft.VisualBasic.MsgBoxStyle.OkOnly, null);
+				System.Console.Write(ex.Message);
 				ProjectData.ClearProjectError();
 			}
 		}
@@ -133,7 +127,6 @@ namespace GalteNex
 			catch (System.ArgumentException ex)
 			{
 				ProjectData.SetProjectError(ex);
-				System.ArgumentException ex2 = ex;
 				objProcess = null;
 				ProjectData.ClearProjectError();
 			}
@@ -167,8 +160,7 @@ namespace GalteNex
 			catch (System.Exception ex)
 			{
 				ProjectData.SetProjectError(ex);
-				System.Exception ex1 = ex;
-				System.Console.WriteLine(ex1.Message);
+				System.Console.WriteLine(ex.Message);
 				ProjectData.ClearProjectError();
 				throw;
 			}
