@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Reflection
 
-''' <summary>J18 backup, reload and delete backup.</summary>
+''' <summary>Backup, reload and delete backup.</summary>
 Public Class BackupTests
 
     ''' <summary>

@@ -3,7 +3,7 @@ Imports System.IO
 Imports System.Runtime.InteropServices
 
 ''' <summary>
-''' J19 restart after an update: GalteNex.exe runs as a child process from a copy in a temp folder.
+''' Restart after an update: GalteNex.exe runs as a child process from a copy in a temp folder.
 ''' Its message boxes are closed through the X display the tests run on (as a user closing the
 ''' window), after which it writes the message to its console.
 ''' </summary>

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Reflection
 
-''' <summary>J5 import shipping data, J6 patterns, J7 import result; the error checks they rest on.</summary>
+''' <summary>Import shipping data, patterns, import result; the error checks they rest on.</summary>
 Public Class ImportTests
 
     ''' <summary>Answers the next modal form of that type as a user would.</summary>
@@ -26,7 +26,7 @@ Public Class ImportTests
 
     ''' <summary>Writes rows as a file the user picks: csv, tsv, or xlsx (made with NPOI).</summary>
     Private Shared Function WriteFile(ByVal rows As List(Of String()), ByVal strExt As String) As String
-        Dim strPath As String = Path.Combine(Path.GetTempPath(), "h2import_" & Guid.NewGuid().ToString("N") & "." & strExt)
+        Dim strPath As String = Path.Combine(Path.GetTempPath(), "import_" & Guid.NewGuid().ToString("N") & "." & strExt)
         If strExt = "xlsx" Then
             Dim book As New NPOI.XSSF.UserModel.XSSFWorkbook()
             Dim sheet = book.CreateSheet("Sheet1")
@@ -106,7 +106,7 @@ Public Class ImportTests
         Return Ui.Run(Function() result.dgvResult.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(2).Value)).ToArray())
     End Function
 
-    ''' <summary>J5: a TSV mapped by hand into a NEW PATTERN, saved under a name and imported.</summary>
+    ''' <summary>A TSV mapped by hand into a NEW PATTERN, saved under a name and imported.</summary>
     <Fact>
     Public Sub NewPatternMappedByHandIsSavedUnderItsNameAndImports()
         Dim strHeader = "ORDER NO|DATE|CUSTOMER|STREET|CITY|TEL|ZIP|BOX|SKU|DESCRIPTION|SIZE|QTY|PRICE|WEIGHT"
@@ -168,7 +168,7 @@ Public Class ImportTests
         Assert.Equal("ORD-1:2,ORD-2:1", Ui.Scalar("SELECT GROUP_CONCAT(CONCAT(ReferenceNumberCH, ':', (SELECT COUNT(*) FROM tmpPackageT p WHERE p.ShipmentID = s.ShipmentID)) ORDER BY ReferenceNumberCH) FROM tmpShipmentT s"))
     End Sub
 
-    ''' <summary>J6: pattern IMPORT, use (with an .xlsx), OUTPUT and DELETE.</summary>
+    ''' <summary>Pattern IMPORT, use (with an .xlsx), OUTPUT and DELETE.</summary>
     <Fact>
     Public Sub PatternFileIsImportedUsedOutputAndDeleted()
         ' An EXCEL pattern starting at line 2: column i to the i-th ENG layout item (ID 12 is the JPN
@@ -178,7 +178,7 @@ Public Class ImportTests
             If i <> 19 Then lines.Add(String.Format("""2"",""2"",""{0}"",""{1}"",""1"","""",""""", i, If(i < 11, i + 1, i + 2)))
         Next
         lines.Add("""2"",""2"",""9999"",""21"",""1"","""",""GIFT""")
-        Dim strPattern As String = Path.Combine(Path.GetTempPath(), "h2pattern_" & Guid.NewGuid().ToString("N") & ".csv")
+        Dim strPattern As String = Path.Combine(Path.GetTempPath(), "pattern_" & Guid.NewGuid().ToString("N") & ".csv")
         File.WriteAllLines(strPattern, lines)
 
         Dim import = OpenImport()
@@ -196,7 +196,7 @@ Public Class ImportTests
         SelectFile(import, WriteFile(TwoShipments(), "xlsx"))
         Assert.Equal({"REF-A", "06/01/2025", "GIFT", "P1"}, {Mapped(import, "REFERENCE NO."), Mapped(import, "SHIPPING DATE"), Mapped(import, "REMARK2"), Mapped(import, "PACKAGE ID")})
 
-        Dim strOut As String = Path.Combine(Path.GetTempPath(), "h2out_" & Guid.NewGuid().ToString("N"))
+        Dim strOut As String = Path.Combine(Path.GetTempPath(), "out_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(strOut)
         Answer("frmOutputTypeSelect", Sub(f)
             Dim output = CType(f, frmOutputTypeSelect)
@@ -211,7 +211,7 @@ Public Class ImportTests
         Assert.Equal({"NEW PATTERN", 4}, Ui.Run(Function() New Object() {import.cmbPattern.Text, import.cmbPattern.Items.Count}))
     End Sub
 
-    ''' <summary>J7: errors in the result and its report, error list, EDIT, DELETE, SAVE.</summary>
+    ''' <summary>Errors in the result and its report, error list, EDIT, DELETE, SAVE.</summary>
     <Fact>
     Public Sub ResultShowsErrorsThenEditDeleteAndSave()
         Dim rows = TwoShipments()
@@ -233,7 +233,7 @@ Public Class ImportTests
         Assert.Equal({"3", "2"}, Ui.Run(Function() {result.txtPrintable.Text, result.txtError.Text}))
         Assert.Equal({"REF-C", "REF-D"}, Refs(result))
         ' The error list goes to a CSV file.
-        Dim strOut As String = Path.Combine(Path.GetTempPath(), "h2out_" & Guid.NewGuid().ToString("N"))
+        Dim strOut As String = Path.Combine(Path.GetTempPath(), "out_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(strOut)
         Ui.Click(result, "btnOutputErrorList")
         Dim output = Session.WaitFor(Of frmOutputTypeSelect)()

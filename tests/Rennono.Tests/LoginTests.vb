@@ -1,4 +1,4 @@
-''' <summary>J1 log in, J2 first start.</summary>
+''' <summary>Log in, first start.</summary>
 Public Class LoginTests
 
     <Fact>

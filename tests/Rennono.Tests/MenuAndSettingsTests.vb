@@ -1,4 +1,4 @@
-''' <summary>J2 first-start variants, J3 menu, J4 exit with purge, J15 shipper setting, J17 system setting.</summary>
+''' <summary>First-start variants, menu, exit with purge, shipper setting, system setting.</summary>
 Public Class MenuAndSettingsTests
 
     ''' <summary>Adds a shipment of the provisioned shipper; each package is "" (new), "S" (scanned) or "SX" (scanned and sent).</summary>

@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Reflection
 Imports TRKAPI_Common
 
-''' <summary>J10 print labels, J11 print invoice, J12 send data, J13 tracking detail; then TRKAPI and GetTrackingNos.</summary>
+''' <summary>Print labels, print invoice, send data, tracking detail; then TRKAPI and GetTrackingNos.</summary>
 Public Class PrintSendTests
 
 #Region "Helpers"
@@ -141,19 +141,19 @@ Public Class PrintSendTests
 #Region "Jobs"
 
     <Fact>
-    Public Sub J10_ThermalBatchPrintNumbersPrintsAndLogsEachPackage()
+    Public Sub ThermalBatchPrintNumbersPrintsAndLogsEachPackage()
         Dim menu = Start("0")
-        AddShipment("H4A", 2)
+        AddShipment("PSA", 2)
         Dim since As DateTime = DateTime.Now.AddSeconds(-1)
         Ui.Click(menu, "btnPrintLabel")
         Dim print = Session.WaitFor(Of frmPrintLabel)()
         Ui.Run(Sub() print.rdoBatchPrint.Checked = True)
         Ui.Click(print, "btnPrint")
 
-        Dim trk1 = Tracking("H4A-1"), trk2 = Tracking("H4A-2")
+        Dim trk1 = Tracking("PSA-1"), trk2 = Tracking("PSA-2")
         Assert.True(HasCheckDigit(trk1) AndAlso HasCheckDigit(trk2), trk1 & " " & trk2)
         Assert.Equal(1, Math.Abs(CLng(trk1.Substring(0, 11)) - CLng(trk2.Substring(0, 11))))
-        Dim text = Printed(since, "H4A")
+        Dim text = Printed(since, "PSA")
         Assert.Contains(trk1, text)
         Assert.Contains(trk2, text)
         Assert.Equal(2, Pages(text))
@@ -164,15 +164,15 @@ Public Class PrintSendTests
     End Sub
 
     <Fact>
-    Public Sub J11_InvoicePrintsFromTheShippingHistoryToPreviewAndPrinter()
+    Public Sub InvoicePrintsFromTheShippingHistoryToPreviewAndPrinter()
         Dim menu = Start()
-        AddShipment("H4I", 2)
+        AddShipment("PSI", 2)
         Dim search = SearchAll(menu)
         Dim since As DateTime = DateTime.Now.AddSeconds(-1)
         Ui.Click(search, "btnPrintInvoice")
-        Dim text = Printed(since, "H4I")
+        Dim text = Printed(since, "PSI")
         Assert.Contains("INVOICE", text)
-        Assert.Contains("ITEM H4I-2", text)
+        Assert.Contains("ITEM PSI-2", text)
         Assert.Contains("50.00", text)
 
         since = DateTime.Now.AddSeconds(-1)
@@ -181,14 +181,14 @@ Public Class PrintSendTests
         Dim viewer = Session.WaitFor(Of frmErrorReportViewer)()
         Assert.Equal("INVOICE", Ui.Run(Function() viewer.Text))
         Ui.Run(Sub() ClickViewerPrint(viewer))
-        Assert.Contains("ITEM H4I-1", Printed(since, "H4I"))
+        Assert.Contains("ITEM PSI-1", Printed(since, "PSI"))
     End Sub
 
     <Fact>
-    Public Sub J12_SendDataUploadsTheScannedShipmentsAndLogsThem()
+    Public Sub SendDataUploadsTheScannedShipmentsAndLogsThem()
         Dim menu = Start("0")
-        AddShipment("H4S", 1)
-        AddShipment("H4T", 2)
+        AddShipment("PSS", 1)
+        AddShipment("PST", 2)
         menu = PrintAll(menu)
         Assert.Equal("2", Ui.Run(Function() menu.lblOrdNotTransmittedNum.Text))
 
@@ -198,24 +198,24 @@ Public Class PrintSendTests
         Assert.Equal("0", Ui.Run(Function() menu.lblOrdNotTransmittedNum.Text))
         Assert.Equal("0", Ui.Run(Function() menu.lblPkgNotTransmittedNum.Text))
         ' The carrier holds the files: it knows the packages, as TRKAPI reads them (column, row) with one empty row more.
-        Dim rows = History(Tracking("H4T-2"))
+        Dim rows = History(Tracking("PST-2"))
         Assert.Equal({"006001", "Shipped", "A1", DateTime.Today.ToString("yyyyMMdd"), "LAX"}, {rows(0, 0), rows(1, 0), rows(2, 0), rows(3, 0), rows(6, 0)})
         Assert.Equal(2, rows.GetLength(1))
     End Sub
 
     <Fact>
-    Public Sub J13_TrackingDetailShowsTheHistoryOfASentPackageAndTheErrorOfAnUnknownOne()
+    Public Sub TrackingDetailShowsTheHistoryOfASentPackageAndTheErrorOfAnUnknownOne()
         Dim menu = Start("0")
-        AddShipment("H4K", 1)
+        AddShipment("PSK", 1)
         menu = PrintAll(menu)
         Send(menu)
-        AddShipment("H4L", 1)
+        AddShipment("PSL", 1)
         menu = PrintAll(menu)
         Dim search = SearchAll(menu)
 
         Dim status As New List(Of String)
         Dim rows As New List(Of String)
-        For Each strPkg In {"H4K-1", "H4L-1"}
+        For Each strPkg In {"PSK-1", "PSL-1"}
             Dim row = Ui.Run(Function() search.dgvSearchResult.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(8).Value) = strPkg).Index)
             Ui.Dialogs("frmTrackingDetail") = Sub(f)
                                                   status.Add(Ui.Ctl(Of Label)(f, "StatusLabel").Text)
@@ -240,7 +240,7 @@ Public Class PrintSendTests
     <Fact>
     Public Sub PreviewPrintedFromTheViewerLogsThePackages()
         Dim menu = Start("0")
-        AddShipment("H4V", 1)
+        AddShipment("PSV", 1)
         Dim since As DateTime = DateTime.Now.AddSeconds(-1)
         Ui.Click(menu, "btnPrintLabel")
         Dim print = Session.WaitFor(Of frmPrintLabel)()
@@ -256,14 +256,14 @@ Public Class PrintSendTests
                                                                 End Sub)
         Ui.Click(print, "btnPrint")
         Assert.Equal(0, intLogged)
-        Assert.Contains(Tracking("H4V-1"), Printed(since, "H4V"))
+        Assert.Contains(Tracking("PSV-1"), Printed(since, "PSV"))
         Assert.Equal(1, Count("SELECT COUNT(*) FROM ScanLogT"))
     End Sub
 
     <Fact>
     Public Sub LaserLabelsStartAtTheChosenPositionOfTheSheet()
         Dim menu = Start()
-        AddShipment("H4P", 2)
+        AddShipment("PSP", 2)
         Dim since As DateTime = DateTime.Now.AddSeconds(-1)
         Ui.Click(menu, "btnPrintLabel")
         Dim print = Session.WaitFor(Of frmPrintLabel)()
@@ -273,15 +273,15 @@ Public Class PrintSendTests
                                                                    End Sub)
         Ui.Click(print, "btnPrint")
         ' Four labels a sheet: from the last slot the second label goes to a new sheet.
-        Assert.Equal(2, Pages(Printed(since, "H4P")))
+        Assert.Equal(2, Pages(Printed(since, "PSP")))
         Assert.Equal(2, Count("SELECT COUNT(*) FROM ScanLogT"))
     End Sub
 
     <Fact>
     Public Sub PackingListFollowsTheChosenSortKeyAndOrder()
         Dim menu = Start(strCompanyName:="WEST COAST TRADING")
-        AddShipment("H4E", 1)
-        AddShipment("H4F", 1)
+        AddShipment("PSE", 1)
+        AddShipment("PSF", 1)
         Call New clsCommonFuntions().SetConfigValue2("app", "PackingList", "value", "true")
         Dim search = SearchAll(menu)
         Ui.Run(Sub()
@@ -290,8 +290,8 @@ Public Class PrintSendTests
                End Sub)
         Dim since As DateTime = DateTime.Now.AddSeconds(-1)
         Ui.Click(search, "btnPrintLabel")
-        Dim text = Printed(since, "CONSIGNEE H4E")
-        Assert.True(text.IndexOf("CONSIGNEE H4F") < text.IndexOf("CONSIGNEE H4E"), text)
+        Dim text = Printed(since, "CONSIGNEE PSE")
+        Assert.True(text.IndexOf("CONSIGNEE PSF") < text.IndexOf("CONSIGNEE PSE"), text)
         ' SHIPPER is the logged-in workstation's company name.
         Assert.Matches("SHIPPER.*\n\s*WEST COAST TRADING\b", text)
         Assert.Equal("REFERENCE NUMBER", YSHIPDB_Common.basRennoNo.GetConfigValue("app", "SortKey", "value"))
@@ -300,7 +300,7 @@ Public Class PrintSendTests
     <Fact>
     Public Sub ScanPrintsTheScannedReferenceRefusesAWrongOneAndReprints()
         Dim menu = Start("0")
-        AddShipment("H4C", 2)
+        AddShipment("PSC", 2)
         Dim since As DateTime = DateTime.Now.AddSeconds(-1)
         Ui.Click(menu, "btnPrintLabel")
         Dim print = Session.WaitFor(Of frmPrintLabel)()
@@ -308,10 +308,10 @@ Public Class PrintSendTests
         Dim strScanned As String = ""
         Ui.Dialogs("frmScanPrint") = Sub(f) Later(f, Sub()
                                                         Dim grid = Ui.Ctl(Of DataGridView)(f, "dgvScanData")
-                                                        Scan(f, "H4C")
+                                                        Scan(f, "PSC")
                                                         strScanned = Ui.Ctl(Of Label)(f, "lblTrackingNO").Text
                                                         rows.Add(grid.Rows.Count)
-                                                        Scan(f, "H4X")
+                                                        Scan(f, "PSX")
                                                         rows.Add(grid.Rows.Count)
                                                         Ui.Ctl(Of CheckBox)(f, "chkReprint").Checked = True
                                                         Ui.Dialogs("frmReprint") = Sub(r) Later(r, Sub()
@@ -319,7 +319,7 @@ Public Class PrintSendTests
                                                                                                       list.CurrentCell = list.Rows.Cast(Of DataGridViewRow)().First(Function(x) CStr(x.Cells(2).Value) = strScanned).Cells(0)
                                                                                                       Ui.Ctl(Of Button)(r, "btnOK").PerformClick()
                                                                                                   End Sub)
-                                                        Scan(f, "H4C")
+                                                        Scan(f, "PSC")
                                                         Ui.Ctl(Of Button)(f, "btnBack").PerformClick()
                                                     End Sub)
         Ui.Click(print, "btnPrint")
@@ -338,7 +338,7 @@ Public Class PrintSendTests
     <Fact>
     Public Sub SendDataRefusesAScannedShipmentWithoutItems()
         Dim menu = Start("0")
-        AddShipment("H4N", 1, False)
+        AddShipment("PSN", 1, False)
         menu = PrintAll(menu)
         Dim blnOpened As Boolean = False
         Ui.Dialogs("frmSendData") = Sub(f)
@@ -348,7 +348,7 @@ Public Class PrintSendTests
         Ui.Click(menu, "btnSendData")
         Assert.False(blnOpened)
         Assert.StartsWith("Following shipment information doesn't have item information.", Ui.Messages.Single())
-        Assert.Contains("Reference#: H4N", Ui.Messages.Single())
+        Assert.Contains("Reference#: PSN", Ui.Messages.Single())
         Assert.Equal(0, Count("SELECT COUNT(*) FROM SendLogT"))
     End Sub
 

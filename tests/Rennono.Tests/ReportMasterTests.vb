@@ -1,6 +1,6 @@
 Imports System.IO
 
-''' <summary>J14 shipping report, J16 master maintenance.</summary>
+''' <summary>Shipping report, master maintenance.</summary>
 Public Class ReportMasterTests
 
     ''' <summary>Inserts a shipment of the provisioned shipper with one package of the given item lines.</summary>

@@ -1,4 +1,4 @@
-''' <summary>J8 shipping history, J9 enter or edit a shipment, and the entry rules its save rests on.</summary>
+''' <summary>Shipping history, enter or edit a shipment, and the entry rules its save rests on.</summary>
 Public Class ShipmentTests
 
     <Fact>
