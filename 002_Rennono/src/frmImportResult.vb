@@ -591,7 +591,7 @@ Public Class frmImportResult
                 frmImportData.Show()
             Case 1
                 frmShipmentInput.Show()
-            Case 99 'Back to Menu
+            Case clsSystemYSHIP.scrMenu 'Back to Menu
                 objImportData = New frmImportData()
                 objImportData.DeleteTmpTable("tmpImportDataT", clsSystemYSHIP.WSIDCH, "", "")
                 objImportData.DeleteTmpTable("tmpImportErrorT", clsSystemYSHIP.WSIDCH, "", "")
@@ -609,7 +609,7 @@ Public Class frmImportResult
     'Menu Link
     Private Sub llbMenuLink_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles llbMenuLink.LinkClicked
         ' This must be set before Close, so that FormClosing takes the menu branch.
-        clsSystemYSHIP.FormerPage = 99
+        clsSystemYSHIP.FormerPage = clsSystemYSHIP.scrMenu
         Me.Close()
     End Sub
 

@@ -9,7 +9,7 @@ Public Class frmPrintLabel
         dtpShippingDate.Focus()
 
         ShippingDate = dtpShippingDate.Text
-        FormerPage = 99
+        FormerPage = scrMenu
 
         If LabelType = "0" Then
             rdoScanPrint.Visible = True

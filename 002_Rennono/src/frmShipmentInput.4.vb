@@ -568,7 +568,7 @@ Partial Public Class frmShipmentInput
             Case 2, 3  '検索から
                 frmShipmentSearch.Show()
 
-            Case 99    'メニューから
+            Case clsSystemYSHIP.scrMenu    'メニューから
                 frmMenu.Show()
 
         End Select
@@ -583,7 +583,7 @@ Partial Public Class frmShipmentInput
 
         ' FormerPage must be set before Close, because FormClosing chooses the next screen from
         ' it.
-        clsSystemYSHIP.FormerPage = 99
+        clsSystemYSHIP.FormerPage = clsSystemYSHIP.scrMenu
         Call Me.Close()
 
     End Sub

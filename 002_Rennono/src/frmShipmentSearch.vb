@@ -48,8 +48,8 @@ Public Class frmShipmentSearch
             Call btnSerach_Click(sender, e)
         End If
 
-        If FormerPage <> 5 Then
-            FormerPage = 99
+        If FormerPage <> scrShipmentSearch Then
+            FormerPage = scrMenu
         End If
 
         ''-- Add Copy context menu( Only Action Screen)
@@ -413,7 +413,7 @@ Public Class frmShipmentSearch
     End Sub
 
     Private Sub llbMenuLink_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles llbMenuLink.LinkClicked
-        FormerPage = 99
+        FormerPage = scrMenu
         Me.Close()
     End Sub
 
@@ -425,9 +425,9 @@ Public Class frmShipmentSearch
         Select Case FormerPage
             Case 2, 3
                 frmShipmentInput.Show()
-            Case 5
+            Case scrShipmentSearch
                 frmPrintLabel.Show()
-            Case 99
+            Case scrMenu
                 frmMenu.Show()
         End Select
     End Sub
