@@ -10,7 +10,7 @@ Friend Class clsTextBoxJapanese
 	Public WithEvents TextBox As System.Windows.Forms.TextBox
 	
 	Private Sub TextBox_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TextBox.Enter
-		TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(&HC0FFFF)
+		TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(TEXT_BOX_FOCUS_COLOR)
 		TextBox.SelectionStart = VB.Len(TextBox.Text)
 	End Sub
 	
@@ -18,12 +18,12 @@ Friend Class clsTextBoxJapanese
 		Select Case VB.Mid(TextBox.Tag, 2, 1)
 			Case "M"
 				If VB.Len(TextBox.Text) = 0 Then
-					TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(&HC0C0FF)
+					TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(TEXT_BOX_MANDATORY_COLOR)
 				Else
-					TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(&HFFFFFF)
+					TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(TEXT_BOX_BACK_COLOR)
 				End If
 			Case Else
-				TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(&HFFFFFF)
+				TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(TEXT_BOX_BACK_COLOR)
 		End Select
 		
 		' The "*" rule is applied again on leave, so pasted text is also upper-cased.

@@ -11,7 +11,7 @@ Friend Class clsTextBoxNumeric
 	Public WithEvents TextBox As System.Windows.Forms.TextBox
 	
 	Private Sub TextBox_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TextBox.Enter
-		TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(&HC0FFFF)
+		TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(TEXT_BOX_FOCUS_COLOR)
 		TextBox.SelectionStart = 0
 		TextBox.SelectionLength = TextBox.TextLength
 	End Sub
@@ -48,12 +48,12 @@ Friend Class clsTextBoxNumeric
 		Select Case VB.Mid(TextBox.Tag, 2, 1)
 			Case "M"
 				If VB.Len(TextBox.Text) = 0 Then
-					TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(&HC0C0FF)
+					TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(TEXT_BOX_MANDATORY_COLOR)
 				Else
-					TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(&HFFFFFF)
+					TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(TEXT_BOX_BACK_COLOR)
 				End If
 			Case Else
-				TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(&HFFFFFF)
+				TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(TEXT_BOX_BACK_COLOR)
 		End Select
 	End Sub
 	

@@ -18,7 +18,7 @@ Friend Class clsTextBoxStandard
     Private regex As New Regex("^[0-9A-Za-z!@#%&*()+:""\-;',.\/_ ]+$")
 
     Private Sub TextBox_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TextBox.Enter
-		TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(&HC0FFFF)
+		TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(TEXT_BOX_FOCUS_COLOR)
 		TextBox.SelectionStart = VB.Len(TextBox.Text)
 	End Sub
 	
@@ -26,12 +26,12 @@ Friend Class clsTextBoxStandard
 		Select Case VB.Mid(TextBox.Tag, 2, 1)
 			Case "M"
 				If VB.Len(TextBox.Text) = 0 Then
-					TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(&HC0C0FF)
+					TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(TEXT_BOX_MANDATORY_COLOR)
 				Else
-					TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(&HFFFFFF)
+					TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(TEXT_BOX_BACK_COLOR)
 				End If
 			Case Else
-				TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(&HFFFFFF)
+				TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(TEXT_BOX_BACK_COLOR)
 		End Select
 		
 		If InStr(1, CStr(TextBox.Tag), "*", CompareMethod.Text) <= 0 Then
