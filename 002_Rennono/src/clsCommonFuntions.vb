@@ -164,7 +164,7 @@ Public Class clsCommonFuntions
             intLastColumn = sData.GetLength(1)
             ' Column titles are split on commas only, whatever separator the CSV path uses; their
             ' count need not match the data columns.
-            Dim uH As String() = strHeader.Split(","c)
+            Dim astrHeaderNames As String() = strHeader.Split(","c)
             Dim intHeaderindex = 0
             intMaxCount = Long.Parse(Me.GetConfigValue("max_count", "search_result", "value"))
             ' Same row cap as CreateCSV, read from the same config entry.
@@ -196,9 +196,9 @@ Public Class clsCommonFuntions
             End If
             ''Header column
             headerRow = sheet.CreateRow(intHeaderindex)
-            For column As Integer = 0 To uH.Length - 1
+            For column As Integer = 0 To astrHeaderNames.Length - 1
                 headerCell = headerRow.CreateCell(column)
-                headerCell.SetCellValue(uH(column))
+                headerCell.SetCellValue(astrHeaderNames(column))
             Next
 
             For row As Integer = 0 To intlastRow - 1

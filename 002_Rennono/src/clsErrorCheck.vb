@@ -265,7 +265,7 @@ Public Class clsErrorCheck
     Public Sub CheckConsigneePostalCode(ByRef strVal As String, ByVal strRefNo As String, ByVal intLineNoIN As Integer,
                          ByVal strKE1ID As String, ByRef strSqlErr As String, ByVal cDB As ADODB.Connection, ByVal strList As List(Of String), strShpDate As String)
         '20170908 zip code list
-        Dim strLanedAdd0001 As String = ""
+        Dim strZipNoHyphen As String = ""
 
 
         If DestinationCountry = "JP" Then
@@ -297,15 +297,15 @@ Public Class clsErrorCheck
             End If
             ' If DestinationCountry is JP and POSTAL CODE is exceeding 7 digits and convert with removing hyphen. 
             If strVal.Length > 7 Then
-                strLanedAdd0001 = strVal.Replace("-", "")
-                If strLanedAdd0001.Length < strVal.Length Then
+                strZipNoHyphen = strVal.Replace("-", "")
+                If strZipNoHyphen.Length < strVal.Length Then
                     strSqlErr = strSqlErr + "INSERT INTO tmpImportErrorT (ShipperID,LineNoIN,ReferenceNumberCH, ShipDateCH, StructureKE1ID,ErrorMessageCH,ErrorTypeCH,LogNameCH) "
                     strSqlErr += "VALUES (^^" & clsSystemYSHIP.ShipperID & "^^,^^" & intLineNoIN & "^^,N^^" & strRefNo & "^^,^^" & strShpDate & "^^,^^"
-                    strSqlErr += strKE1ID & "^^,^^[" & strVal & "] was converted into [" & strLanedAdd0001 & "]^^,^^1^^,^^" & clsSystemYSHIP.WSIDCH & "^^);"
+                    strSqlErr += strKE1ID & "^^,^^[" & strVal & "] was converted into [" & strZipNoHyphen & "]^^,^^1^^,^^" & clsSystemYSHIP.WSIDCH & "^^);"
                 End If
                 ' If POSTAL CODE is not 7 digits after removing hyphen, 9999999 is set as a default value. 
-                If strLanedAdd0001.Length = 7 Then
-                    If Not IsNumberCheck(strLanedAdd0001) Then
+                If strZipNoHyphen.Length = 7 Then
+                    If Not IsNumberCheck(strZipNoHyphen) Then
                         strSqlErr = strSqlErr + "INSERT INTO tmpImportErrorT (ShipperID,LineNoIN,ReferenceNumberCH, ShipDateCH, StructureKE1ID,ErrorMessageCH,ErrorTypeCH,LogNameCH) "
                         strSqlErr += "VALUES (^^" & clsSystemYSHIP.ShipperID & "^^,^^" & intLineNoIN & "^^,N^^" & strRefNo & "^^,^^" & strShpDate & "^^,^^"
                         strSqlErr += strKE1ID & "^^,^^The input POSTAL CODE is not correct. It converts it into 9999999.^^,^^1^^,^^" & clsSystemYSHIP.WSIDCH & "^^);"
@@ -320,7 +320,7 @@ Public Class clsErrorCheck
                             strVal = "9999999"
                             Exit Sub
                         Else
-                            strVal = strLanedAdd0001
+                            strVal = strZipNoHyphen
                         End If
                     End If
                 Else

@@ -354,7 +354,7 @@ Public Class frmBackupReload
         Dim strMsg As String = ""
         Dim db2 As YSHIPDB
         Dim transcation As SqlClient.SqlTransaction = Nothing
-        Dim lngNull As Integer
+        Dim intAnswer As Integer
         Dim strBackupFilePath As String = ""
         Dim strBackupFileLogPath As String = ""
 
@@ -372,10 +372,10 @@ Public Class frmBackupReload
                 reload_me()
                 Exit Sub
             End If
-            lngNull = MessageBox.Show("Are you sure to delete the selected backup log?", "Warning", MessageBoxButtons.YesNoCancel)
+            intAnswer = MessageBox.Show("Are you sure to delete the selected backup log?", "Warning", MessageBoxButtons.YesNoCancel)
             ' Only Yes continues. DialogResult and MsgBoxResult share the numeric values for
             ' Cancel and No.
-            If lngNull = MsgBoxResult.Cancel Or lngNull = DialogResult.No Then
+            If intAnswer = MsgBoxResult.Cancel Or intAnswer = DialogResult.No Then
                 reload_me()
                 Exit Sub
             End If

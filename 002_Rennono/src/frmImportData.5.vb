@@ -234,13 +234,13 @@ Partial Public Class frmImportData
         Dim strResults(,) As String = {}
         Dim lngRecordCount As Integer = 0
         Dim lngColumnCount As Integer = 0
-        Dim rsAt017 As Recordset = Nothing
+        Dim rsHeader As Recordset = Nothing
         Dim intHeaderID As Integer = 0
 
         sysDB = New YSHIPDB
 
         strSQL = ""
-        rsAt017 = Nothing
+        rsHeader = Nothing
         intHeaderID = 0
         Try
 
@@ -253,11 +253,11 @@ Partial Public Class frmImportData
 
             strSQL = DBCONN.gCheckSQL(strSQL)
 
-            rsAt017 = CreatePatternNameCommand(sysDB.cDB, strSQL, strPatternName).Execute()
+            rsHeader = CreatePatternNameCommand(sysDB.cDB, strSQL, strPatternName).Execute()
 
-            If Not rsAt017 Is Nothing Then
+            If Not rsHeader Is Nothing Then
 
-                With rsAt017
+                With rsHeader
                     If Not (.BOF And .EOF) Then
                         .MoveFirst()
                         intHeaderID = DBCONN.gCheckNullNumeric(.Fields("MappingHeaderID"))

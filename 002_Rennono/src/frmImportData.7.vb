@@ -37,7 +37,7 @@ Partial Public Class frmImportData
         Dim packageFlg As Boolean = False
         Dim shipDate As String = ""
 
-        Dim referenceNo As String = ""
+        Dim strFieldValue As String = ""
         Dim itemValue As Short
         Dim detailLine As Integer = 0
         Dim strGrossWeight As String = ""
@@ -157,7 +157,7 @@ Partial Public Class frmImportData
                                     Case "ReferenceNumberCH"
                                         ' Field values are uppercased before they are checked and
                                         ' stored.
-                                        referenceNo = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
+                                        strFieldValue = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
                                         ' With the picker empty, the date comes from mobjShipment.
                                         ' If this line's ShipDateCH row has not been read yet,
                                         ' that is still the value an earlier line set.
@@ -167,19 +167,18 @@ Partial Public Class frmImportData
                                             shipDate = comFun.convertDateString(dtpShippingDate.Text, clsSystemYSHIP.DateFormat, "yyyyMMdd")
                                         End If
 
-                                        clsErrChk.CheckReferenceNo(referenceNo, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")), strErr, YSHIPDB.cDB, shipDate)
-                                        mobjShipment.ReferenceNumber = referenceNo
+                                        clsErrChk.CheckReferenceNo(strFieldValue, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")), strErr, YSHIPDB.cDB, shipDate)
+                                        mobjShipment.ReferenceNumber = strFieldValue
                                     Case "ShipDateCH"
                                         If Trim(dtpShippingDate.Text) = String.Empty Then
-                                            ' referenceNo is reused here to hold the date text.
-                                            referenceNo = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
+                                            strFieldValue = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
                                             ' This check takes the reference number from the
                                             ' subquery column, not from mobjShipment, because
                                             ' mobjShipment.ReferenceNumber is only this line's
                                             ' value once the ReferenceNumberCH row has been read.
-                                            clsErrChk.CheckDate(referenceNo, DBCONN.gCheckNull(.Fields("ReferenceNumberCH")), intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
+                                            clsErrChk.CheckDate(strFieldValue, DBCONN.gCheckNull(.Fields("ReferenceNumberCH")), intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
                                                 strErr)
-                                            mobjShipment.ShipDate = referenceNo
+                                            mobjShipment.ShipDate = strFieldValue
                                         Else
                                             ' A picker date replaces the file's ship date on every
                                             ' line, and the file's value is then neither checked
@@ -190,72 +189,72 @@ Partial Public Class frmImportData
                                     ' and ship date, which hold this line's values only if those
                                     ' rows were read earlier in the sort.
                                     Case "ShipmentTypeCH"
-                                        referenceNo = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
-                                        clsErrChk.CheckShipmentType(referenceNo, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")), strErr, mobjShipment.ShipDate)
-                                        mobjShipment.ShipmentType = referenceNo
+                                        strFieldValue = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
+                                        clsErrChk.CheckShipmentType(strFieldValue, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")), strErr, mobjShipment.ShipDate)
+                                        mobjShipment.ShipmentType = strFieldValue
                                     Case "HandlingTypeCH"
-                                        referenceNo = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
-                                        clsErrChk.CheckHandlingType(referenceNo, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")), strErr, mobjShipment.ShipDate)
-                                        mobjShipment.HandlingType = referenceNo
+                                        strFieldValue = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
+                                        clsErrChk.CheckHandlingType(strFieldValue, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")), strErr, mobjShipment.ShipDate)
+                                        mobjShipment.HandlingType = strFieldValue
 
                                     Case "ConsigneeNameCH"
-                                        referenceNo = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
-                                        clsErrChk.CheckConsigneeName(referenceNo, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")), strErr, mobjShipment.ShipDate)
-                                        mobjShipment.ConsigneeName = referenceNo
+                                        strFieldValue = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
+                                        clsErrChk.CheckConsigneeName(strFieldValue, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")), strErr, mobjShipment.ShipDate)
+                                        mobjShipment.ConsigneeName = strFieldValue
                                     Case "ConsigneeAddress1CH"
-                                        referenceNo = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
-                                        clsErrChk.CheckConsigneeAdd("SHIP TO ADDRESS1", referenceNo, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
+                                        strFieldValue = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
+                                        clsErrChk.CheckConsigneeAdd("SHIP TO ADDRESS1", strFieldValue, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
                                         strErr, mobjShipment.ShipDate)
-                                        mobjShipment.ConsigneeAddress1 = referenceNo
+                                        mobjShipment.ConsigneeAddress1 = strFieldValue
                                     Case "ConsigneeAddress2CH"
-                                        referenceNo = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
-                                        clsErrChk.CheckConsigneeAdd("SHIP TO ADDRESS2", referenceNo, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
+                                        strFieldValue = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
+                                        clsErrChk.CheckConsigneeAdd("SHIP TO ADDRESS2", strFieldValue, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
                                         strErr, mobjShipment.ShipDate)
-                                        mobjShipment.ConsigneeAddress2 = referenceNo
+                                        mobjShipment.ConsigneeAddress2 = strFieldValue
                                     Case "ConsigneeAddress3CH"
-                                        referenceNo = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
-                                        clsErrChk.CheckConsigneeAdd("SHIP TO ADDRESS3", referenceNo, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
+                                        strFieldValue = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
+                                        clsErrChk.CheckConsigneeAdd("SHIP TO ADDRESS3", strFieldValue, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
                                         strErr, mobjShipment.ShipDate)
-                                        mobjShipment.ConsigneeAddress3 = referenceNo
+                                        mobjShipment.ConsigneeAddress3 = strFieldValue
                                     Case "ConsigneeAddress4CH"
-                                        referenceNo = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
-                                        clsErrChk.CheckConsigneeAdd("SHIP TO ADDRESS4", referenceNo, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
+                                        strFieldValue = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
+                                        clsErrChk.CheckConsigneeAdd("SHIP TO ADDRESS4", strFieldValue, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
                                         strErr, mobjShipment.ShipDate)
-                                        mobjShipment.ConsigneeAddress4 = referenceNo
+                                        mobjShipment.ConsigneeAddress4 = strFieldValue
                                     Case "ConsigneePhoneCH"
-                                        referenceNo = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
-                                        clsErrChk.CheckConsigneePhone(referenceNo, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
+                                        strFieldValue = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
+                                        clsErrChk.CheckConsigneePhone(strFieldValue, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
                                         strErr, mobjShipment.ShipDate)
-                                        mobjShipment.ConsigneePhone = referenceNo
+                                        mobjShipment.ConsigneePhone = strFieldValue
                                     Case "ConsigneePostalCodeCH"
-                                        referenceNo = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
-                                        clsErrChk.CheckConsigneePostalCode(referenceNo, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
+                                        strFieldValue = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
+                                        clsErrChk.CheckConsigneePostalCode(strFieldValue, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
                                         strErr, YSHIPDB.cDB, zipcodeList, mobjShipment.ShipDate)
-                                        mobjShipment.ConsigneePostalCode = referenceNo
+                                        mobjShipment.ConsigneePostalCode = strFieldValue
                                     Case "ConsigneeKanaNameCH"
-                                        referenceNo = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
+                                        strFieldValue = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
                                         ' ChrW(12288) is the ideographic (full-width) space. It is
                                         ' turned into a plain space before the kana name is
                                         ' checked and stored.
-                                        referenceNo = referenceNo.Replace(ChrW(12288), " ")
-                                        clsErrChk.CheckConsigneeKanaName(referenceNo, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
+                                        strFieldValue = strFieldValue.Replace(ChrW(12288), " ")
+                                        clsErrChk.CheckConsigneeKanaName(strFieldValue, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
                                         strErr, mobjShipment.ShipDate)
-                                        mobjShipment.ConsigneeKanaName = referenceNo
+                                        mobjShipment.ConsigneeKanaName = strFieldValue
                                     Case "WeightUnitCH"
-                                        referenceNo = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
-                                        clsErrChk.CheckWeightUnit(referenceNo, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
+                                        strFieldValue = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
+                                        clsErrChk.CheckWeightUnit(strFieldValue, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
                                         strErr, mobjShipment.ShipDate, defaultWeightUnit)
-                                        mobjShipment.WeightUnit = referenceNo
+                                        mobjShipment.WeightUnit = strFieldValue
                                     Case "InvoiceCurrencyCH"
-                                        referenceNo = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
-                                        clsErrChk.CheckCurrency(referenceNo, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
+                                        strFieldValue = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
+                                        clsErrChk.CheckCurrency(strFieldValue, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
                                         strErr, currList, mobjShipment.ShipDate, defaultCurrency)
-                                        mobjShipment.InvoiceCurrency = referenceNo
+                                        mobjShipment.InvoiceCurrency = strFieldValue
                                     Case "PaymentTermCH"
-                                        referenceNo = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
-                                        clsErrChk.CheckPayTerm(referenceNo, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
+                                        strFieldValue = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
+                                        clsErrChk.CheckPayTerm(strFieldValue, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
                                         strErr, mobjShipment.ShipDate)
-                                        mobjShipment.PaymentTerm = referenceNo
+                                        mobjShipment.PaymentTerm = strFieldValue
                                     Case "AdvanceNoticeCH"
                                         strAdvanceNotice = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
                                         ' The StructureKE1ID of the advance notice field is kept
@@ -276,41 +275,41 @@ Partial Public Class frmImportData
                                         mobjShipment.AdvanceNotice = strAdvanceNotice
                                         mobjShipment.ConsigneeEmail = strConsigneeEmail
                                     Case "NotifyTypeCH"
-                                        referenceNo = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
+                                        strFieldValue = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
                                         ' The notify type check depends on the e-mail value
                                         ' already read for this line, or left from an earlier
                                         ' line.
-                                        clsErrChk.CheckNotifyType(referenceNo, strConsigneeEmail, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
+                                        clsErrChk.CheckNotifyType(strFieldValue, strConsigneeEmail, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
                                         strErr, mobjShipment.ShipDate)
-                                        mobjShipment.NotifyType = referenceNo
+                                        mobjShipment.NotifyType = strFieldValue
                                     Case "DeliveryTimeCH"
-                                        referenceNo = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
-                                        clsErrChk.CheckDeliveryTime(referenceNo, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
+                                        strFieldValue = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
+                                        clsErrChk.CheckDeliveryTime(strFieldValue, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
                                         strErr, mobjShipment.ShipDate)
-                                        mobjShipment.DeliveryTime = referenceNo
+                                        mobjShipment.DeliveryTime = strFieldValue
 
                                     Case "Remarks1CH"
-                                        referenceNo = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
-                                        clsErrChk.CheckRemarks("REMARK1", referenceNo, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
+                                        strFieldValue = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
+                                        clsErrChk.CheckRemarks("REMARK1", strFieldValue, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
                                         strErr, mobjShipment.ShipDate)
-                                        mobjShipment.Remarks1 = referenceNo
+                                        mobjShipment.Remarks1 = strFieldValue
                                     Case "Remarks2CH"
-                                        referenceNo = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
+                                        strFieldValue = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
                                         ' Remarks2 is checked against the payment term, so
                                         ' PaymentTermCH must be read earlier.
-                                        clsErrChk.CheckRemarks2("REMARK2", referenceNo, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
+                                        clsErrChk.CheckRemarks2("REMARK2", strFieldValue, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
                                         strErr, mobjShipment.ShipDate, mobjShipment.PaymentTerm)
-                                        mobjShipment.Remarks2 = referenceNo
+                                        mobjShipment.Remarks2 = strFieldValue
                                     Case "PackageNumberCH"
-                                        referenceNo = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
-                                        clsErrChk.CheckPackage(referenceNo, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
+                                        strFieldValue = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
+                                        clsErrChk.CheckPackage(strFieldValue, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
                                         strErr, YSHIPDB.cDB, withPackageName, mobjShipment.ShipDate)
-                                        mobjPackage.PackageNumber = referenceNo
+                                        mobjPackage.PackageNumber = strFieldValue
                                     Case "TrackingNumberCH"
-                                        referenceNo = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
-                                        clsErrChk.CheckTrackingNumber(referenceNo, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
+                                        strFieldValue = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
+                                        clsErrChk.CheckTrackingNumber(strFieldValue, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
                                         strErr, mobjShipment.ShipDate)
-                                        mobjPackage.TrackingNumber = referenceNo
+                                        mobjPackage.TrackingNumber = strFieldValue
 
                                     ' Gross weight is only held here. It is checked and stored
                                     ' with the VolumeWeightFL row, so a line with no
@@ -319,52 +318,52 @@ Partial Public Class frmImportData
                                         strGrossWeight = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
                                         strGrossWeightLine = DBCONN.gCheckNull(.Fields("StructureKE1ID"))
                                     Case "VolumeWeightFL"
-                                        referenceNo = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
-                                        clsErrChk.CheckWeight(strGrossWeight, strGrossWeightLine, referenceNo, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
+                                        strFieldValue = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
+                                        clsErrChk.CheckWeight(strGrossWeight, strGrossWeightLine, strFieldValue, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
                                         strErr, mobjShipment.ShipDate)
                                         mobjPackage.StrGrossWeight = strGrossWeight
-                                        mobjPackage.StrVolumeWeight = referenceNo
+                                        mobjPackage.StrVolumeWeight = strFieldValue
                                     Case "HandlingChargeFL"
-                                        referenceNo = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
-                                        clsErrChk.CheckHandlingCharge(referenceNo, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
+                                        strFieldValue = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
+                                        clsErrChk.CheckHandlingCharge(strFieldValue, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
                                         strErr, mobjShipment.ShipDate)
-                                        mobjPackage.StrHandlingCharge = referenceNo
+                                        mobjPackage.StrHandlingCharge = strFieldValue
                                     Case "ItemCH"
-                                        referenceNo = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
-                                        clsErrChk.CheckItem(referenceNo, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
+                                        strFieldValue = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
+                                        clsErrChk.CheckItem(strFieldValue, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
                                         strErr, mobjShipment.ShipDate)
-                                        mobjDetail.Item = referenceNo
+                                        mobjDetail.Item = strFieldValue
                                     Case "ItemNameCH"
-                                        referenceNo = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
-                                        clsErrChk.CheckItemName(referenceNo, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
+                                        strFieldValue = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
+                                        clsErrChk.CheckItemName(strFieldValue, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
                                         strErr, mobjShipment.ShipDate)
-                                        mobjDetail.ItemName = referenceNo
+                                        mobjDetail.ItemName = strFieldValue
                                     Case "CountryOfOriginCH"
-                                        referenceNo = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
-                                        clsErrChk.CheckOrigin(referenceNo, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
+                                        strFieldValue = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
+                                        clsErrChk.CheckOrigin(strFieldValue, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
                                         strErr, YSHIPDB.cDB, countryCodeList, mobjShipment.ShipDate)
-                                        mobjDetail.CountryOfOrigin = referenceNo
+                                        mobjDetail.CountryOfOrigin = strFieldValue
                                     Case "QuantityShippedIN"
-                                        referenceNo = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
-                                        clsErrChk.CheckPCS(referenceNo, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
+                                        strFieldValue = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
+                                        clsErrChk.CheckPCS(strFieldValue, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
                                         strErr, mobjShipment.ShipDate)
                                         ' The check only logs errors. CShort still throws on text
                                         ' that is not a number or is outside -32768 to 32767, and
                                         ' that exception ends the whole import through the Catch
                                         ' below. Fractions are rounded.
-                                        mobjDetail.QuantityShipped = CShort(referenceNo)
+                                        mobjDetail.QuantityShipped = CShort(strFieldValue)
                                     Case "UnitOfMeasureCH"
-                                        referenceNo = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
-                                        clsErrChk.CheckUnitOfMeasure(referenceNo, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
+                                        strFieldValue = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
+                                        clsErrChk.CheckUnitOfMeasure(strFieldValue, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
                                         strErr, mobjShipment.ShipDate)
-                                        mobjDetail.UnitOfMeasure = referenceNo
+                                        mobjDetail.UnitOfMeasure = strFieldValue
                                     Case "UnitPriceFL"
-                                        referenceNo = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
-                                        clsErrChk.CheckItemValue(referenceNo, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
+                                        strFieldValue = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
+                                        clsErrChk.CheckItemValue(strFieldValue, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
                                         strErr, mobjShipment.ShipDate)
                                         ' CDbl throws on non-numeric text, including an empty
                                         ' value, with the same effect as above.
-                                        mobjDetail.UnitPrice = CDbl(referenceNo)
+                                        mobjDetail.UnitPrice = CDbl(strFieldValue)
                                 End Select
                                 .MoveNext()
                             End While

@@ -305,7 +305,7 @@ Public Class frmImportResult
     'Delete all value of Delete button
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         Dim strSQL As String = ""
-        Dim lngCount As List(Of Integer) = New List(Of Integer)
+        Dim lstPackageID As List(Of Integer) = New List(Of Integer)
         Dim strErrMsg As String = ""
         Dim strErrorLog As String = ""
         Dim objYSHIPDB As New YSHIPDB(True)
@@ -364,14 +364,14 @@ Public Class frmImportResult
                                     If lngRecCnt > 1 Then
                                         .MoveFirst()
                                         While Not .EOF
-                                            'Get data from DetailLine and add value of packageID to lngCount List
+                                            'Get data from DetailLine and add value of packageID to lstPackageID List
                                             lngDtlLine = DBCONN.gCheckNullNumeric(.Fields("LineNoIN"))
-                                            lngCount.Add(DBCONN.gCheckNullNumeric(.Fields("PackageID")))
+                                            lstPackageID.Add(DBCONN.gCheckNullNumeric(.Fields("PackageID")))
 
                                             ' Compare line no Value vs Line No. in Datagridview, remove lineno with the same value as dgv from lnglineCntlist
                                             If lngDtlLine = lngLineNoInList(i) Then
                                                 lngPkgID = DBCONN.gCheckNullNumeric(.Fields("PackageID"))
-                                                lngCount.Remove(lngPkgID)
+                                                lstPackageID.Remove(lngPkgID)
                                             End If
                                             .MoveNext()
                                         End While
@@ -437,7 +437,7 @@ Public Class frmImportResult
         Dim strSQL As String                                    'SQL文
         Dim cmnFunc As New clsCommonFuntions()                  'Set up variable cmnFunc for Clsass clsCommonFuntions 
         Dim bolPrtPreview As Boolean = chkPreview.Checked
-        Dim lngPkgID As List(Of String) = New List(Of String)
+        Dim lstPkgID As List(Of String) = New List(Of String)
 
         Try
             If GetConfigValue("net", "NetworkUsae", "value") = "0" Then
@@ -514,7 +514,7 @@ Public Class frmImportResult
                         'Get Package ID 
                         .MoveFirst()
                         While Not .EOF
-                            lngPkgID.Add(DBCONN.gCheckNullNumeric(.Fields("PackageID")).ToString)
+                            lstPkgID.Add(DBCONN.gCheckNullNumeric(.Fields("PackageID")).ToString)
                             .MoveNext()
                         End While
                     End If
@@ -532,19 +532,19 @@ Public Class frmImportResult
                     Exit Sub
                 End If
                 ' Package IDs go as one comma-separated string, such as "101,102,105".
-                Call frmPrint.BatchThermalPrint(String.Join(",", lngPkgID), chkPreview.Checked)
+                Call frmPrint.BatchThermalPrint(String.Join(",", lstPkgID), chkPreview.Checked)
             Else
                 'Laser Printer
                 If GetConfigValue("app", "PackingList", "value") = "true" Then
                     'Packing List is printed by Leaser Printer A4 Sze
-                    Call frmPrint.BatchLaserPackingList(String.Join(",", lngPkgID), chkPreview.Checked, GetConfigValue("app", "SortKey", "value"), GetConfigValue("app", "PrintOrder", "value"))
+                    Call frmPrint.BatchLaserPackingList(String.Join(",", lstPkgID), chkPreview.Checked, GetConfigValue("app", "SortKey", "value"), GetConfigValue("app", "PrintOrder", "value"))
                 Else
                     ' On the laser label path the user picks the position on the sheet where
                     ' printing starts.
                     Dim frm = New frmChoosePrintStartPosition()
                     frm.ShowDialog()
                     If frm.btnOK.DialogResult = DialogResult.OK Then
-                        Call frmPrint.BatchLaserPrint(frm.Position, String.Join(",", lngPkgID), chkPreview.Checked)
+                        Call frmPrint.BatchLaserPrint(frm.Position, String.Join(",", lstPkgID), chkPreview.Checked)
                     End If
                 End If
             End If
@@ -1096,7 +1096,7 @@ Public Class frmImportResult
         Dim mstrUpdSql As String = ""                'SQL文
         Dim mstrErrLog As String = ""                'エラーログ
         Dim mrsData As ADODB.Recordset = Nothing     'レコードセット
-        Dim mlngCount As Integer
+        Dim lngAddressID As Integer
         Dim mstrLanguage As String
 
         If strFlag = "1" Then 'Copy data to Consignee Master
@@ -1138,13 +1138,13 @@ Public Class frmImportResult
                             If DBCONN.gADOMakeRecordset(cDB, mrsData, mstrSQL, False, False) = True Then
                                 If mrsData.BOF = False Or mrsData.EOF = False Then
                                     'データあり
-                                    mlngCount = DBCONN.gCheckNull(mrsData.Fields("LastInsertID"))
+                                    lngAddressID = DBCONN.gCheckNull(mrsData.Fields("LastInsertID"))
                                 End If
                             End If
 
                             mstrSQL = "INSERT INTO ConsigneeT (AddressID, ShipperID, ConsigneeNameCH, ConsigneeKanaNameCH, LanguageTypeCH, "
                             mstrSQL &= "EmailTypeCH, CreatorNameCH,CreatedDT,DeletionTimeCH,LogNameCH) "
-                            mstrSQL &= "VALUES(^^" & mlngCount & "^^,^^" & clsSystemYSHIP.ShipperID & "^^,?,"
+                            mstrSQL &= "VALUES(^^" & lngAddressID & "^^,^^" & clsSystemYSHIP.ShipperID & "^^,?,"
                             mstrSQL &= "?,^^" & mstrLanguage & "^^,"
                             mstrSQL &= "?,^^" & clsSystemYSHIP.WSIDCH & "^^, getDate() ,^^^^,^^" & clsSystemYSHIP.WSIDCH & "^^) "
                             ' The values follow the "?" order: name, kana name, then NotifyType,
@@ -1153,7 +1153,7 @@ Public Class frmImportResult
                         Else
                             ' Only the address of the first match is updated. Name, phone and
                             ' postal code stay as they are, since they are the match keys.
-                            mlngCount = DBCONN.gCheckNull(mrsData.Fields("AddressID"))
+                            lngAddressID = DBCONN.gCheckNull(mrsData.Fields("AddressID"))
                             'Update Address
                             mstrUpdSql = "UPDATE AddressT "
                             mstrUpdSql &= "SET Address1CH = ?,"
@@ -1162,7 +1162,7 @@ Public Class frmImportResult
                             mstrUpdSql &= "Address4CH = ?,"
                             mstrUpdSql &= "EMailCH = ?,"
                             mstrUpdSql &= "CountryCH = ^^" & clsSystemYSHIP.DestinationCountry & "^^ "
-                            mstrUpdSql &= " WHERE AddressID = " & mlngCount
+                            mstrUpdSql &= " WHERE AddressID = " & lngAddressID
                             CreateCommand(cDB, mstrUpdSql, mobjShipment.ConsigneeAddress1, mobjShipment.ConsigneeAddress2, mobjShipment.ConsigneeAddress3, mobjShipment.ConsigneeAddress4, mobjShipment.ConsigneeEmail).Execute()
                         End If
                     End With
@@ -1181,7 +1181,6 @@ Public Class frmImportResult
     ''' </summary>
     Friend Sub UpdateItemMaster(ByVal mobjDetail As clsDetail, ByVal cDB As ADODB.Connection, ByVal strFlag As String)
         Dim mblnSts As Boolean = False               '処理結果
-        Dim mlngCount As Integer
         Dim mstrSQL As String = ""                   'SQL文
         Dim mstrErrLog As String = ""                'エラーログ
         Dim mrsData As ADODB.Recordset = Nothing     'レコードセット

@@ -170,7 +170,7 @@ Public Class frmItemMasterSelect
         Dim blnOpen As Boolean = False
         Dim rsA As ADODB.Recordset = Nothing
         Dim yDB As YSHIPDB_Common.YSHIPDB = New YSHIPDB_Common.YSHIPDB(True)
-        Dim strShipperID As Integer = 0
+        Dim intShipperID As Integer = 0
         Dim strSQL As String = ""
         Dim dctKeyList As New Dictionary(Of String, String)
         Dim dctWhere As New Dictionary(Of String, String)
@@ -204,13 +204,13 @@ Public Class frmItemMasterSelect
                     dctKeyList.Add(0, "")
                     While Not .EOF
                         intCnt = intCnt + 1
-                        strShipperID = DBCONN.gCheckNullNumeric(.Fields("ShipperID"))
+                        intShipperID = DBCONN.gCheckNullNumeric(.Fields("ShipperID"))
                         Dim strHalf As String = String.Concat(
                                             DBCONN.gCheckNull(.Fields("ShipperCH")), " / ",
                                             DBCONN.gCheckNull(.Fields("ShipperNameCH")), " - ",
                                             DBCONN.gCheckNull(.Fields("DestinationCountryCH")))
-                        dctKeyList.Add(strShipperID.ToString, strHalf)
-                        If DBCONN.gCheckNullNumeric(ShipperID) = strShipperID Then
+                        dctKeyList.Add(intShipperID.ToString, strHalf)
+                        If DBCONN.gCheckNullNumeric(ShipperID) = intShipperID Then
                             ' intCnt counts from 1, so it matches the combo position after the
                             ' blank entry. If no row matches ShipperID, the index stays 0 (all
                             ' shippers).

@@ -285,7 +285,7 @@ Public Class frmMenu
                 Exit Sub
             End If
 
-            Dim TestString As String = ""
+            Dim strShipperText As String = ""
             Dim dic As New Dictionary(Of String, String)()
             Dim i As Integer
             ' Key "0" is the placeholder that SelectedIndex 0 refers to.
@@ -294,11 +294,11 @@ Public Class frmMenu
                 ' The CODE / NAME - COUNTRY format is parsed back in
                 ' cmbShipper_SelectedIndexChanged and CheckUsingJPN, so the separators must stay.
                 ' The country part is not trimmed.
-                TestString = Trim(aryRsData(i, 1)) & " / " & Trim(aryRsData(i, 2)) & " - " & aryRsData(i, 3)
+                strShipperText = Trim(aryRsData(i, 1)) & " / " & Trim(aryRsData(i, 2)) & " - " & aryRsData(i, 3)
                 ' A repeated ShipperID makes Add throw. The Catch then shows the message and the
                 ' list stays unbound.
-                dic.Add(aryRsData(i, 0), TestString)
-                TestString = ""
+                dic.Add(aryRsData(i, 0), strShipperText)
+                strShipperText = ""
             Next
             cmbShipper.DataSource = New BindingSource(dic, Nothing)
             cmbShipper.DisplayMember = "Value"

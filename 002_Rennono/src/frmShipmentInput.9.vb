@@ -197,7 +197,7 @@ Partial Public Class frmShipmentInput
     End Sub
     '個数が選択された場合に、選択された個数の明細のみ表示する
     Public Sub dispItem(ByVal ablnDspFlg As Boolean)
-        Dim lngPackID As String = ""
+        Dim strPackageNo As String = ""
         Dim drvttmp As DataGridViewRow
 
         ' With no package rows the ID stays "", so only items with an empty package ID remain
@@ -205,7 +205,7 @@ Partial Public Class frmShipmentInput
         If dgvPackage.RowCount > 0 Then
             '現在選択されている個数の明細を表示する
             '選択行が無い場合は、表示なし
-            lngPackID = dgvPackage.CurrentRow.Cells(1).Value
+            strPackageNo = dgvPackage.CurrentRow.Cells(1).Value
         End If
 
         For Each drvttmp In dgvItem.Rows
@@ -215,7 +215,7 @@ Partial Public Class frmShipmentInput
             Else
                 ' Item column 9 holds the package ID and is compared with column 1 of the current
                 ' package row. Only lines of that package stay visible.
-                If lngPackID <> drvttmp.Cells(9).Value Then
+                If strPackageNo <> drvttmp.Cells(9).Value Then
                     drvttmp.Visible = False
                 Else
                     drvttmp.Visible = True
