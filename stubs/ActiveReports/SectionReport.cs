@@ -151,7 +151,7 @@ namespace GrapeCity.ActiveReports
 
     class Field
     {
-        internal readonly string Text0, DataField, Format;
+        internal readonly string FixedText, DataField, Format;
         internal readonly RectangleF Box;
         internal readonly float FontSize;
         internal readonly FontStyle Style;
@@ -159,7 +159,7 @@ namespace GrapeCity.ActiveReports
 
         internal Field(XmlElement t)
         {
-            Text0 = t.GetAttribute("Text");
+            FixedText = t.GetAttribute("Text");
             DataField = t.GetAttribute("DataField");
             Format = t.GetAttribute("OutputFormat");
             Box = new RectangleF(SectionReport.Num(t, "Left", 0), SectionReport.Num(t, "Top", 0),
@@ -173,7 +173,7 @@ namespace GrapeCity.ActiveReports
         internal float Left => Box.Left;
         internal float Top => Box.Top;
 
-        internal string Value(DataRow r) => DataField.Length == 0 ? Text0 : r == null ? "" : Text(r, DataField, Format);
+        internal string Value(DataRow r) => DataField.Length == 0 ? FixedText : r == null ? "" : Text(r, DataField, Format);
 
         // A field the row lacks prints blank; text columns lose their padding.
         internal static string Text(DataRow r, string column, string format = "")

@@ -29,7 +29,7 @@ class Session
 
     readonly Stream net;
     MySqlConnection my;
-    MemoryStream o = new();
+    MemoryStream response = new();
     int packetSize = 4096, lastDone = -1;
     uint tdsVersion = 0x74000004;
     string database = "", loginDb = "master";
@@ -64,7 +64,7 @@ class Session
             {
                 var (type, status, data) = Read();
                 if (data == null) break;
-                o = new MemoryStream();
+                response = new MemoryStream();
                 lastDone = -1;
                 LastError = null;
                 if ((status & 0x18) != 0 && my != null) Reset((status & 0x08) != 0);
@@ -117,10 +117,10 @@ class Session
         return true;
     }
 
-    // Sends the response built in o as tabular-result packets; the last DONE says no more follows.
+    // Sends what is built in response as tabular-result packets; the last DONE says no more follows.
     void Send()
     {
-        var data = o.ToArray();
+        var data = response.ToArray();
         if (lastDone >= 0) data[lastDone] &= 0xFE;
         int max = packetSize - 8, n = 0;
         byte id = 1;
@@ -150,7 +150,7 @@ class Session
             off += value.Length;
         }
         U8(0xFF);
-        foreach (var (_, value) in options) o.Write(value);
+        foreach (var (_, value) in options) response.Write(value);
     }
 
     bool Login(byte[] d)
@@ -178,7 +178,7 @@ class Session
         U8(1);
         U8((byte)(tdsVersion >> 24)); U8((byte)(tdsVersion >> 16)); U8((byte)(tdsVersion >> 8)); U8((byte)tdsVersion);
         BVarchar("Microsoft SQL Server");
-        o.Write(new byte[] { 11, 0, 0, 0 });
+        response.Write(new byte[] { 11, 0, 0, 0 });
         End(at);
         EnvChange(4, packetSize.ToString(CultureInfo.InvariantCulture), "4096");
         Done(0, 0, 0, false);
@@ -283,9 +283,9 @@ class Session
     bool Statement(List<Tok> st, IDictionary<string, Param> prms, bool inProc)
     {
         string w0 = st[0].Upper;
-        var words = st.Where(x => x.Kind != K.Space).ToList();
+        var words = st.Where(x => x.Kind != TokenKind.Space).ToList();
         string w1 = words.Count > 1 ? words[1].Upper : "";
-        long mark = o.Length;
+        long mark = response.Length;
         try
         {
             switch (w0)
@@ -326,8 +326,8 @@ class Session
                     using (var cmd = new MySqlCommand($"SELECT CASE WHEN {cond} THEN 1 ELSE 0 END", my))
                         if (Convert.ToInt32(cmd.ExecuteScalar()) == 1) return Statement(st.GetRange(g, st.Count - g), prms, inProc);
                     break;
-                case "EXEC" or "EXECUTE" when words.Count > 1 && words.Skip(1).FirstOrDefault(x => !x.Is("(")).Kind == K.Str:
-                    return Batch(words.Skip(1).First(x => x.Kind == K.Str).Text, prms, inProc);
+                case "EXEC" or "EXECUTE" when words.Count > 1 && words.Skip(1).FirstOrDefault(x => !x.Is("(")).Kind == TokenKind.Str:
+                    return Batch(words.Skip(1).First(x => x.Kind == TokenKind.Str).Text, prms, inProc);
                 default:
                     Query(st, prms, inProc);
                     return true;
@@ -337,7 +337,7 @@ class Session
         }
         catch (Exception e)
         {
-            o.SetLength(mark); // drops a result set cut short
+            response.SetLength(mark); // drops a result set cut short
             if (lastDone >= mark) lastDone = -1;
             Fail(e, inProc);
             return false;
@@ -345,7 +345,7 @@ class Session
     }
 
     // The path after DISK =, with the program's backslashes made into slashes.
-    static string Disk(List<Tok> words) => words.SkipWhile(x => !x.Is("DISK")).First(x => x.Kind == K.Str).Text.Replace('\\', '/');
+    static string Disk(List<Tok> words) => words.SkipWhile(x => !x.Is("DISK")).First(x => x.Kind == TokenKind.Str).Text.Replace('\\', '/');
 
     void Query(List<Tok> st, IDictionary<string, Param> prms, bool inProc)
     {
@@ -423,7 +423,7 @@ class Session
 
     // ---- Results ----
 
-    enum CT { Int4, Int8, Bit, Flt4, Flt8, Dec, Date, NVar, NMax, BMax }
+    enum ColumnType { Int4, Int8, Bit, Flt4, Flt8, Dec, Date, NVar, NMax, BMax }
 
     void Rows(MySqlDataReader r, bool inProc)
     {
@@ -436,7 +436,7 @@ class Session
             rows.Add(v);
         }
         int n = r.FieldCount;
-        var types = new CT[n];
+        var types = new ColumnType[n];
         var sizes = new int[n];
         U8(0x81);
         U16(n);
@@ -446,37 +446,37 @@ class Session
             var ft = r.GetFieldType(i);
             int col = i;
             bool computed = string.IsNullOrEmpty(c.BaseTableName);
-            types[i] = c.ProviderType == MySqlDbType.Bit ? (c.ColumnSize == 1 ? CT.Bit : CT.Int8)
-                : ft == typeof(bool) ? CT.Bit
-                : ft == typeof(int) || ft == typeof(short) || ft == typeof(ushort) || ft == typeof(sbyte) || ft == typeof(byte) ? CT.Int4
-                : ft == typeof(long) || ft == typeof(uint) || ft == typeof(ulong) ? (computed && rows.All(x => x[col] is DBNull || Convert.ToDecimal(x[col]) is >= int.MinValue and <= int.MaxValue) ? CT.Int4 : CT.Int8)
-                : ft == typeof(double) ? CT.Flt8
-                : ft == typeof(float) ? CT.Flt4
-                : ft == typeof(decimal) ? CT.Dec
-                : ft == typeof(DateTime) ? CT.Date
-                : ft == typeof(byte[]) ? CT.BMax
-                : CT.NVar;
-            if (types[i] == CT.NVar)
+            types[i] = c.ProviderType == MySqlDbType.Bit ? (c.ColumnSize == 1 ? ColumnType.Bit : ColumnType.Int8)
+                : ft == typeof(bool) ? ColumnType.Bit
+                : ft == typeof(int) || ft == typeof(short) || ft == typeof(ushort) || ft == typeof(sbyte) || ft == typeof(byte) ? ColumnType.Int4
+                : ft == typeof(long) || ft == typeof(uint) || ft == typeof(ulong) ? (computed && rows.All(x => x[col] is DBNull || Convert.ToDecimal(x[col]) is >= int.MinValue and <= int.MaxValue) ? ColumnType.Int4 : ColumnType.Int8)
+                : ft == typeof(double) ? ColumnType.Flt8
+                : ft == typeof(float) ? ColumnType.Flt4
+                : ft == typeof(decimal) ? ColumnType.Dec
+                : ft == typeof(DateTime) ? ColumnType.Date
+                : ft == typeof(byte[]) ? ColumnType.BMax
+                : ColumnType.NVar;
+            if (types[i] == ColumnType.NVar)
             {
                 sizes[i] = Math.Max(c.ColumnSize ?? 1, rows.Select(x => Text(x[col])?.Length ?? 1).DefaultIfEmpty(1).Max());
-                if (sizes[i] > 4000) types[i] = CT.NMax;
+                if (sizes[i] > 4000) types[i] = ColumnType.NMax;
             }
             int precision = Math.Clamp(c.NumericPrecision ?? 18, 1, 38);
-            if (types[i] == CT.Dec) sizes[i] = precision << 8 | Math.Min(c.NumericScale ?? 0, precision);
+            if (types[i] == ColumnType.Dec) sizes[i] = precision << 8 | Math.Min(c.NumericScale ?? 0, precision);
             I32(0);
             U16(1); // nullable: SqlClient reads a NOT NULL column's value as its fixed-length type
             switch (types[i])
             {
-                case CT.Int4: U8(0x26); U8(4); break;
-                case CT.Int8: U8(0x26); U8(8); break;
-                case CT.Bit: U8(0x68); U8(1); break;
-                case CT.Flt4: U8(0x6D); U8(4); break;
-                case CT.Flt8: U8(0x6D); U8(8); break;
-                case CT.Dec: U8(0x6A); U8(17); U8((byte)(sizes[i] >> 8)); U8((byte)sizes[i]); break;
-                case CT.Date: U8(0x6F); U8(8); break;
-                case CT.NVar: U8(0xE7); U16(sizes[i] * 2); o.Write(Collation); break;
-                case CT.NMax: U8(0xE7); U16(0xFFFF); o.Write(Collation); break;
-                case CT.BMax: U8(0xA5); U16(0xFFFF); break;
+                case ColumnType.Int4: U8(0x26); U8(4); break;
+                case ColumnType.Int8: U8(0x26); U8(8); break;
+                case ColumnType.Bit: U8(0x68); U8(1); break;
+                case ColumnType.Flt4: U8(0x6D); U8(4); break;
+                case ColumnType.Flt8: U8(0x6D); U8(8); break;
+                case ColumnType.Dec: U8(0x6A); U8(17); U8((byte)(sizes[i] >> 8)); U8((byte)sizes[i]); break;
+                case ColumnType.Date: U8(0x6F); U8(8); break;
+                case ColumnType.NVar: U8(0xE7); U16(sizes[i] * 2); response.Write(Collation); break;
+                case ColumnType.NMax: U8(0xE7); U16(0xFFFF); response.Write(Collation); break;
+                case ColumnType.BMax: U8(0xA5); U16(0xFFFF); break;
             }
             string name = c.ColumnName ?? "";
             BVarchar(name.Length > 128 ? name[..128] : name);
@@ -491,26 +491,26 @@ class Session
 
     static string Text(object v) => v is DBNull ? null : v is string s ? s : Convert.ToString(v, CultureInfo.InvariantCulture);
 
-    void Cell(CT type, int size, object v)
+    void Cell(ColumnType type, int size, object v)
     {
         bool nul = v is DBNull;
         switch (type)
         {
-            case CT.Int4: U8(nul ? 0 : 4); if (!nul) I32(Convert.ToInt32(v)); break;
-            case CT.Int8: U8(nul ? 0 : 8); if (!nul) o.Write(BitConverter.GetBytes(v is ulong u ? unchecked((long)u) : Convert.ToInt64(v))); break;
-            case CT.Bit: U8(nul ? 0 : 1); if (!nul) U8(Convert.ToBoolean(v) ? 1 : 0); break;
-            case CT.Flt4: U8(nul ? 0 : 4); if (!nul) o.Write(BitConverter.GetBytes(Convert.ToSingle(v))); break;
-            case CT.Flt8: U8(nul ? 0 : 8); if (!nul) o.Write(BitConverter.GetBytes(Convert.ToDouble(v))); break;
-            case CT.Dec:
+            case ColumnType.Int4: U8(nul ? 0 : 4); if (!nul) I32(Convert.ToInt32(v)); break;
+            case ColumnType.Int8: U8(nul ? 0 : 8); if (!nul) response.Write(BitConverter.GetBytes(v is ulong u ? unchecked((long)u) : Convert.ToInt64(v))); break;
+            case ColumnType.Bit: U8(nul ? 0 : 1); if (!nul) U8(Convert.ToBoolean(v) ? 1 : 0); break;
+            case ColumnType.Flt4: U8(nul ? 0 : 4); if (!nul) response.Write(BitConverter.GetBytes(Convert.ToSingle(v))); break;
+            case ColumnType.Flt8: U8(nul ? 0 : 8); if (!nul) response.Write(BitConverter.GetBytes(Convert.ToDouble(v))); break;
+            case ColumnType.Dec:
                 U8(nul ? 0 : 17);
                 if (nul) break;
                 var (negative, magnitude) = Scaled((decimal)v, size & 0xFF);
                 U8(negative ? 0 : 1);
                 var bytes = magnitude.ToByteArray(true, false);
-                o.Write(bytes);
-                o.Write(new byte[16 - bytes.Length]);
+                response.Write(bytes);
+                response.Write(new byte[16 - bytes.Length]);
                 break;
-            case CT.Date:
+            case ColumnType.Date:
                 U8(nul ? 0 : 8);
                 if (nul) break;
                 var d = (DateTime)v;
@@ -521,17 +521,17 @@ class Session
                 I32(days);
                 I32((int)ticks);
                 break;
-            case CT.NVar:
+            case ColumnType.NVar:
                 if (nul) { U16(0xFFFF); break; }
                 var s = Encoding.Unicode.GetBytes(Text(v));
                 U16(s.Length);
-                o.Write(s);
+                response.Write(s);
                 break;
             default:
-                if (nul) { o.Write(BitConverter.GetBytes(ulong.MaxValue)); break; }
+                if (nul) { response.Write(BitConverter.GetBytes(ulong.MaxValue)); break; }
                 var b = v as byte[] ?? Encoding.Unicode.GetBytes(Text(v));
-                o.Write(BitConverter.GetBytes((ulong)b.Length));
-                if (b.Length > 0) { I32(b.Length); o.Write(b); }
+                response.Write(BitConverter.GetBytes((ulong)b.Length));
+                if (b.Length > 0) { I32(b.Length); response.Write(b); }
                 I32(0);
                 break;
         }
@@ -667,27 +667,27 @@ class Session
 
     // ---- Tokens ----
 
-    void U8(int v) => o.WriteByte((byte)v);
+    void U8(int v) => response.WriteByte((byte)v);
     void U16(int v) { U8(v); U8(v >> 8); }
-    void I32(int v) => o.Write(BitConverter.GetBytes(v));
+    void I32(int v) => response.Write(BitConverter.GetBytes(v));
 
     void BVarchar(string s)
     {
         U8(s.Length);
-        o.Write(Encoding.Unicode.GetBytes(s));
+        response.Write(Encoding.Unicode.GetBytes(s));
     }
 
     int Begin(byte token)
     {
         U8(token);
         U16(0);
-        return (int)o.Position;
+        return (int)response.Position;
     }
 
     void End(int at)
     {
-        var buf = o.GetBuffer();
-        int len = (int)o.Position - at;
+        var buf = response.GetBuffer();
+        int len = (int)response.Position - at;
         buf[at - 2] = (byte)len;
         buf[at - 1] = (byte)(len >> 8);
     }
@@ -705,8 +705,8 @@ class Session
     {
         int at = Begin(0xE3);
         U8(type);
-        U8(value.Length); o.Write(value);
-        U8(old.Length); o.Write(old);
+        U8(value.Length); response.Write(value);
+        U8(old.Length); response.Write(old);
         End(at);
     }
 
@@ -719,7 +719,7 @@ class Session
         U8(1);
         U8(severity);
         U16(message.Length);
-        o.Write(Encoding.Unicode.GetBytes(message));
+        response.Write(Encoding.Unicode.GetBytes(message));
         BVarchar("localhost");
         BVarchar("");
         I32(1);
@@ -730,9 +730,9 @@ class Session
     void Done(int status, int command, long count, bool inProc, byte token = 0)
     {
         U8(token != 0 ? token : inProc ? 0xFF : 0xFD);
-        lastDone = (int)o.Position;
+        lastDone = (int)response.Position;
         U16(status | 1);
         U16(command);
-        o.Write(BitConverter.GetBytes(count));
+        response.Write(BitConverter.GetBytes(count));
     }
 }

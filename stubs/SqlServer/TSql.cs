@@ -3,11 +3,11 @@ using System.Globalization;
 using System.Text;
 using System.Text.RegularExpressions;
 
-enum K { Space, Word, Str, Num, Ident, Op }
+enum TokenKind { Space, Word, Str, Num, Ident, Op }
 
-record struct Tok(K Kind, string Text)
+record struct Tok(TokenKind Kind, string Text)
 {
-    public bool Is(string word) => (Kind == K.Word || Kind == K.Op) && string.Equals(Text, word, StringComparison.OrdinalIgnoreCase);
+    public bool Is(string word) => (Kind == TokenKind.Word || Kind == TokenKind.Op) && string.Equals(Text, word, StringComparison.OrdinalIgnoreCase);
     public string Upper => Text.ToUpperInvariant();
 }
 
@@ -24,31 +24,31 @@ static class TSql
         {
             char c = s[i];
             int j = i + 1;
-            if (char.IsWhiteSpace(c)) { while (j < s.Length && char.IsWhiteSpace(s[j])) j++; Add(t, K.Space, " "); }
-            else if (c == '-' && At(s, j) == '-') { while (j < s.Length && s[j] != '\n') j++; Add(t, K.Space, " "); }
-            else if (c == '/' && At(s, j) == '*') { j = s.IndexOf("*/", j + 1, StringComparison.Ordinal); j = j < 0 ? s.Length : j + 2; Add(t, K.Space, " "); }
+            if (char.IsWhiteSpace(c)) { while (j < s.Length && char.IsWhiteSpace(s[j])) j++; Add(t, TokenKind.Space, " "); }
+            else if (c == '-' && At(s, j) == '-') { while (j < s.Length && s[j] != '\n') j++; Add(t, TokenKind.Space, " "); }
+            else if (c == '/' && At(s, j) == '*') { j = s.IndexOf("*/", j + 1, StringComparison.Ordinal); j = j < 0 ? s.Length : j + 2; Add(t, TokenKind.Space, " "); }
             else if (c == '\'' || ((c == 'N' || c == 'n') && At(s, j) == '\''))
             {
                 if (c != '\'') j++;
-                t.Add(new Tok(K.Str, Quoted(s, ref j, '\'')));
+                t.Add(new Tok(TokenKind.Str, Quoted(s, ref j, '\'')));
             }
-            else if (c == '[') t.Add(new Tok(K.Ident, Quoted(s, ref j, ']')));
-            else if (c == '"' || c == '`') t.Add(new Tok(K.Ident, Quoted(s, ref j, c)));
+            else if (c == '[') t.Add(new Tok(TokenKind.Ident, Quoted(s, ref j, ']')));
+            else if (c == '"' || c == '`') t.Add(new Tok(TokenKind.Ident, Quoted(s, ref j, c)));
             else if (char.IsDigit(c) || (c == '.' && char.IsDigit(At(s, j))))
             {
                 while (j < s.Length && (char.IsLetterOrDigit(s[j]) || s[j] == '.' || ((s[j] == '+' || s[j] == '-') && (s[j - 1] == 'e' || s[j - 1] == 'E')))) j++;
-                t.Add(new Tok(K.Num, s[i..j]));
+                t.Add(new Tok(TokenKind.Num, s[i..j]));
             }
             else if (char.IsLetter(c) || c == '_' || c == '@' || c == '#' || c == '$')
             {
                 while (j < s.Length && (char.IsLetterOrDigit(s[j]) || s[j] == '_' || s[j] == '@' || s[j] == '#' || s[j] == '$')) j++;
-                t.Add(new Tok(K.Word, s[i..j]));
+                t.Add(new Tok(TokenKind.Word, s[i..j]));
             }
             else
             {
                 string two = j < s.Length ? s.Substring(i, 2) : "";
                 if (two is "<=" or ">=" or "<>" or "!=" or "||") j++;
-                t.Add(new Tok(K.Op, s[i..j]));
+                t.Add(new Tok(TokenKind.Op, s[i..j]));
             }
             i = j;
         }
@@ -57,9 +57,9 @@ static class TSql
 
     static char At(string s, int i) => i < s.Length ? s[i] : '\0';
 
-    static void Add(List<Tok> t, K k, string text)
+    static void Add(List<Tok> t, TokenKind k, string text)
     {
-        if (t.Count == 0 || t[^1].Kind != K.Space) t.Add(new Tok(k, text));
+        if (t.Count == 0 || t[^1].Kind != TokenKind.Space) t.Add(new Tok(k, text));
     }
 
     // Reads a quoted run starting after the opening quote at j-1; a doubled closing quote stands for itself.
@@ -96,11 +96,11 @@ static class TSql
         Tok prev = default;
         foreach (var tok in t)
         {
-            if (tok.Kind == K.Space) { if (cur.Count > 0) cur.Add(tok); continue; }
+            if (tok.Kind == TokenKind.Space) { if (cur.Count > 0) cur.Add(tok); continue; }
             if (tok.Is("(")) depth++;
             if (tok.Is(")")) depth--;
             if (depth == 0 && tok.Is(";")) { Flush(); continue; }
-            if (depth == 0 && tok.Kind == K.Word)
+            if (depth == 0 && tok.Kind == TokenKind.Word)
             {
                 string w = tok.Upper;
                 if (head == null) head = w;
@@ -110,11 +110,11 @@ static class TSql
                     if (head == "IF") { head = w; split = false; }
                     else split = w switch
                     {
-                        "SELECT" => !(head == "INSERT" && !values) && !(prev.Kind == K.Word && prev.Upper is "UNION" or "ALL" or "EXCEPT" or "INTERSECT" or "AS"),
+                        "SELECT" => !(head == "INSERT" && !values) && !(prev.Kind == TokenKind.Word && prev.Upper is "UNION" or "ALL" or "EXCEPT" or "INTERSECT" or "AS"),
                         "SET" => !(head == "UPDATE" && !set),
                         "DROP" => head != "ALTER",
                         "EXEC" or "EXECUTE" => head != "INSERT",
-                        "IF" => !(prev.Kind == K.Word && prev.Upper is "TABLE" or "DATABASE" or "VIEW" or "INDEX" or "PROCEDURE" or "SCHEMA"),
+                        "IF" => !(prev.Kind == TokenKind.Word && prev.Upper is "TABLE" or "DATABASE" or "VIEW" or "INDEX" or "PROCEDURE" or "SCHEMA"),
                         _ => true,
                     };
                     if (split) { Flush(); head = w; }
@@ -130,7 +130,7 @@ static class TSql
 
         void Flush()
         {
-            while (cur.Count > 0 && cur[^1].Kind == K.Space) cur.RemoveAt(cur.Count - 1);
+            while (cur.Count > 0 && cur[^1].Kind == TokenKind.Space) cur.RemoveAt(cur.Count - 1);
             if (cur.Count > 0) all.Add(cur);
             cur = new List<Tok>();
             head = null; values = set = false; prev = default;
@@ -150,7 +150,7 @@ static class TSql
         {
             if (t[i].Is("(")) depth++;
             else if (t[i].Is(")")) depth--;
-            else if (depth == 0 && t[i].Kind == K.Word && StatementStart.Contains(t[i].Text)) return i;
+            else if (depth == 0 && t[i].Kind == TokenKind.Word && StatementStart.Contains(t[i].Text)) return i;
         }
         return -1;
     }
@@ -214,7 +214,7 @@ class Rewriter
                 string last = t[Prev(set)].Text;
                 bool inSource = false;
                 for (int i = from + 1; i < end; i = Skip(i) + 1)
-                    if ((t[i].Kind == K.Word || t[i].Kind == K.Ident) && string.Equals(t[i].Text, last, StringComparison.OrdinalIgnoreCase)
+                    if ((t[i].Kind == TokenKind.Word || t[i].Kind == TokenKind.Ident) && string.Equals(t[i].Text, last, StringComparison.OrdinalIgnoreCase)
                         && !t[Prev(i)].Is(".") && !(Next(i) >= 0 && t[Next(i)].Is("."))) inSource = true;
                 return "UPDATE " + (inSource ? "" : target + ", ") + Emit(from + 1, end).Trim() + " SET " + Emit(set + 1, from).Trim() + " " + Emit(end, t.Count);
             }
@@ -222,14 +222,14 @@ class Rewriter
         return Emit(0, t.Count).Trim();
     }
 
-    int Next(int i) { for (i++; i < t.Count; i++) if (t[i].Kind != K.Space) return i; return -1; }
-    int Prev(int i) { for (i--; i >= 0; i--) if (t[i].Kind != K.Space) return i; return -1; }
+    int Next(int i) { for (i++; i < t.Count; i++) if (t[i].Kind != TokenKind.Space) return i; return -1; }
+    int Prev(int i) { for (i--; i >= 0; i--) if (t[i].Kind != TokenKind.Space) return i; return -1; }
     int Skip(int i) => t[i].Is("(") && match[i] > i ? match[i] : i;
 
     // The first depth-0 occurrence of a keyword after position from and before to.
     int Find(int from, int to, string word)
     {
-        for (int i = from + 1; i < to; i = Skip(i) + 1) if (t[i].Kind == K.Word && t[i].Is(word)) return i;
+        for (int i = from + 1; i < to; i = Skip(i) + 1) if (t[i].Kind == TokenKind.Word && t[i].Is(word)) return i;
         return -1;
     }
 
@@ -276,22 +276,22 @@ class Rewriter
             string u = tok.Upper;
             switch (tok.Kind)
             {
-                case K.Space: sb.Append(' '); continue;
-                case K.Str: sb.Append(Str(tok.Text, i)); continue;
-                case K.Ident:
+                case TokenKind.Space: sb.Append(' '); continue;
+                case TokenKind.Str: sb.Append(Str(tok.Text, i)); continue;
+                case TokenKind.Ident:
                     if (u == "DBO" && nx >= 0 && t[nx].Is(".")) { i = nx; continue; }
                     sb.Append(TSql.QName(tok.Text)); continue;
-                case K.Op:
+                case TokenKind.Op:
                     if (tok.Is("(") && match[i] > i) { sb.Append('(').Append(Emit(i + 1, match[i])).Append(')'); i = match[i]; continue; }
                     if (tok.Is(".") && nx == i + 1 && t[nx].Is(".")) { sb.Append('.'); i = nx; continue; }
                     if (tok.Is("+")) { sb.Append(IsText(Prev(i), true) || IsText(nx, false) ? "||" : "+"); continue; }
                     sb.Append(tok.Text); continue;
-                case K.Num: sb.Append(tok.Text); continue;
+                case TokenKind.Num: sb.Append(tok.Text); continue;
             }
             // Words.
             if (u.StartsWith('@') && !u.StartsWith("@@") && prms != null && prms.TryGetValue(u, out var p)) { sb.Append(p.IsText ? Str(p.Literal[1..^1].Replace("''", "'"), i) : p.Literal); continue; }
             if (u == "DBO" && nx >= 0 && t[nx].Is(".")) { i = nx; continue; }
-            if (u == "TOP" && Prev(i) >= 0 && t[Prev(i)].Upper is "SELECT" or "DISTINCT" && nx >= 0 && (t[nx].Kind == K.Num || t[nx].Is("(")))
+            if (u == "TOP" && Prev(i) >= 0 && t[Prev(i)].Upper is "SELECT" or "DISTINCT" && nx >= 0 && (t[nx].Kind == TokenKind.Num || t[nx].Is("(")))
             {
                 limit = t[nx].Is("(") ? Emit(nx + 1, match[nx]) : t[nx].Text;
                 i = Skip(nx);
@@ -309,7 +309,7 @@ class Rewriter
                     "CHAR" or "NCHAR" when !ddl && a.Count == 1 => $"CHAR({Emit(a[0])} USING {(u == "CHAR" ? "utf8mb4" : "ucs2")})",
                     "CONVERT" when a.Count >= 2 => Convert(a[0], Emit(a[1]), a.Count > 2 ? Text(a[2]) : null),
                     "CAST" => Cast(a[0]),
-                    "FORMAT" when a.Count == 2 && t[Next(a[1].Item1 - 1)].Kind == K.Str => Format(Emit(a[0]), t[Next(a[1].Item1 - 1)].Text),
+                    "FORMAT" when a.Count == 2 && t[Next(a[1].Item1 - 1)].Kind == TokenKind.Str => Format(Emit(a[0]), t[Next(a[1].Item1 - 1)].Text),
                     "DB_ID" => $"(SELECT 1 FROM information_schema.SCHEMATA WHERE SCHEMA_NAME = {Emit(a[0])})",
                     "OBJECT_ID" => $"(SELECT 1 FROM information_schema.TABLES WHERE TABLE_SCHEMA = DATABASE() AND TABLE_NAME = {TSql.Lit(t[Next(nx)].Text.Split('.')[^1].Trim('[', ']'))})",
                     "IDENTITY" when ddl => " AUTO_INCREMENT",
@@ -355,12 +355,12 @@ class Rewriter
     bool IsText(int i, bool left)
     {
         if (i < 0) return false;
-        if (t[i].Kind == K.Str) return true;
-        if (t[i].Kind == K.Word && t[i].Text.StartsWith('@') && prms != null && prms.TryGetValue(t[i].Upper, out var p)) return p.IsText;
+        if (t[i].Kind == TokenKind.Str) return true;
+        if (t[i].Kind == TokenKind.Word && t[i].Text.StartsWith('@') && prms != null && prms.TryGetValue(t[i].Upper, out var p)) return p.IsText;
         int fn = i;
         if (left && t[i].Is(")") && match[i] >= 0) fn = Prev(match[i]);
         else if (left || Next(i) < 0 || !t[Next(i)].Is("(")) return false;
-        if (fn < 0 || t[fn].Kind != K.Word) return false;
+        if (fn < 0 || t[fn].Kind != TokenKind.Word) return false;
         if (TextFunctions.Contains(t[fn].Text)) return true;
         int open = Next(fn);
         if (t[fn].Is("CONVERT")) return IsTextType(Next(open));
@@ -433,8 +433,8 @@ class Rewriter
     bool DateColumn(int op)
     {
         int col = op < 0 ? -1 : Prev(op);
-        return col >= 0 && isDateColumn != null && t[op].Kind == K.Op && t[op].Text is "=" or "<" or ">" or "<=" or ">=" or "<>" or "!="
-            && (t[col].Kind == K.Word || t[col].Kind == K.Ident) && isDateColumn(t[col].Text);
+        return col >= 0 && isDateColumn != null && t[op].Kind == TokenKind.Op && t[op].Text is "=" or "<" or ">" or "<=" or ">=" or "<>" or "!="
+            && (t[col].Kind == TokenKind.Word || t[col].Kind == TokenKind.Ident) && isDateColumn(t[col].Text);
     }
 
     // A date written M/d/yyyy [h:mm[:ss] [AM|PM]], as SQL Server reads it, becomes yyyy-MM-dd HH:mm:ss.
