@@ -196,7 +196,6 @@ Public Class YSHIPDB
     Public Function writeErrorLog(ByVal sModuleName As String, ByVal sProcedureName As String,
         ByVal iErrorNumber As Integer, ByVal sErrorDescription As String,
         ByVal sErrorSource As String, ByVal sLogName As String, ByRef sErrorMsg As String) As Boolean
-        Dim isSuccess As Boolean
         ' The timestamp is 14 digits, from year to second.
         Dim nowDate As String = Date.Now.ToString("yyyyMMddHHmmss")
         Dim strSQL As String = "", WKstrSQL As String = ""
@@ -225,7 +224,6 @@ Public Class YSHIPDB
             Return False
         End Try
 
-        isSuccess = True
-        Return isSuccess
+        Return True
     End Function
 End Class

@@ -289,7 +289,7 @@ Public Class frmMenu
             Dim dic As New Dictionary(Of String, String)()
             Dim i As Integer
             ' Key "0" is the placeholder that SelectedIndex 0 refers to.
-            dic.Add(CStr(0), "Please Select your shipper from the drop down list")
+            dic.Add("0", "Please Select your shipper from the drop down list")
             For i = 0 To intData - 1
                 ' The CODE / NAME - COUNTRY format is parsed back in
                 ' cmbShipper_SelectedIndexChanged and CheckUsingJPN, so the separators must stay.
