@@ -116,9 +116,7 @@ Public Class BaseReportViewer
         Dim strSQL As String = ""
         Dim strErrMsg As String = ""
         Dim db As YSHIPDB_Common.YSHIPDB = New YSHIPDB_Common.YSHIPDB(True)
-        'ISSUE-29 13/12/2019 Start
         Dim rs As ADODB.Recordset = Nothing
-        'ISSUE-29 13/12/2019 End
         Try
             db.ConnectLocalDB()
             strSQL = "INSERT INTO ScanLogT (PackageID, ScanTimeCH,ClientNameCH,LogNameCH,LastUpdateDT) "

@@ -11,7 +11,6 @@ Public Class clsErrorCheck
         Dim blnReferenceNo As Boolean = False
 
         Try
-            '--START 20180626 issue #1274
             If strRefNo = "" Then
                 ' Missing Reference No
                 strSqlErr = strSqlErr & "INSERT INTO tmpImportErrorT (ShipperID,LineNoIN,ReferenceNumberCH, ShipDateCH, StructureKE1ID,ErrorMessageCH,ErrorTypeCH,LogNameCH) "
@@ -20,13 +19,10 @@ Public Class clsErrorCheck
 
                 Exit Sub
             End If
-            '--END 20180626
 
             ' Check Exist Reference No
             strSql = "SELECT * FROM ShipmentT WHERE ReferenceNumberCH = ^^" & strRefNo & "^^"
-            '--> 2018-03-13 #1102
             strSql &= " AND ShipperID  =^^" & clsSystemYSHIP.ShipperID & "^^ "
-            '<--
             '--Add shipdate 20180523.start
             If strShpDate <> "" Then
                 strSql &= " AND ShipDateCH = ^^" & strShpDate & "^^ "
@@ -202,7 +198,6 @@ Public Class clsErrorCheck
             End If
         Else
             If Not IsZenkakuCheck(strVal) Then
-                '20171102 #954
                 strSqlErr = strSqlErr + "INSERT INTO tmpImportErrorT (ShipperID,LineNoIN,ReferenceNumberCH, ShipDateCH, StructureKE1ID,ErrorMessageCH,ErrorTypeCH,LogNameCH) "
                 strSqlErr += "VALUES (^^" & clsSystemYSHIP.ShipperID & "^^,^^" & intLineNoIN & "^^,N^^" & strRefNo & "^^,^^" & strShpDate & "^^,^^"
                 strSqlErr += strKE1ID & "^^,^^SHIP TO NAME is not entered by Zenkaku. Value: [" & strVal & "]^^,^^2^^,^^" & clsSystemYSHIP.WSIDCH & "^^);"
@@ -235,7 +230,6 @@ Public Class clsErrorCheck
             End If
         Else
             If Not IsZenkakuCheck(strVal) Then
-                '20171102 #954
                 strSqlErr = strSqlErr + "INSERT INTO tmpImportErrorT (ShipperID,LineNoIN,ReferenceNumberCH, ShipDateCH, StructureKE1ID,ErrorMessageCH,ErrorTypeCH,LogNameCH) "
                 strSqlErr += "VALUES (^^" & clsSystemYSHIP.ShipperID & "^^,^^" & intLineNoIN & "^^,N^^" & strRefNo & "^^,^^" & strShpDate & "^^,^^"
                 strSqlErr += strKE1ID & "^^,^^" & strName & " is not entered by Zenkaku. Value: [" & strVal & "]^^,^^2^^,^^" & clsSystemYSHIP.WSIDCH & "^^);"
@@ -312,7 +306,6 @@ Public Class clsErrorCheck
                         strVal = "9999999"
                         Exit Sub
                     Else
-                        ' 20170928 #585
                         If strList.IndexOf(strVal) < 0 Then
                             strSqlErr = strSqlErr + "INSERT INTO tmpImportErrorT (ShipperID,LineNoIN,ReferenceNumberCH, ShipDateCH, StructureKE1ID,ErrorMessageCH,ErrorTypeCH,LogNameCH) "
                             strSqlErr += "VALUES (^^" & clsSystemYSHIP.ShipperID & "^^,^^" & intLineNoIN & "^^,N^^" & strRefNo & "^^,^^" & strShpDate & "^^,^^"
@@ -331,7 +324,6 @@ Public Class clsErrorCheck
                     Exit Sub
                 End If
             End If
-            ' 20170925 #600
         Else
             If strVal = String.Empty Then
                 ' PostalCode is not entered.
@@ -679,16 +671,13 @@ Public Class clsErrorCheck
                              ByVal strKE1ID As String, ByRef strSqlErr As String, strShpDate As String)
         If strVal = String.Empty Then Exit Sub
         ' Check TrackingNumber
-        '20180307 #906
 
-        '#1214 20180608 start
         If Not DigitsCheck("TRACKING NUMBER", strVal) Then
             strSqlErr = strSqlErr + "INSERT INTO tmpImportErrorT (ShipperID,LineNoIN,ReferenceNumberCH, ShipDateCH, StructureKE1ID,ErrorMessageCH,ErrorTypeCH,LogNameCH) "
             strSqlErr += "VALUES (^^" & clsSystemYSHIP.ShipperID & "^^,^^" & intLineNoIN & "^^,N^^" & strRefNo & "^^,^^" & strShpDate & "^^,^^"
             strSqlErr += strKE1ID & "^^,^^TRACKING NO. is not in 12 digits. Value: [" & strVal & "]^^,^^0^^,^^" & clsSystemYSHIP.WSIDCH & "^^);"
             Exit Sub
         End If
-        '#1214 20180608 end
 
         If Not IsNumberCheck(strVal) Then
             strSqlErr = strSqlErr + "INSERT INTO tmpImportErrorT (ShipperID,LineNoIN,ReferenceNumberCH, ShipDateCH, StructureKE1ID,ErrorMessageCH,ErrorTypeCH,LogNameCH) "
@@ -778,7 +767,7 @@ Public Class clsErrorCheck
             strSqlErr += "VALUES (^^" & clsSystemYSHIP.ShipperID & "^^,^^" & intLineNoIN & "^^,N^^" & strRefNo & "^^,^^" & strShpDate & "^^,^^"
             strSqlErr += strKE1ID & "^^,^^H/C is not entered by numbers. Value: [" & strVal & "]^^,^^2^^,^^" & clsSystemYSHIP.WSIDCH & "^^);"
         Else
-            If Not ValidDecimalCheck(strVal, 10, 2) Then    '#1217 20180615.
+            If Not ValidDecimalCheck(strVal, 10, 2) Then
                 'ERROR : H/C is not entered correctly.
                 strSqlErr = strSqlErr + "INSERT INTO tmpImportErrorT (ShipperID,LineNoIN,ReferenceNumberCH, ShipDateCH, StructureKE1ID,ErrorMessageCH,ErrorTypeCH,LogNameCH) "
                 strSqlErr += "VALUES (^^" & clsSystemYSHIP.ShipperID & "^^,^^" & intLineNoIN & "^^,N^^" & strRefNo & "^^,^^" & strShpDate & "^^,^^"
@@ -800,7 +789,6 @@ Public Class clsErrorCheck
         End If
 
         ' Check ITEM CODE
-        '20180307 #906
         If Not DigitsCheck("ITEM CODE", strVal) Then
             ' ITEM CODE exceeding the digits.
             strSqlErr = strSqlErr + "INSERT INTO tmpImportErrorT (ShipperID,LineNoIN,ReferenceNumberCH, ShipDateCH, StructureKE1ID,ErrorMessageCH,ErrorTypeCH,LogNameCH) "
@@ -821,11 +809,9 @@ Public Class clsErrorCheck
 
     Public Sub CheckItemName(ByRef strVal As String, ByVal strRefNo As String, ByVal intLineNoIN As Integer,
                        ByVal strKE1ID As String, ByRef strSqlErr As String, strShpDate As String)
-        '#1729 20181210 start -----
         If strVal.IndexOf(vbTab) >= 0 Then
             strVal = strVal.Replace(vbTab, " ")
         End If
-        '#1729 20181210 end -----
         If strVal = String.Empty Then
             strSqlErr = strSqlErr + "INSERT INTO tmpImportErrorT (ShipperID,LineNoIN,ReferenceNumberCH, ShipDateCH, StructureKE1ID,ErrorMessageCH,ErrorTypeCH,LogNameCH) "
             strSqlErr += "VALUES (^^" & clsSystemYSHIP.ShipperID & "^^,^^" & intLineNoIN & "^^,N^^" & strRefNo & "^^,^^" & strShpDate & "^^,^^"
@@ -937,7 +923,6 @@ Public Class clsErrorCheck
         End If
 
         ' Check UNIT MEASURE
-        '20180307 #906
         If Not DigitsCheck("UNIT MEASURE", strVal) Then
             ' UNIT MEASURE exceeding the digits.
             strSqlErr = strSqlErr + "INSERT INTO tmpImportErrorT (ShipperID,LineNoIN,ReferenceNumberCH, ShipDateCH, StructureKE1ID,ErrorMessageCH,ErrorTypeCH,LogNameCH) "
@@ -990,7 +975,7 @@ Public Class clsErrorCheck
         End If
 
         If Not ValidDecimalCheck(strVal, 10, 2) Then
-            '#997 20171108 RoundDown -> Round up
+            ' Rounds up
             strVal = Math.Ceiling(Math.Floor(CDbl(strVal) * 1000) / 1000 * 100) / 100
         End If
 
@@ -1132,7 +1117,6 @@ Public Class clsErrorCheck
 
     End Function
 
-    '20171102 #954 ------------->>>
     Public Function IsZenkakuCheck(ByVal strVal As String) As Boolean
         Dim returnVal As Boolean
         Dim objRegex As Regex = New Regex("[\$\\\[\]\^\t]")
@@ -1144,7 +1128,6 @@ Public Class clsErrorCheck
         End If
         Return returnVal
     End Function
-    '20171102 #954 <<<-------------
 
     Public Function ValidZipCodeCheck(ByVal strVal As String, ByVal cDB As ADODB.Connection) As Boolean
         Dim strSql As String = ""

@@ -358,7 +358,6 @@ Public Class frmItemEntry
         If DBCONN.gCheckNull(txtItemCode.Text) = "" Then
             btnSearchItem_Click(sender, e)
         ElseIf strSearchWord <> txtItemCode.Text Then
-            'Requirement No.2020-6-3
             Dim objYSHIPDB As YSHIPDB_Common.YSHIPDB
             objYSHIPDB = New YSHIPDB_Common.YSHIPDB(True)
             Dim rs As ADODB.Recordset = Nothing
@@ -450,7 +449,6 @@ Public Class frmItemEntry
     ''' <remarks></remarks>
     Private Sub loadComboBox()
 
-        'Requirement No.2020-6-3
         'Package Dataの検索
 
         Dim flgRet As Boolean = False

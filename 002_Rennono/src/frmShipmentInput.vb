@@ -25,10 +25,8 @@ Partial Public Class frmShipmentInput
     ''' until it is assigned.
     ''' </summary>
     Dim strEmailFlag As String
-    '--------Start - Sprint-3 (ID#25) - Issue#8 - 06.08.2013
     'Add SHIPMENT_ID Field
     Dim intShipmentID As Integer
-    '--------End - Sprint-3 (ID#25) - Issue#8 - 06.08.2013
     Dim blnIsFirstLoading As Boolean
 #End Region
 
@@ -40,15 +38,11 @@ Partial Public Class frmShipmentInput
     Friend mobjShipment As clsShipment = New clsShipment
     Friend mobjPackage As clsPackage = New clsPackage
     Friend mobjDetail As clsDetail = New clsDetail
-    ''--------start - Sprint-3 (ID#25) - Issue#42 [Add]- 15/08/2013
     Dim blnTransmitted As Boolean
-    ''--------end - Sprint-3 (ID#25) - Issue#42 [Add]- 15/08/2013
-    ''--------start - Sprint-6 (ID#40) - Issue#17 - 12/09/2013
     Dim lstPrePckNo As List(Of String) = New List(Of String)
     ' Storing at least one PackageNo change
     Dim strSearchConsigneeName As String = ""
     ' Storing Name value on searching consignee field
-    ''--------end - Sprint-6 (ID#40) - Issue#17 - 12/09/2013
 #End Region
 
     ''' <summary>
