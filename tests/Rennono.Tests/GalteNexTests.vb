@@ -63,12 +63,12 @@ Public Class GalteNexTests
     ''' <summary>A temp folder holding a copy of GalteNex.exe and its config.</summary>
     Private Shared Function Install() As String
         Dim strRoot As String = AppDomain.CurrentDomain.BaseDirectory
-        While Not Directory.Exists(Path.Combine(strRoot, "003_GalteNex"))
+        While Not Directory.Exists(Path.Combine(strRoot, "GalteNex"))
             strRoot = Path.GetDirectoryName(strRoot.TrimEnd(Path.DirectorySeparatorChar))
         End While
         Dim strFolder As String = ReportMasterTests.NewFolder()
         For Each strFile In {"GalteNex.exe", "GalteNex.exe.config"}
-            File.Copy(Path.Combine(strRoot, "003_GalteNex", "src", "bin", "Debug", "net48", strFile), Path.Combine(strFolder, strFile))
+            File.Copy(Path.Combine(strRoot, "GalteNex", "bin", "Debug", "net48", strFile), Path.Combine(strFolder, strFile))
         Next
         Return strFolder
     End Function
