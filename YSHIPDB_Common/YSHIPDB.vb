@@ -83,6 +83,14 @@ Public Class YSHIPDB
             End If
         Catch ex As Exception
             isSuccess = False
+            Try
+                If ADODBTYPE Then
+                    If (Not cDB Is Nothing) Then cDB.Close()
+                Else
+                    If (Not con Is Nothing) Then con.Close()
+                End If
+            Catch
+            End Try
         Finally
             ' References are dropped even when USE or Close fails, so this instance cannot connect
             ' again.
@@ -178,7 +186,10 @@ Public Class YSHIPDB
             cDB.Execute(strSQL)
             cDB.CommitTrans()
         Catch ex As Exception
-            cDB.RollbackTrans()
+            Try
+                cDB.RollbackTrans()
+            Catch
+            End Try
             sErrorMsg = ex.Message
             Return False
         End Try
@@ -219,7 +230,12 @@ Public Class YSHIPDB
                 cmd.ExecuteNonQuery()
             End If
         Catch ex As Exception
-            If ADODBTYPE Then cDB.RollbackTrans()
+            If ADODBTYPE Then
+                Try
+                    cDB.RollbackTrans()
+                Catch
+                End Try
+            End If
             sErrorMsg = ex.Message
             Return False
         End Try
