@@ -380,17 +380,19 @@ Public Class clsCommonFuntions
         ' The file name is relative, so it is looked up in the current working directory.
         Dim doc As New System.Xml.XmlDocument()
         Dim strResult As String = ""
-        ' A missing file only shows a message; the Load below then throws to the caller.
+        ' A missing file shows a message and gives an empty result.
         If System.IO.File.Exists("Galdenex-ship.config") = False Then
             MsgBox("File doesn't exit.")
+            Return strResult
         End If
         doc.Load("Galdenex-ship.config")
         'root要素を取得する
         Dim root As System.Xml.XmlNode = doc.DocumentElement
         'parent要素を検索する
         Dim parent As System.Xml.XmlNode = root.SelectSingleNode(strSectionName)
-        ' A missing section or attribute throws a NullReferenceException rather than returning
-        ' empty.
+        ' A missing section gives an empty result; a missing attribute throws a
+        ' NullReferenceException.
+        If parent Is Nothing Then Return strResult
         Dim children As System.Xml.XmlNodeList = parent.SelectNodes(strKeyName)
         ' With several matching elements the last one wins; with none the result is an empty
         ' string.

@@ -22,9 +22,11 @@ Public Module basRennoNo
 
         If Not File.Exists(RENNONO_CONFIG) Then
             MsgBox("File doesn't exit.")
+            Return strNewValue
         End If
         vxmlDoc.Load(RENNONO_CONFIG)
         vmxlNode = vxmlDoc.DocumentElement.SelectSingleNode(strSectionName)
+        If vmxlNode Is Nothing Then Return strNewValue
         vxmlNodeList = vmxlNode.SelectNodes(strKeyName)
         ' Each match overwrites the result, so the last key node wins; with no match the result is
         ' an empty string.
