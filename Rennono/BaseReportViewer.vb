@@ -74,7 +74,8 @@ Public Class BaseReportViewer
             Viewer1.Document = rptSectionReports.Document
             Me.Show()
         Catch ex As Exception
-
+            MsgBox(ex.Message)
+            WriteErrorLog("BaseREportsViewer", "ShowReports", 1, DBCONN.gCheckNull(ex.Message), DBCONN.gCheckNull(ex.StackTrace), clsSystemYSHIP.WSIDCH, "", Nothing)
         End Try
 
     End Sub
@@ -108,7 +109,8 @@ Public Class BaseReportViewer
             Me.ShowDialog()
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
+            WriteErrorLog("BaseREportsViewer", "ShowReportWithEvent", 1, DBCONN.gCheckNull(ex.Message), DBCONN.gCheckNull(ex.StackTrace), clsSystemYSHIP.WSIDCH, "", Nothing)
         End Try
     End Sub
 
