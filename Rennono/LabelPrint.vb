@@ -4,20 +4,24 @@ Module LabelPrint
     Private snCount As Short
     Public Function gSendPrintData(ByVal astrLabelPrinter As String, ByRef arsTracking As ADODB.Recordset, ByVal astrDefaultDeparture As String, ByVal astrLabelString1 As String, ByVal astrLabelString2 As String, ByVal astrLabelString3 As String, ByVal blnJPNUse As Boolean) As Boolean
         Dim SerialPort1 As New SerialPort("COM1", 19200, Parity.None, 8, StopBits.One)
-        With SerialPort1
-            If Not .IsOpen Then
-                .Open()
-            End If
-        End With
-        Select Case astrLabelPrinter
-            Case "01"
-                gPrintZPL200(SerialPort1, arsTracking, astrDefaultDeparture, astrLabelString1, astrLabelString2, astrLabelString3, blnJPNUse)
-        End Select
-        With SerialPort1
-            If .IsOpen Then
-                .Close()
-            End If
-        End With
+        Try
+            With SerialPort1
+                If Not .IsOpen Then
+                    .Open()
+                End If
+            End With
+            Select Case astrLabelPrinter
+                Case "01"
+                    gPrintZPL200(SerialPort1, arsTracking, astrDefaultDeparture, astrLabelString1, astrLabelString2, astrLabelString3, blnJPNUse)
+            End Select
+        Finally
+            With SerialPort1
+                If .IsOpen Then
+                    .Close()
+                End If
+            End With
+            SerialPort1.Dispose()
+        End Try
         Return True
     End Function
     Public Function gLPrn(ByRef objControl As SerialPort, ByRef strPrintData As String)
@@ -43,7 +47,7 @@ Module LabelPrint
             gLPrn(objControl, "^FO050,0180^A0N,040,35^FD" + DBCONN.gCheckNull(rsLabel.Fields("ShipperAddress4CH")) + "^FS")
             gLPrn(objControl, "^FO050,0215^A0N,040,35^FDPHONE: " + DBCONN.gCheckNull(rsLabel.Fields("ShipperPhoneCH")) + "^FS")
         Else
-            gLPrn(objControl, "^FO060,0100^")
+            gLPrn(objControl, "^FO060,0100")
             gLPrn(objControl, "^GB300,140,5^FS")
             gLPrn(objControl, "^FO120,0120^A0N,120,120^FD" + DBCONN.gCheckNull(rsLabel.Fields("DestinationCountryCH")) + "^FS")
         End If
