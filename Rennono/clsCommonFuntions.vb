@@ -48,7 +48,7 @@ Public Class clsCommonFuntions
                               ByVal sFileName As String, ByVal sSeparator As String, ByRef sErrMsg As String, _
                               Optional blnHeader As Boolean = True) As Boolean
 
-        Dim sw As System.IO.StreamWriter
+        Dim sw As System.IO.StreamWriter = Nothing
         Dim strLine As String = ""
         Dim strAllData As String = ""
         Dim maxrow, maxcol As Integer
@@ -105,7 +105,7 @@ Public Class clsCommonFuntions
                     ' Only the comma separator wraps each trimmed cell in double quotes. Example:
                     ' cells A and B give "A","B" with a comma and A<TAB>B with a tab.
                     If sSeparator = "," Then
-                        strLine = strLine & """" & Trim(sData(iRow, iCol)) & """"
+                        strLine = strLine & """" & Replace(Trim(sData(iRow, iCol)), """", """""") & """"
                     Else
                         strLine = strLine & "" & Trim(sData(iRow, iCol)) & ""
                     End If
@@ -119,6 +119,8 @@ Public Class clsCommonFuntions
             sErrMsg = ex.Message
             Call WriteErrorLog("clsCommonFunctions", "CreateCSV", 1, ex.Message, DBCONN.gCheckNull(ex.StackTrace), clsSystemYSHIP.WSIDCH)
             Return False
+        Finally
+            If sw IsNot Nothing Then sw.Close()
         End Try
         Return True
     End Function
@@ -211,7 +213,7 @@ Public Class clsCommonFuntions
                 Next
             Next
             ' 出力ストリームを生成
-            Using excelFileStream = New IO.FileStream(sFileName, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
+            Using excelFileStream = New IO.FileStream(sFileName, IO.FileMode.Create, IO.FileAccess.Write)
                 ' 書き込み
                 workbook.Write(excelFileStream)
             End Using
@@ -363,7 +365,7 @@ Public Class clsCommonFuntions
         Try
             ' An unparsable value returns an empty string.
             cvDate = DateTime.Parse(sDateTime)
-            rDate = cvDate.ToString(sDateFormat + " hh:mm:ss")
+            rDate = cvDate.ToString(sDateFormat + " HH:mm:ss")
         Catch ex As Exception
         End Try
         Return rDate
@@ -554,7 +556,10 @@ Public Class clsCommonFuntions
                 intline += 1
                 ' The downloaded file must hold exactly one line; a second line is treated as a
                 ' service error.
-                If intline > 1 Then Throw New Exception("There is error(s) throgh getting tracking number.")
+                If intline > 1 Then
+                    sr.Close()
+                    Throw New Exception("There is error(s) throgh getting tracking number.")
+                End If
             End While
             sr.Close()
             sr = Nothing
@@ -591,7 +596,9 @@ Public Class clsCommonFuntions
             strSQL = "Select ShipperID From ShipperT Where ShipperCH = '" & Replace(astrShipperCOde, "'", "''") & "' AND DeletionTimeCH=''"
             If DBCONN.gADOMakeRecordset(dbYMS.cDB, rsT, strSQL, False, False) Then
                 With rsT
-                    intID = DBCONN.gCheckNullNumeric(.Fields("ShipperID"))
+                    If Not (.BOF And .EOF) Then
+                        intID = DBCONN.gCheckNullNumeric(.Fields("ShipperID"))
+                    End If
                     .Close()
                 End With
             End If
@@ -600,6 +607,8 @@ Public Class clsCommonFuntions
         Catch ex As Exception
             Call WriteErrorLog("clsCommonFunctions", "GetShipperID", 1, ex.Message, DBCONN.gCheckNull(ex.StackTrace), clsSystemYSHIP.WSIDCH)
             Throw New Exception(ex.Message)
+        Finally
+            If dbYMS IsNot Nothing Then dbYMS.Disconnect()
         End Try
         Return result
     End Function
@@ -668,6 +677,7 @@ Public Class clsCommonFuntions
                                         ' once.
                                         result.Add(strLangCH)
                                     End If
+                                    .Close()
                                 End With
                             End If
                             .MoveNext()
@@ -733,7 +743,7 @@ Public Class clsCommonFuntions
         '取得した文字列の中に全角文字があるかもしれないので
         '取得した文字列のバイト数を調べる
         Dim lenB_retString As Integer = _
-        System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(retString) - Start + 1
+        System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(retString)
 
         '取得した文字列にNull文字が含まれている時
         If Asc(Right(retString, 1)) = &H0 Then

@@ -103,6 +103,7 @@ Public Class ReportMasterTests
         AddShipment("REF-A", "20240305", "ITEM-1", "ITEM-2")
         Ui.Scalar("UPDATE PackageT SET HandlingChargeFL = 5 WHERE PackageNumberCH = 'REF-A-1'")
         AddShipment("REF-B", "20240310", "ITEM-3")
+        Ui.Scalar("UPDATE DetailT SET ItemNameCH = 'PIPE 1/2""' WHERE ItemCH = 'ITEM-3'")
         AddShipment("REF-C", "20240401", "ITEM-4")
         Dim report = FromMenu(Of frmReport)(menu, "btnReport")
         SetRange(report, #3/1/2024#, #3/31/2024#)
@@ -122,6 +123,16 @@ Public Class ReportMasterTests
         ' INVOICE TOTAL: the item amounts plus the handling charges of the shipment's packages.
         Assert.Equal({"45", "45", "20"}, rows.Select(Function(l) l.Split(","c)(32).Trim(""""c)).ToArray())
         Assert.All(rows, Sub(l) Assert.Equal(43, l.Split(","c).Length))
+        ' A double quote inside a value is doubled, so the CSV reads back as written.
+        Using parser As New FileIO.TextFieldParser(Directory.GetFiles(strFolder, "ShippingData_*.csv").Single(), Text.Encoding.GetEncoding("SJIS"))
+            parser.SetDelimiters(",")
+            parser.HasFieldsEnclosedInQuotes = True
+            Dim fields As String() = Nothing
+            Do Until parser.EndOfData
+                fields = parser.ReadFields()
+            Loop
+            Assert.Contains("PIPE 1/2""", fields)
+        End Using
 
         Dim tsv = File.ReadAllLines(Directory.GetFiles(strFolder, "ShippingData_*.tsv").Single(), Text.Encoding.GetEncoding("SJIS"))
         Assert.Equal(3, tsv.SkipWhile(Function(l) Not l.StartsWith("SHIPMENT ID" & vbTab)).Skip(1).Count(Function(l) l <> ""))
