@@ -663,7 +663,7 @@ Friend Class clsConsignee
                     mlngShipperID = gCheckNullNumeric(.Fields("ShipperID"))
                     mstrConsigneeName = gCheckNull(.Fields("ConsigneeNameCH"))
                     mstrConsigneeKanaName = gCheckNull(.Fields("ConsigneeKanaNameCH"))
-                    mstrCreated = Format(gCheckNull(.Fields("CreatedDT")), "YYYYMMDDHHNNSS")
+                    mstrCreated = Format(gCheckNullDate(.Fields("CreatedDT")), "yyyyMMddHHmmss")
                     mstrDeletionTime = gCheckNull(.Fields("DeletionTimeCH"))
                     mstrLogName = gCheckNull(.Fields("LogNameCH"))
                     '<------2013/11/06 
@@ -679,6 +679,7 @@ Friend Class clsConsignee
                     mstrEMail = gCheckNull(.Fields("EMailCH"))
                     mstrHomepage = gCheckNull(.Fields("HomepageCH"))
                     mstrCountry = gCheckNull(.Fields("CountryCH"))
+                    mstrCreatorName = gCheckNull(.Fields("CreatorNameCH"))
                     mstrLanguageType = gCheckNull(.Fields("LanguageTypeCH"))
                     mstrEmailType = gCheckNull(.Fields("EmailTypeCH"))
                     '------2013/11/06
@@ -828,7 +829,7 @@ Friend Class clsConsignee
 
             strSQL = gCheckSQL(strSQL)
             Dim objSelectCmd As ADODB.Command = CreateCommand(strSQL)
-            AddTextParameter(objSelectCmd, mstrConsigneeName, False)
+            AddTextParameter(objSelectCmd, mstrConsigneeName, True)
             ' Command.Execute returns the recordset directly, so it is checked for Nothing before
             ' use.
             objRS = objSelectCmd.Execute()

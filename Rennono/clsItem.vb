@@ -529,7 +529,7 @@ Friend Class clsItem
                     mstrItemCurrency = DBCONN.gCheckNull(.Fields.Item("ItemCurrencyCH").Value)
                     mstrUnitOfMeasure = DBCONN.gCheckNull(.Fields.Item("UnitOfMeasureCH").Value)
                     mstrCreatorName = DBCONN.gCheckNull(.Fields.Item("CreatorNameCH").Value)
-                    mstrCreated = Format(DBCONN.gCheckNull(.Fields.Item("CreatedDT").Value), "YYYYMMDDHHNNSS")
+                    mstrCreated = Format(DBCONN.gCheckNullDate(.Fields.Item("CreatedDT").Value), "yyyyMMddHHmmss")
                     mstrDeletionTime = DBCONN.gCheckNull(.Fields.Item("DeletionTimeCH").Value)
                     mstrLogName = DBCONN.gCheckNull(.Fields.Item("LogNameCH").Value)
 

@@ -655,7 +655,7 @@ Public Class clsWorkStation
                         mstrDatabaseInfo = DBCONN.gCheckNull(.Fields("DatabaseInfoCH"))
                         mstrMultiUser = DBCONN.gCheckNull(.Fields("MultiAccountFlgCH"))
                         mstrCreatorName = DBCONN.gCheckNull(.Fields("CreatorNameCH"))
-                        mstrCreated = Format(DBCONN.gCheckNull(.Fields("CreatedDT")), "YYYYMMDDHHNNSS")
+                        mstrCreated = Format(DBCONN.gCheckNullDate(.Fields("CreatedDT")), "yyyyMMddHHmmss")
                         mstrDeletionTime = DBCONN.gCheckNull(.Fields("DeletionTimeCH"))
                         mstrLogName = DBCONN.gCheckNull(.Fields("LogNameCH"))
 
