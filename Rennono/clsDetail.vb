@@ -299,6 +299,7 @@ Friend Class clsDetail
                     strSQL = strSQL & ",? ) "
                     astrValues = New String() {Trim(mstrPackageNumber), mstrItem, mstrItemName, mstrCountryOfOrigin, mstrUnitOfMeasure, mstrHSCode, WSIDCH}
                 End If
+                .Close()
                 strSQL = gCheckSQL(strSQL)
                 Try
                     ' On failure the error is logged and rethrown, so IsSaved is set True only
