@@ -22,6 +22,7 @@ Friend Class clsDetails
     Private mlngShipmentID As Integer
     Private mobjADOConnection As ADODB.Connection
     Private mblnIsSaved As Boolean
+    Private mlngLastKey As Integer
 
     ''' <summary>
     ''' Only members already in the list receive the connection. Members added later have none until
@@ -120,9 +121,11 @@ Friend Class clsDetails
             .LogName = strLogName
         End With
 
-        ' The key is the new count as a string. RemoveAll relies on the keys running from "1" to
-        ' Count with no gaps.
-        mcolDetails.Add(objNewMember, CStr(mcolDetails.Count + 1))
+        ' The key is a running number as a string, restarting from "1" when the list is empty.
+        ' RemoveAll removes by position, so it does not depend on the keys.
+        If mcolDetails.Count = 0 Then mlngLastKey = 0
+        mlngLastKey += 1
+        mcolDetails.Add(objNewMember, CStr(mlngLastKey))
         objNewMember = Nothing
     End Sub
 
@@ -170,12 +173,12 @@ Friend Class clsDetails
     End Sub
 
     ''' <summary>
-    ''' Removes from the highest key down, so each Remove finds the key equal to the current Count.
+    ''' Removes from the last position down until the list is empty.
     ''' </summary>
     Public Sub RemoveAll()
         If Count() > 0 Then
             Do While Not Count() = 0
-                Remove(CStr(Count()))
+                mcolDetails.Remove(Count())
             Loop
         End If
     End Sub
@@ -229,6 +232,7 @@ Friend Class clsDetails
                     Catch ex As Exception
                         mblnIsSaved = False
                         Call WriteErrorLog("clsDetails", "Save", 1, gCheckNull(ex.Message), gCheckNull(ex.StackTrace), WSIDCH, "", Nothing)
+                        .Close()
                         Throw New Exception(ex.Message)
                     End Try
                 End If
