@@ -221,8 +221,8 @@ Public Class clsFixInputValue
                             .Close()
                         End With
                     End If
-                    ' The drop-down is sized to show every currency read without scrolling.
-                    fmInputVaue.cmbSelect.MaxDropDownItems = lstCurrency.Count
+                    ' The drop-down is sized to show every currency read, within the allowed range of 1 to 100.
+                    fmInputVaue.cmbSelect.MaxDropDownItems = Math.Max(1, Math.Min(100, lstCurrency.Count))
                     For Each currency In lstCurrency
                         fmInputVaue.cmbSelect.Items.Add(currency)
                     Next
@@ -277,10 +277,10 @@ Public Class clsFixInputValue
                     fmInputVaue.txtValue.Tag = "J" 'JPN
                     ' This is the only field that turns on CheckKatakana, together with Tag "J".
                     fmInputVaue.CheckKatakana = True
+                    Call gAssignTxtBoxToClass(fmInputVaue)
                     If fmInputVaue.ShowDialog(fmMain) = DialogResult.OK Then
                         strRetVal = fmInputVaue.InputedValue
                     Else
-                        Call gAssignTxtBoxToClass(fmInputVaue)
                         GoTo END_KAKUNIN
                     End If
                     Return strRetVal
@@ -482,7 +482,10 @@ END_KAKUNIN:
 
 
         Catch ex As Exception
-            oDB.cDB.RollbackTrans()
+            Try
+                oDB.cDB.RollbackTrans()
+            Catch
+            End Try
             ' Only the message is kept, so the caller receives a plain Exception and not the
             ' original exception type. A non-numeric ID makes CLng in the first query throw and
             ' lands here.
@@ -495,6 +498,7 @@ END_KAKUNIN:
                 oDB.Disconnect()
             End If
             oDB = Nothing
+            fmInputVaue.Dispose()
         End Try
 
 ' Every path that does not return a value ends here. That covers each GoTo Cancel, the
