@@ -507,6 +507,8 @@ Friend Class clsPackage
                             blnInsert = False
                         End If
                     End With
+                    rsADOCommon.Close()
+                    rsADOCommon = Nothing
                     CreateCommand(strSQL, arrValues).Execute()
                     ' The key is only read back after an INSERT. An UPDATE keeps the PackageID
                     ' already held.
@@ -524,6 +526,8 @@ Friend Class clsPackage
                                 mlngPackageID = DBCONN.gCheckNull(rsADOCommon.Fields("LastInsertID"))
 
                             End If
+                            rsADOCommon.Close()
+                            rsADOCommon = Nothing
                         End If
                     End If
                     ' IsSaved becomes True once the INSERT or UPDATE has run, whether or not the
