@@ -24,7 +24,7 @@ Friend Class clsTextBoxFormatNumber
 		
 		TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(TEXT_BOX_FOCUS_COLOR)
 		TextBox.SelectionStart = 0
-		TextBox.SelectionLength = 10
+		TextBox.SelectionLength = VB.Len(TextBox.Text)
 	End Sub
 	
 	Private Sub TextBox_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TextBox.Leave
