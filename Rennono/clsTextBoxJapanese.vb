@@ -17,7 +17,7 @@ Friend Class clsTextBoxJapanese
 	Private Sub TextBox_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TextBox.Leave
 		Select Case VB.Mid(TextBox.Tag, 2, 1)
 			Case "M"
-				If VB.Len(TextBox.Text) = 0 Then
+				If VB.Len(Trim(TextBox.Text)) = 0 Then
 					TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(TEXT_BOX_MANDATORY_COLOR)
 				Else
 					TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(TEXT_BOX_BACK_COLOR)
