@@ -20,7 +20,7 @@ Friend Class clsTextBoxNumeric
 		' Example: with Tag "2M", a value of 3.456 leaves as 3.46. Rounding and the decimal
 		' separator follow Double formatting and the current culture. Any other first character
 		' leaves the text unformatted.
-		Select Case VB.Left(TextBox.Tag, 1)
+		Select Case If(Trim(TextBox.Text) = "" AndAlso VB.Mid(TextBox.Tag, 2, 1) = "M", "", VB.Left(TextBox.Tag, 1))
 			Case "0"
 				TextBox.Text = DBCONN.gCheckNullDouble(TextBox.Text).ToString("0")
 			Case "1"
