@@ -12,10 +12,16 @@ Friend Class clsTextBoxStandard
 	Public WithEvents TextBox As System.Windows.Forms.TextBox
 
     ''' <summary>
-    ''' Allows the same characters as the KeyPress filter. It is checked on leave to catch pasted
+    ''' Allows the same characters as the KeyPress filter. It is checked on validation to catch pasted
     ''' text, since Ctrl+V (22) is let through.
     ''' </summary>
     Private regex As New Regex("^[0-9A-Za-z!@#%&*()+:""\-;',.\/_ ]+$")
+
+    ''' <summary>
+    ''' Set by Leave and cleared by the Validating that follows it. Closing a form validates every
+    ''' text box, so only the box the focus is leaving is checked.
+    ''' </summary>
+    Private blnLeaving As Boolean = False
 
     Private Sub TextBox_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TextBox.Enter
 		TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(TEXT_BOX_FOCUS_COLOR)
@@ -25,7 +31,7 @@ Friend Class clsTextBoxStandard
 	Private Sub TextBox_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TextBox.Leave
 		Select Case VB.Mid(TextBox.Tag, 2, 1)
 			Case "M"
-				If VB.Len(TextBox.Text) = 0 Then
+				If VB.Len(Trim(TextBox.Text)) = 0 Then
 					TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(TEXT_BOX_MANDATORY_COLOR)
 				Else
 					TextBox.BackColor = System.Drawing.ColorTranslator.FromOle(TEXT_BOX_BACK_COLOR)
@@ -39,15 +45,21 @@ Friend Class clsTextBoxStandard
 			TextBox.Text = UCase(TextBox.Text)
 		End If
 		TextBox.Text = Trim(TextBox.Text)
+        blnLeaving = True
 
+    End Sub
+
+    Private Sub TextBox_Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles TextBox.Validating
+        If Not blnLeaving Then Return
+        blnLeaving = False
         ' Empty text skips the check, because the pattern needs at least one character.
         If TextBox.Text.Length > 0 Then
             If Not regex.IsMatch(TextBox.Text) Then
                 MsgBox("This value includes prohibited characters.")
 
-                ' Focus returns to the box so the value can be corrected. The upper-cased, trimmed
+                ' Focus stays in the box so the value can be corrected. The upper-cased, trimmed
                 ' text is kept.
-                TextBox.Focus()
+                eventArgs.Cancel = True
                 Return
             End If
         End If
