@@ -146,6 +146,9 @@ Public Class clsWorkStation
                         mlngAddressID = DBCONN.gCheckNullNumeric(.Fields("AddressID"))
                     End With
                 End If
+
+                rcdSet.Close()
+                rcdSet = Nothing
             End If
 
             '------------------------------------------------------------------------------------------------------------------------
