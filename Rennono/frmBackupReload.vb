@@ -174,7 +174,7 @@ Public Class frmBackupReload
             ' FilePathCH holds only the folder, and FileSizeCH the byte count as text. Load
             ' appends " bytes", and Delete rebuilds the full path from folder plus name.
             strSQL = "INSERT INTO BackupLogT(BackupDT,FileNameCH,FileSizeCH,FilePathCH,CreatorNameCH,CreatedDT) " _
-                    & "VALUES('" & strNowDatetime & "','" & strBackupFileName & "','" & myFileSize.ToString & "','" & strBackupPath.Replace("'", "''") & "','" & "USERNAME" & "','" & strNowDatetime & "')"
+                    & "VALUES('" & strNowDatetime & "','" & strBackupFileName & "','" & myFileSize.ToString & "','" & strBackupPath.Replace("'", "''") & "','" & USERID.Replace("'", "''") & "','" & strNowDatetime & "')"
             db2.cDB.Execute(strSQL)
 
             If blnRetCode = False Then
@@ -357,6 +357,7 @@ Public Class frmBackupReload
         Dim intAnswer As Integer
         Dim strBackupFilePath As String = ""
         Dim strBackupFileLogPath As String = ""
+        Dim lstDeletePaths As New List(Of String)
 
         db2 = New YSHIPDB(False)
         Try
@@ -387,6 +388,11 @@ Public Class frmBackupReload
                 db2.cmd.ExecuteNonQuery()
 
                 strBackupFilePath = Item.SubItems(3).Text.Trim() & "\" & Item.SubItems(1).Text.Trim()
+                lstDeletePaths.Add(strBackupFilePath)
+            Next
+            transcation.Commit()
+            transcation = Nothing
+            For Each strBackupFilePath In lstDeletePaths
                 strBackupFileLogPath = strBackupFilePath & ".log"
                 If File.Exists(strBackupFilePath) Then
                     My.Computer.FileSystem.DeleteFile(strBackupFilePath)
@@ -396,12 +402,12 @@ Public Class frmBackupReload
                     My.Computer.FileSystem.DeleteFile(strBackupFileLogPath)
                 End If
             Next
-            transcation.Commit()
         Catch ex As Exception
-            transcation.Rollback()
+            If transcation IsNot Nothing Then
+                transcation.Rollback()
+            End If
             MessageBox.Show("Database Backup File Deletion Failed")
             Call WriteErrorLog("frmBackupReload", "DeleteButton_Click", 1, gCheckNull(ex.Message), gCheckNull(ex.StackTrace), USERID, strMsg, db2)
-            Throw
         Finally
             If (Not db2 Is Nothing) Then
                 db2.Disconnect()
@@ -415,7 +421,12 @@ Public Class frmBackupReload
 
         ' InitializeComponent makes new controls and the WithEvents fields re-hook their handlers.
         ' Load then refills the list from BackupLogT, so this serves as the screen refresh.
+        Dim oldControls(Controls.Count - 1) As Control
+        Controls.CopyTo(oldControls, 0)
         Controls.Clear()
+        For Each ctl As Control In oldControls
+            ctl.Dispose()
+        Next
         InitializeComponent()
         frmBackupReload_Load(Me, Nothing)
 
@@ -485,8 +496,8 @@ Public Class frmBackupReload
             objDB2.cmd.ExecuteNonQuery()
 
             ' Sets the counter to the backup's highest ID, so with a MAX of 250 the next new row
-            ' gets 251.
-            strSQL = "DBCC CHECKIDENT (" & strTableName & ", RESEED, " & intIDENTITY & ")"
+            ' gets 251, then raises it to the highest ID in the table if kept rows go higher.
+            strSQL = "DBCC CHECKIDENT (" & strTableName & ", RESEED, " & intIDENTITY & ") DBCC CHECKIDENT (" & strTableName & ", RESEED)"
             objDB2.cmd.CommandText = strSQL
             objDB2.cmd.Transaction = transcation
             objDB2.cmd.ExecuteNonQuery()
