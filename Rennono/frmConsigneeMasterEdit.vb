@@ -762,6 +762,7 @@ Public Class frmConsigneeMasterEdit
                                 If Not (rcdWSShp.BOF And rcdWSShp.EOF) Then
                                     cnt = DBCONN.gCheckNullNumeric(rcdWSShp.Fields("cnt"))
                                 End If
+                                rcdWSShp.Close()
 
                                 If cnt > 0 Then
                                     ' Several matching rules may name the same language; it is
@@ -834,12 +835,21 @@ Public Class frmConsigneeMasterEdit
         ' InitializeComponent and loaded again. Anything typed and not saved is lost, and EDIT
         ' mode re-reads the record from the database. mstrSelLang is a form field, so it survives,
         ' and Load uses it to reselect the language.
+        Dim ctls(Me.Controls.Count - 1) As Control
+        Me.Controls.CopyTo(ctls, 0)
         Me.Controls.Clear()
+        Me.BeginInvoke(New Action(Of Control())(AddressOf DisposeControls), New Object() {ctls})
 
         InitializeComponent()
 
         frmConsigneeMasterEdit_Load(sender, e)
 
+    End Sub
+
+    Private Sub DisposeControls(ByVal ctls As Control())
+        For Each ctl As Control In ctls
+            ctl.Dispose()
+        Next
     End Sub
 
     Private Sub txtName_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtName.Leave
@@ -979,6 +989,12 @@ Public Class frmConsigneeMasterEdit
                     Call WriteErrorLog(Me.Name, "txtZip_Leave", 1, ex.Message, DBCONN.gCheckNull(ex.StackTrace), clsSystemYSHIP.WSIDCH, "", Nothing)
 
                     MsgBox(ex.Message)
+
+                Finally
+                    If Not lobjYSHIPDB Is Nothing Then
+                        lobjYSHIPDB.Disconnect()
+                    End If
+                    lobjYSHIPDB = Nothing
 
                 End Try
 
