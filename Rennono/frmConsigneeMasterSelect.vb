@@ -202,6 +202,10 @@ Public Class frmConsigneeMasterSelect
             ' The original stack trace is written only to the error log; the caller receives a new
             ' exception carrying just the message.
             Throw New Exception(e.Message)
+        Finally
+            If objYSHIPDB IsNot Nothing Then
+                objYSHIPDB.Disconnect()
+            End If
         End Try
     End Sub
     '*-------------------------------------------------------------------------------------
@@ -217,7 +221,9 @@ Public Class frmConsigneeMasterSelect
         For Each dataRow As DataGridViewRow In dgvResult.Rows
             ' Setting the cell value raises CellValueChanged, so the checked count and the Edit
             ' and Delete buttons are updated row by row.
-            dataRow.Cells(1).Value = True
+            If dataRow.Cells(1).Value <> True Then
+                dataRow.Cells(1).Value = True
+            End If
             mRowCnt += 1
         Next
         mGridBatchControl = False
@@ -232,7 +238,9 @@ Public Class frmConsigneeMasterSelect
         '------------------------------------------------------------
         mGridBatchControl = True
         For Each dataRow As DataGridViewRow In dgvResult.Rows
-            dataRow.Cells(1).Value = False
+            If dataRow.Cells(1).Value = True Then
+                dataRow.Cells(1).Value = False
+            End If
         Next
         mGridBatchControl = False
     End Sub
@@ -337,6 +345,12 @@ Public Class frmConsigneeMasterSelect
         Dim stSQL As String = getSQL(False)
         '* select Table
         sData = objPortYSHIP.DbSelect(stSQL, mRecCount, intJPN, mErrMessage)
+        If mErrMessage <> "" Then
+            MessageBox.Show("Database Error")
+            basStandard.WriteErrorLog("frmConsigneeMasterSelect", "btnOutPut_Click", 1, DBCONN.gCheckSQL(mErrMessage), "ADODB", clsSystemYSHIP.WSIDCH, mErrLog, objPortYSHIP)
+            objPortYSHIP.Disconnect()
+            Exit Sub
+        End If
         objPortYSHIP.Disconnect()
         '-------------------------------------------------------
         'Set variables at call  frmOutputTypeSelect form
@@ -484,6 +498,7 @@ Public Class frmConsigneeMasterSelect
         Dim mConsigneeList As String = ""
         Dim mConsigneeIDList As String = ""
         Dim mAddressIDList As String = ""
+        Dim lblnTrans As Boolean = False
 
         objYSHIPDB = New YSHIPDB(True)
         If result = MsgBoxResult.Ok Then
@@ -517,6 +532,7 @@ Public Class frmConsigneeMasterSelect
                     objYSHIPDB.ConnectLocalDB()
                     'Transaction start
                     objYSHIPDB.cDB.BeginTrans()
+                    lblnTrans = True
 
                     ' AddressT rows are deleted first, while the ConsigneeT rows still exist,
                     ' because the subquery finds the AddressIDs through ConsigneeT. Running the
@@ -534,10 +550,15 @@ Public Class frmConsigneeMasterSelect
                     objYSHIPDB.cDB.Execute(stSQL)
                     'if the deleting data to ConsigneeT is successful then commit transaction
                     objYSHIPDB.cDB.CommitTrans()
+                    lblnTrans = False
                     ' Reloading clears every check box and resets the checked count, so Edit and
                     ' Delete are disabled again.
                     Me.GetData()
                 Catch ex As Exception
+                    If lblnTrans Then
+                        objYSHIPDB.cDB.RollbackTrans()
+                        lblnTrans = False
+                    End If
                     Call basStandard.WriteErrorLog("frmConsigneeMasterSelect", "btnDelete_Click", 1, ex.Message, DBCONN.gCheckNull(ex.StackTrace), clsSystemYSHIP.WSIDCH)
                     MsgBox(ex.Message)
                 Finally

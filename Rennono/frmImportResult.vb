@@ -271,14 +271,18 @@ Public Class frmImportResult
     'Button Check All
     Private Sub btnCheckAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCheckAll.Click
         For Each row As DataGridViewRow In dgvResult.Rows
-            row.Cells(1).Value = True
+            If row.Cells(1).Value <> True Then
+                row.Cells(1).Value = True
+            End If
         Next
     End Sub
 
     'Button ClearAll
     Private Sub btnClearAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClearAll.Click
         For Each row As DataGridViewRow In dgvResult.Rows
-            row.Cells(1).Value = False
+            If row.Cells(1).Value = True Then
+                row.Cells(1).Value = False
+            End If
         Next
     End Sub
 

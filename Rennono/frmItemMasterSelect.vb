@@ -262,7 +262,9 @@ Public Class frmItemMasterSelect
         Dim row As DataGridViewRow
 
         For Each row In dgvResult.Rows
-            row.Cells(1).Value = True
+            If row.Cells(1).Value <> True Then
+                row.Cells(1).Value = True
+            End If
         Next
 
     End Sub
@@ -271,7 +273,9 @@ Public Class frmItemMasterSelect
         Dim row As DataGridViewRow
 
         For Each row In dgvResult.Rows
-            row.Cells(1).Value = False
+            If row.Cells(1).Value = True Then
+                row.Cells(1).Value = False
+            End If
         Next
 
     End Sub

@@ -103,7 +103,9 @@ Public Class frmShipmentSearch
 
     Private Sub btnCheckAll_Click(sender As Object, e As EventArgs) Handles btnCheckAll.Click
         For Each oRow As DataGridViewRow In dgvSearchResult.Rows
-            oRow.Cells(1).Value = True
+            If oRow.Cells(1).Value <> True Then
+                oRow.Cells(1).Value = True
+            End If
         Next
         btnDelete.Enabled = True
         btnPrintInvoice.Enabled = True
@@ -112,7 +114,9 @@ Public Class frmShipmentSearch
 
     Private Sub btnClearAll_Click(sender As Object, e As EventArgs) Handles btnClearAll.Click
         For Each oRow As DataGridViewRow In dgvSearchResult.Rows
-            oRow.Cells(1).Value = False
+            If oRow.Cells(1).Value = True Then
+                oRow.Cells(1).Value = False
+            End If
         Next
         btnDelete.Enabled = False
         btnPrintInvoice.Enabled = False

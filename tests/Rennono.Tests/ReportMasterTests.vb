@@ -200,6 +200,11 @@ Public Class ReportMasterTests
         Assert.Equal({"JOE BLACK", "JOHN SMITH"}, GridColumn(list, 2))
         Ui.Run(Sub() Ui.Ctl(Of TextBox)(list, "txtConsigneeName").Text = "")
 
+        ' CHECK ALL over a ticked row, then CLEAR ALL, leaves nothing to delete.
+        Tick(list, 2, "JOE BLACK")
+        Ui.Click(list, "btnCheckAll")
+        Ui.Click(list, "btnClearAll")
+        Assert.False(Ui.Run(Function() Ui.Ctl(Of Button)(list, "btnDelete").Enabled))
         Tick(list, 2, "JOE BLACK")
         Ui.Click(list, "btnDelete")
         Assert.Equal({"ANNA BROWN", "JOHN SMITH"}, GridColumn(list, 2))
