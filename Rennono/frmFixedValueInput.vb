@@ -115,7 +115,7 @@ Public Class frmFixedValueInput
             'Check Max number
             Select Case intMaxNumber
                 Case 5
-                    If intInteger > 5 Then
+                    If intInteger > 5 OrElse intFraction > 1 Then
                         Dim resultUserControl As DialogResult = MessageBox.Show("Over maximum digits. Please input (Integer Part : 5  Fraction Part : 1)",
                                                                                "", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         If resultUserControl = DialogResult.OK Then
@@ -128,7 +128,7 @@ Public Class frmFixedValueInput
                         Me.Close()
                     End If
                 Case 10
-                    If intInteger > 10 Then
+                    If intInteger > 10 OrElse intFraction > 2 Then
                         Dim resultUserControl As DialogResult = MessageBox.Show("Over maximum digits. Please input (Integer Part : 10  Fraction Part : 2)",
                                                                                 "", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         If resultUserControl = DialogResult.OK Then
@@ -147,14 +147,15 @@ Public Class frmFixedValueInput
     ''' SELECT VALUE
     ''' </summary>
     Private Sub btnSelect_Click(sender As Object, e As EventArgs) Handles btnSelect.Click
-        Dim objOriginMasterSelect As New frmOriginMasterSelect
-        Dim Result As DialogResult = objOriginMasterSelect.ShowDialog(Me)
-        ' The picker's own DialogResult decides whether its current row is copied. Cell 1 of that
-        ' row becomes the input text.
-        If objOriginMasterSelect.DialogResult = DialogResult.OK Then
-            'Get values
-            Me.txtValue.Text = objOriginMasterSelect.dgvResult.CurrentRow.Cells(1).Value
-        End If
+        Using objOriginMasterSelect As New frmOriginMasterSelect
+            Dim Result As DialogResult = objOriginMasterSelect.ShowDialog(Me)
+            ' The picker's own DialogResult decides whether its current row is copied. Cell 1 of that
+            ' row becomes the input text.
+            If objOriginMasterSelect.DialogResult = DialogResult.OK Then
+                'Get values
+                Me.txtValue.Text = objOriginMasterSelect.dgvResult.CurrentRow.Cells(1).Value
+            End If
+        End Using
     End Sub
     ''' <summary>
     ''' GO BACK/CLOSE
