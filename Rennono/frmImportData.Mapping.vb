@@ -16,8 +16,8 @@ Partial Public Class frmImportData
         Dim objFunc As New clsCommonFuntions
         Dim intRowSelectedInputData As Integer = dgvInputData.CurrentRow.Index
         Dim strSelectedKey As String = objFunc.MidB(DBCONN.gCheckNull(dgvInputData.CurrentCell.Value.ToString), 1, 255)
-        ' The index is claimed before any database work, so the duplicate check sees it even if a
-        ' later step fails.
+        ' The index is claimed before any database work and released again if a later step
+        ' fails.
         If intIndexList.Contains(intRowSelectedInputData) Then
             MessageBox.Show("This item has already been selected.", "", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return
@@ -28,6 +28,7 @@ Partial Public Class frmImportData
 
         Dim intRowLayout As Integer = dgvLayout.CurrentRow.Index
         Dim intStructureKE1ID As Integer = dgvLayout.CurrentRow.Cells(3).Value
+        Dim strOldKey As String = Convert.ToString(dgvLayout.CurrentRow.Cells(2).Value)
 
         dgvLayout.CurrentRow.Cells(2).Value = strSelectedKey
         blnPtnChanged = True
@@ -67,6 +68,8 @@ Partial Public Class frmImportData
             If strMsg <> "" Then
                 MsgBox("Select SQL had failed : " & strMsg)
                 WriteErrorLog("frmImportData", "btnFix_Click", 1, DBCONN.gCheckNull(strMsg), "ADODB", clsSystemYSHIP.WSIDCH, strErrorMsg, YSHIPDB)
+                intIndexList.Remove(intRowSelectedInputData)
+                dgvLayout.Rows(intRowLayout).Cells(2).Value = strOldKey
                 YSHIPDB.Disconnect()
                 YSHIPDB = Nothing
                 Return
@@ -83,6 +86,7 @@ Partial Public Class frmImportData
                 strSQL = "DELETE FROM tmpMappingBodyT WHERE StructureKE1ID =^^" & intStructureKE1ID & "^^ AND LogNameCH = ^^" & clsSystemYSHIP.WSIDCH & "^^"
                 strSQL = DBCONN.gCheckSQL(strSQL)
                 YSHIPDB.cDB.Execute(strSQL)
+                strOldKey = String.Empty
             End If
             ' A fresh link is always the first part of the item, so ImportOrder is 1.
             strSQL = "INSERT INTO tmpMappingBodyT (DetailColLineIN,StructureKE1ID,ImportOrder,LogNameCH) "
@@ -90,6 +94,8 @@ Partial Public Class frmImportData
             strSQL = DBCONN.gCheckSQL(strSQL)
             YSHIPDB.cDB.Execute(strSQL)
         Catch ex As Exception
+            intIndexList.Remove(intRowSelectedInputData)
+            dgvLayout.Rows(intRowLayout).Cells(2).Value = strOldKey
             WriteErrorLog("frmImportData", "btnConnect_Click", 0, DBCONN.gCheckNull(ex.Message), DBCONN.gCheckNull(ex.StackTrace), clsSystemYSHIP.WSIDCH, strErrorMsg, YSHIPDB)
             Throw New Exception(ex.Message)
         Finally
@@ -351,7 +357,7 @@ Partial Public Class frmImportData
 
             objTrani.Commit()
         Catch ex As Exception
-            objTrani.Rollback()
+            If objTrani IsNot Nothing Then objTrani.Rollback()
             WriteErrorLog("frmImportData", "btnFix_Click", 3, DBCONN.gCheckNull(ex.Message), DBCONN.gCheckNull(ex.StackTrace), clsSystemYSHIP.WSIDCH, strErrorMsg, YSHIPDB)
             Throw New Exception(ex.Message)
         Finally
