@@ -347,7 +347,7 @@ Partial Public Class frmImportData
         Try
 
             If Not strType = "EXCEL" Then
-                Dim MyReader As New Microsoft.VisualBasic.FileIO.TextFieldParser(strPath, System.Text.Encoding.GetEncoding("SJIS"))
+                Using MyReader As New Microsoft.VisualBasic.FileIO.TextFieldParser(strPath, System.Text.Encoding.GetEncoding("SJIS"))
                 If strType = "CSV" Then
                     MyReader.Delimiters = New String() {","}
                 ElseIf strType = "TSV" Then
@@ -388,6 +388,7 @@ Partial Public Class frmImportData
                     Next
                     mdt.Rows.Add(newRow)
                 End While
+                End Using
             End If
 
             If strType = "EXCEL" Then
@@ -547,6 +548,9 @@ Partial Public Class frmImportData
                     End If
                 ElseIf lngRet > 1 Then
                     Dim strRow As String = GetImportFileIndexValue(txtFile.Text, cmbType.Text, Me.nudStartLine.Value, strArray(0, 0))
+                    If strArray(0, 0) <> "9999" Then
+                        intIndexList.Add(CInt(strArray(0, 0)))
+                    End If
                     For p = 1 To lngRet - 1
                         Dim strRowValue As String = GetImportFileIndexValue(txtFile.Text, cmbType.Text, Me.nudStartLine.Value, strArray(p, 0))
                         ' Each later part is joined by its own SeparatorCH: "1" adds nothing, "2"
