@@ -390,6 +390,10 @@ Partial Public Class frmImportData
 
             strSQL = "SELECT DetailColLineIN, StructureKE1ID, ImportOrder, SeparatorCH, FixedValueVC FROM tmpMappingBodyT"
 
+            strSQL &= " WHERE LogNameCH = ^^" & clsSystemYSHIP.WSIDCH & "^^"
+
+            strSQL = DBCONN.gCheckSQL(strSQL)
+
             strResults = sysDB.DbSelect(strSQL, lngRecordCount, lngColumnCount, strError)
 
             If Not strError = "" Then
@@ -440,7 +444,9 @@ Partial Public Class frmImportData
                     sysInsDB.cmd.ExecuteNonQuery()
                 Next
 
-                strSQL = "DELETE FROM tmpMappingBodyT"
+                strSQL = "DELETE FROM tmpMappingBodyT WHERE LogNameCH = ^^" & clsSystemYSHIP.WSIDCH & "^^"
+
+                strSQL = DBCONN.gCheckSQL(strSQL)
 
                 sysInsDB.cmd.CommandText = strSQL
                 sysInsDB.cmd.Transaction = tran
@@ -452,7 +458,16 @@ Partial Public Class frmImportData
 
 
         Catch excp As Exception
-            tran.Rollback()
+            If Not tran Is Nothing Then
+                tran.Rollback()
+                Try
+                    sysInsDB.cmd.CommandText = "DELETE FROM MappingHeaderT WHERE MappingHeaderID = @MappingHeaderID"
+                    sysInsDB.cmd.Parameters.AddWithValue("@MappingHeaderID", intHdID)
+                    sysInsDB.cmd.Transaction = Nothing
+                    sysInsDB.cmd.ExecuteNonQuery()
+                Catch
+                End Try
+            End If
             WriteErrorLog("frmImportData", "SaveNewPattern", 5, DBCONN.gCheckNull(excp.Message), DBCONN.gCheckNull(excp.StackTrace), clsSystemYSHIP.WSIDCH, strErrMsgID, sysInsDB)
 
             Throw New Exception(excp.Message)
@@ -516,7 +531,9 @@ Partial Public Class frmImportData
             tran.Commit()
 
         Catch excp As Exception
-            tran.Rollback()
+            If Not tran Is Nothing Then
+                tran.Rollback()
+            End If
             WriteErrorLog("frmImportData", "btnDeletePattern_Click", 0, DBCONN.gCheckNull(excp.Message), DBCONN.gCheckNull(excp.StackTrace), clsSystemYSHIP.WSIDCH, strErrMsgID, sysDB)
 
             Throw New Exception(excp.Message)
