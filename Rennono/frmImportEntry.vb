@@ -10,6 +10,11 @@ Public Class frmImportEntry
     ''' </summary>
     Dim blnGoBack As Boolean = True
 
+    ''' <summary>
+    ''' Set by CheckIsDuplicatededPattern when the lookup could not be completed.
+    ''' </summary>
+    Dim blnCheckFailed As Boolean = False
+
     Private Sub frmImportEntry_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' None keeps a button click from closing the form by itself; the click handlers decide
@@ -34,7 +39,14 @@ Public Class frmImportEntry
 
         ' A new name closes with btnSave.DialogResult left at None; only a confirmed overwrite
         ' sets it to Yes.
-        If CheckIsDuplicatededPattern(txtPatternName.Text) = True Then
+        Dim blnDuplicated As Boolean = CheckIsDuplicatededPattern(txtPatternName.Text)
+        If blnCheckFailed = True Then
+            Me.txtPatternName.Select()
+            blnGoBack = True
+            Exit Sub
+        End If
+
+        If blnDuplicated = True Then
 
             Dim res As MsgBoxResult = MsgBox("Patterns are duplicated. Do you want to overwrite?", MsgBoxStyle.OkCancel Or MsgBoxStyle.Question, "")
 
@@ -82,12 +94,14 @@ Public Class frmImportEntry
         Dim strErrorResult1 As String = ""
         Dim strErrorResult2 As String = ""
 
+        blnCheckFailed = False
         db = New YSHIPDB(True)
 
         Try
             bOpen = db.ConnectLocalDB()
             If bOpen = False Then
                 MessageBox.Show("DB connection had failed.", "", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                blnCheckFailed = True
                 Return False
             End If
 
@@ -106,6 +120,7 @@ Public Class frmImportEntry
                 db.Disconnect()
                 ' With db cleared, the Finally block skips a second Disconnect.
                 db = Nothing
+                blnCheckFailed = True
                 Return False
             End If
 
@@ -114,6 +129,7 @@ Public Class frmImportEntry
             End If
 
         Catch ex As Exception
+            blnCheckFailed = True
             MsgBox(ex.Message)
             WriteErrorLog("frmImportEntry", "btnSave_Click", 0, YSHIPDB_Common.DBCONN.gCheckNull(ex.Message), YSHIPDB_Common.DBCONN.gCheckNull(ex.StackTrace), clsSystemYSHIP.WSIDCH, strErrorResult2, db)
         Finally
