@@ -75,13 +75,15 @@ Public Class frmImportFileSelect
             End With
         End If
 
+        cAR.Disconnect()
+
         If mstrPortOfLoading.Length > 2 Then
             mstrPortOfLoading = mstrPortOfLoading.Substring(0, 2)
         End If
 
         maryLang = comFunc.CheckLang()
         maryLang.Add("ENG")
-        If maryLang.IndexOf("JP") <> 0 Then
+        If maryLang.IndexOf("JPN") >= 0 Then
             mblnJPN = True
         End If
 
@@ -154,6 +156,7 @@ Public Class frmImportFileSelect
         Dim blnFataleError As Boolean = False
         Dim blnMinorError As Boolean = False
         Dim lngMaxCount As Long = 0
+        Dim blnTrans As Boolean = False
 
         Try
 
@@ -164,7 +167,7 @@ Public Class frmImportFileSelect
             End If
 
             If mstrType = "ITEM DATA" Then
-                intColCounter = 7
+                intColCounter = 8
             ElseIf mstrType = "CONSIGNEE DATA" Then
                 intColCounter = 10
             ElseIf mstrType = "PATTERN DATA" Then
@@ -186,8 +189,10 @@ Public Class frmImportFileSelect
                         Return False
                     End If
                 End If
-                intRowCount += 1
                 strFields = parser.ReadFields()
+                If strFields IsNot Nothing Then
+                    intRowCount += 1
+                End If
             Loop
 
             parser.Close()
@@ -209,6 +214,7 @@ Public Class frmImportFileSelect
             cAR.ConnectLocalDB()
 
             cAR.cDB.BeginTrans()  'トランザクション開始
+            blnTrans = True
 
             DeleteErroData(cAR.cDB)
 
@@ -278,7 +284,9 @@ Public Class frmImportFileSelect
             End If
 
         Catch ex As Exception
-            cAR.cDB.RollbackTrans()  'トランザクションロールバック
+            If blnTrans Then
+                cAR.cDB.RollbackTrans()  'トランザクションロールバック
+            End If
 
             WriteErrorLog("frmImportFileSelect", "ImportFlatFile", 1, ex.Message, DBCONN.gCheckNull(ex.StackTrace), clsSystemYSHIP.WSIDCH, "", cAR)
 
@@ -303,13 +311,14 @@ Public Class frmImportFileSelect
         Dim intlineNo As Integer = 0
         Dim blnFataleError As Boolean = False
         Dim blnMinorError As Boolean = False
+        Dim blnTrans As Boolean = False
 
         Dim numerator As Integer = 0
 
         Try
 
             If mstrType = "ITEM DATA" Then
-                intColCounter = 7
+                intColCounter = 8
             ElseIf mstrType = "CONSIGNEE DATA" Then
                 intColCounter = 10
             End If
@@ -348,6 +357,7 @@ Public Class frmImportFileSelect
             cAR.ConnectLocalDB()
 
             cAR.cDB.BeginTrans()  'トランザクション開始
+            blnTrans = True
 
             DeleteErroData(cAR.cDB)
 
@@ -398,7 +408,9 @@ Public Class frmImportFileSelect
             End If
 
         Catch ex As Exception
-            cAR.cDB.RollbackTrans()  'トランザクションロールバック
+            If blnTrans Then
+                cAR.cDB.RollbackTrans()  'トランザクションロールバック
+            End If
 
             WriteErrorLog("frmImportFileSelect", "ImportExcelFile", 1, ex.Message, DBCONN.gCheckNull(ex.StackTrace), clsSystemYSHIP.WSIDCH, "", cAR)
 
