@@ -99,7 +99,7 @@ Public Class frmImportResult
         If clsSystemYSHIP.FormerPage = 1 Or clsSystemYSHIP.FormerPage = 4 Then
 
             'Call Loading Error Lines and Successful Lines
-            LoadErrorLines(txtRefNo.Text, txtPkgID.Text, True)
+            LoadErrorLines("", "", True)
 
             txtPrintable.Text = (intImportCountAll - intErrCount).ToString
             txtError.Text = intErrCount.ToString
@@ -398,7 +398,7 @@ Public Class frmImportResult
                                         strSQL &= "AND tmpShipmentT.ShipDateCH = ? "
                                         strSQL &= "AND tmpShipmentT.LogNameCH = ^^" & clsSystemYSHIP.WSIDCH & "^^ ); "
                                         strSQL &= "DELETE FROM tmpShipmentT WHERE ReferenceNumberCH = ? " &
-                                                  "AND ShipDateCH = ? ; "
+                                                  "AND ShipDateCH = ? AND LogNameCH = ^^" & clsSystemYSHIP.WSIDCH & "^^ ; "
                                         strSQL &= "DELETE FROM tmpImportErrorT WHERE LineNoIN = ? " &
                                                   "AND LogNameCH = ^^" & clsSystemYSHIP.WSIDCH & "^^ "
                                         ' The values must follow the "?" order in the batch above.
@@ -758,7 +758,7 @@ Public Class frmImportResult
                                     "INNER JOIN StructureKE1T ke1 on tmpErr.StructureKE1ID = ke1.StructureKE1ID "
                         ' Lists the fields of this line that carry a type 2 error, so each one can
                         ' be marked.
-                        strError = "WHERE tmpErr.ErrorTypeCH = ^^2^^ AND tmpErr.LineNoIN = ^^" & intLineNo & "^^"
+                        strError = "WHERE tmpErr.ErrorTypeCH = ^^2^^ AND tmpErr.LineNoIN = ^^" & intLineNo & "^^ AND tmpErr.LogNameCH = ^^" & clsSystemYSHIP.WSIDCH & "^^"
                         strSQl = strSQl & strError
                         strSQl = DBCONN.gCheckSQL(strSQl)
                         If DBCONN.gADOMakeRecordset(objYSHIPDB.cDB, rsErrorInfo, strSQl, False, False) = True Then
@@ -840,13 +840,15 @@ Public Class frmImportResult
                         'Reset BackColor on the same package 
                         Dim R As Integer
                         ' Rows with the same reference number come from the same shipment record,
-                        ' so the colors of cells 0 to 24 are copied from the row just above. Cells
-                        ' 25 to 28 keep their own package-level colors. Only adjacent rows are
+                        ' so the colors of cells 0 to 24 except 4 and 5 are copied from the row just above. Cells
+                        ' 4, 5 and 25 to 28 keep their own package-level colors. Only adjacent rows are
                         ' compared, so this depends on the order in which the query returns the
                         ' rows.
                         If intErrorCnt > 1 AndAlso dgvResult.Rows(intErrorCnt - 1).Cells(2).Value.ToString = dgvResult.Rows(intErrorCnt - 2).Cells(2).Value.ToString Then
                             For R = 0 To 24
-                                dgvResult.Rows(intErrorCnt - 1).Cells(R).Style.BackColor = dgvResult.Rows(intErrorCnt - 2).Cells(R).Style.BackColor
+                                If R <> 4 AndAlso R <> 5 Then
+                                    dgvResult.Rows(intErrorCnt - 1).Cells(R).Style.BackColor = dgvResult.Rows(intErrorCnt - 2).Cells(R).Style.BackColor
+                                End If
                             Next
                         End If
                         intErrorCnt = intErrorCnt + 1
@@ -930,20 +932,21 @@ Public Class frmImportResult
                         "T2.LineNoIN, "
             strSQl &= "(Select Count(*) From tmpImportErrorT Where LineNoIN= T2.LineNoIN And ErrorTypeCH=^^2^^ AND LogNameCH = ^^" & clsSystemYSHIP.WSIDCH & "^^) as NormalError "
             strSQl &= "FROM tmpShipmentT AS T1 INNER JOIN tmpPackageT T2 on T1.ShipmentID = T2.ShipmentID "
+            strSQl &= "WHERE T1.LogNameCH = ^^" & clsSystemYSHIP.WSIDCH & "^^ "
 
             Dim lstSearch As New List(Of Object)
             If Not strInputRefNo = String.Empty Then
                 If Not strInputPkgNo = String.Empty Then
-                    strSQl &= "WHERE LogNameCH = ^^" & clsSystemYSHIP.WSIDCH & "^^ AND T1.ReferenceNumberCH LIKE ? + ^^%^^ AND T2.PackageNumberCH LIKE ? + ^^%^^"
+                    strSQl &= "AND T1.ReferenceNumberCH LIKE ? + ^^%^^ AND T2.PackageNumberCH LIKE ? + ^^%^^"
                     lstSearch.Add(strInputRefNo)
                     lstSearch.Add(strInputPkgNo)
                 Else
-                    strSQl &= "WHERE LogNameCH = ^^" & clsSystemYSHIP.WSIDCH & "^^ AND T1.ReferenceNumberCH LIKE ? + ^^%^^"
+                    strSQl &= "AND T1.ReferenceNumberCH LIKE ? + ^^%^^"
                     lstSearch.Add(strInputRefNo)
                 End If
             Else
                 If Not strInputPkgNo = String.Empty Then
-                    strSQl &= "WHERE LogNameCH = ^^" & clsSystemYSHIP.WSIDCH & "^^ AND T2.PackageNumberCH LIKE ? + ^^%^^"
+                    strSQl &= "AND T2.PackageNumberCH LIKE ? + ^^%^^"
                     lstSearch.Add(strInputPkgNo)
                 End If
             End If
@@ -997,7 +1000,7 @@ Public Class frmImportResult
                         strSQl = ""
                         strSQl = "SELECT tmpErr.StructureKE1ID, ke1.FieldNameCH FROM tmpImportErrorT tmpErr " & _
                                     "INNER JOIN StructureKE1T ke1 on tmpErr.StructureKE1ID = ke1.StructureKE1ID "
-                        strError = "WHERE tmpErr.ErrorTypeCH = ^^2^^ AND tmpErr.LineNoIN = ^^" & intLineNoIN & "^^"
+                        strError = "WHERE tmpErr.ErrorTypeCH = ^^2^^ AND tmpErr.LineNoIN = ^^" & intLineNoIN & "^^ AND tmpErr.LogNameCH = ^^" & clsSystemYSHIP.WSIDCH & "^^"
                         strSQl = strSQl & strError
                         strSQl = DBCONN.gCheckSQL(strSQl)
 
@@ -1144,6 +1147,7 @@ Public Class frmImportResult
                                     'データあり
                                     lngAddressID = DBCONN.gCheckNull(mrsData.Fields("LastInsertID"))
                                 End If
+                                mrsData.Close()
                             End If
 
                             mstrSQL = "INSERT INTO ConsigneeT (AddressID, ShipperID, ConsigneeNameCH, ConsigneeKanaNameCH, LanguageTypeCH, "
@@ -1169,6 +1173,7 @@ Public Class frmImportResult
                             mstrUpdSql &= " WHERE AddressID = " & lngAddressID
                             CreateCommand(cDB, mstrUpdSql, mobjShipment.ConsigneeAddress1, mobjShipment.ConsigneeAddress2, mobjShipment.ConsigneeAddress3, mobjShipment.ConsigneeAddress4, mobjShipment.ConsigneeEmail).Execute()
                         End If
+                        .Close()
                     End With
                 End If
             Catch ex As Exception
@@ -1220,6 +1225,7 @@ Public Class frmImportResult
                             mstrSQL &= "WHERE ItemCH = ? AND ShipperID = ^^" & clsSystemYSHIP.ShipperID & "^^"
                             CreateCommand(cDB, mstrSQL, mobjDetail.ItemName, mobjDetail.CountryOfOrigin, mobjDetail.UnitPrice, mobjDetail.UnitOfMeasure, mobjDetail.Item).Execute()
                         End If
+                        .Close()
                     End With
                 End If
 

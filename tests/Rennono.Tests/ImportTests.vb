@@ -244,6 +244,19 @@ Public Class ImportTests
                       """REF-D"",""PAY TERM"",""PAY TERM is not entered correctly. Value: []"""},
                      File.ReadAllLines(Directory.GetFiles(strOut, "DataErrorList_*.csv").Single()))
 
+        ' ALL lists every line of this import, also when searched by reference.
+        Ui.Run(Sub()
+                   result.rdoAll.Checked = True
+                   result.txtRefNo.Text = "REF-A"
+               End Sub)
+        Ui.Click(result, "btnSerach")
+        Assert.Equal({"REF-A", "REF-A"}, Refs(result))
+        Ui.Run(Sub()
+                   result.rdoError.Checked = True
+                   result.txtRefNo.Text = ""
+               End Sub)
+        Ui.Click(result, "btnSerach")
+
         ' EDIT REF-D: the pay term is chosen on the shipment screen, which returns to the result.
         Ui.Run(Sub() result.dgvResult.Rows(1).Cells(1).Value = True)
         Ui.Click(result, "btnEdit")
@@ -253,7 +266,9 @@ Public Class ImportTests
         result = Session.WaitFor(Of frmImportResult)()
         Assert.Equal({"REF-C"}, Refs(result))
 
-        ' DELETE REF-C, then SAVE what is left.
+        ' DELETE REF-C, found by its reference, then SAVE what is left.
+        Ui.Run(Sub() result.txtRefNo.Text = "REF-C")
+        Ui.Click(result, "btnSerach")
         Ui.Run(Sub() result.dgvResult.Rows(0).Cells(1).Value = True)
         Ui.Click(result, "btnDelete")
         Assert.Equal({"4", "0"}, Ui.Run(Function() {result.txtPrintable.Text, result.txtError.Text}))
