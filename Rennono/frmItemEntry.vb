@@ -257,9 +257,11 @@ Public Class frmItemEntry
                 End If
                 '2020/02/01 修正 Sta
             Catch ex As Exception
-                ' A database error is shown and logged but adds nothing to strMsg, so it alone
-                ' does not keep the form from closing.
+                ' A database error is shown and logged and added to strMsg, so the form stays
+                ' open.
                 MsgBox(ex.Message)
+                txtOrigin.BackColor = System.Drawing.Color.Red
+                strMsg = strMsg & "ORIGIN could not be checked. Value: [" & txtOrigin.Text & "]" & vbCrLf
                 Call WriteErrorLog("frmItemEntry", "btnOK_Click", 2, DBCONN.gCheckNull(ex.Message), DBCONN.gCheckNull(ex.StackTrace), clsSystemYSHIP.WSIDCH, strTempWS, objYSHIPDB)
             Finally
                 If objYSHIPDB IsNot Nothing Then
@@ -314,7 +316,7 @@ Public Class frmItemEntry
 
     Private Sub txtPcs_Leave(sender As Object, e As EventArgs) Handles txtPcs.Leave
         ' CDbl raises an exception when txtItemValue does not hold a number.
-        txtTotalValue.Text = (CDbl(txtItemValue.Text) * CInt(DBCONN.gCheckNullNumeric(txtPcs.Text))).ToString("0.00")
+        txtTotalValue.Text = (CDbl(DBCONN.gCheckNullNumeric(txtItemValue.Text)) * CInt(DBCONN.gCheckNullNumeric(txtPcs.Text))).ToString("0.00")
     End Sub
 
     Private Sub btnSearchItem_Click(sender As Object, e As EventArgs) Handles btnSearchItem.Click
