@@ -509,8 +509,9 @@ Public Class frmItemMasterEdit
         If respSearch = Windows.Forms.DialogResult.OK Then
             ' A cancelled dialog leaves the current origin unchanged.
             Me.txtOrigin.Text = frmOrigin.clsOriginObj.CountryCode
-            frmOrigin = Nothing
         End If
+        frmOrigin.Dispose()
+        frmOrigin = Nothing
 
     End Sub
 
@@ -612,8 +613,9 @@ Public Class frmItemMasterEdit
 
             If respSearch = Windows.Forms.DialogResult.OK Then
                 Me.txtOrigin.Text = frmOrigin.clsOriginObj.CountryCode
-                frmOrigin = Nothing
             End If
+            frmOrigin.Dispose()
+            frmOrigin = Nothing
         End If
 
     End Sub
