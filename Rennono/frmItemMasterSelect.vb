@@ -159,7 +159,10 @@ Public Class frmItemMasterSelect
             WriteErrorLog(Me.Name, "GetData", 1, ex.Message, DBCONN.gCheckNull(ex.StackTrace), WSIDCH, "")
             Throw New Exception(ex.Message)
         Finally
-
+            If Not yDB Is Nothing Then
+                yDB.Disconnect()
+            End If
+            yDB = Nothing
         End Try
     End Sub
 
@@ -366,6 +369,11 @@ Public Class frmItemMasterSelect
 
         sData = yDB.DbSelect(sSQL, intRowCnt, intColCnt, sRes)
         yDB.Disconnect()
+        If sRes <> "" Then
+            MessageBox.Show("Database Error")
+            WriteErrorLog(Me.Name, "btnOutPut_Click", 1, DBCONN.gCheckSQL(sRes), "ADODB", WSIDCH, "")
+            Return
+        End If
 
         fOutType.strPageName = "ItemMaster"
         fOutType.sData = sData
