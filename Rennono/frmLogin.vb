@@ -133,9 +133,9 @@ Public Class frmLogin
             End If
 
             strSQL = "SELECT WSID,DateFormatCH,CompanyNameCH FROM WorkStationT WHERE WSIDCH = " & "^^" & strUserID & "^^"
-            strSQL = strSQL & " AND PasswordCH = " & "^^" & strUserPW & "^^"
+            strSQL = strSQL & " AND PasswordCH = "
 
-            strSQL = YSHIPDB_Common.DBCONN.gCheckSQL(strSQL)
+            strSQL = YSHIPDB_Common.DBCONN.gCheckSQL(strSQL) & "'" & strUserPW.Replace("'", "''") & "'"
 
             results = objDB.DbSelect(strSQL, intRecordCount_out, nErr, strErrMsg)
 
@@ -206,8 +206,8 @@ Public Class frmLogin
         Dim strErrWS As String = ""
         Try
             strSQL = "UPDATE WorkStationT SET LoginSkipFlgCH = ^^1^^ WHERE WSIDCH = "
-            strSQL = strSQL & "^^" & strUserID & "^^ AND PasswordCH =  " & "^^" & strUserPW & "^^"
-            strSQL = YSHIPDB_Common.DBCONN.gCheckSQL(strSQL)
+            strSQL = strSQL & "^^" & strUserID & "^^ AND PasswordCH =  "
+            strSQL = YSHIPDB_Common.DBCONN.gCheckSQL(strSQL) & "'" & strUserPW.Replace("'", "''") & "'"
             bolRtn = objDB.DbExecute(strSQL, strErrMsg)
             'SQL CHECK
             If bolRtn = False Then

@@ -27,9 +27,10 @@ Public Class LoginTests
 
     <Fact>
     Public Sub SkipLoginOpensTheMenuOnTheNextStart()
-        Session.FirstStart()
+        ' The password is any text, quote marks too.
+        Session.FirstStart("PASS^^'01")
         Ui.CloseAll()
-        Session.TypeLogin(Session.StartLogin(), Session.WSID, Session.PASSWORD, True)
+        Session.TypeLogin(Session.StartLogin(), Session.WSID, "PASS^^'01", True)
         Session.WaitFor(Of frmMenu)()
         Ui.CloseAll()
         Session.StartLogin()
