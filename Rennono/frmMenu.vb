@@ -162,6 +162,7 @@ Public Class frmMenu
         intNextPage = 4
         Dim frm As New frmSendData
         frm.ShowDialog()
+        intNextPage = 0
         If frm.DialogResult = DialogResult.OK Then
             ' Reruns the load steps so the shipper list and the settings are read again after a
             ' send.
@@ -858,7 +859,7 @@ Public Class frmMenu
             tran.Commit()
 
         Catch ex As Exception
-            tran.Rollback()
+            If tran IsNot Nothing Then tran.Rollback()
             MsgBox(ex.Message)
             'Err Log
             Call WriteErrorLog("WindowsFormTest", "DeleteIssuedData", 1, gCheckSQL(ex.Message), "System Error", clsSystemYSHIP.WSIDCH, strErrMsg, YSHIPDB)
@@ -914,7 +915,7 @@ Public Class frmMenu
             tran.Commit()
 
         Catch ex As Exception
-            tran.Rollback()
+            If tran IsNot Nothing Then tran.Rollback()
             MsgBox(ex.Message)
             'Err Log
             Call WriteErrorLog("WindowsFormTest", "DeleteUnissuedData", 1, gCheckSQL(ex.Message), "System Error", clsSystemYSHIP.WSIDCH, strErrMsg, YSHIPDB)
@@ -1089,6 +1090,7 @@ Public Class frmMenu
             blnRcOpen = YSHIPDB.ConnectLocalDB()
             If blnRcOpen = False Then
                 MessageBox.Show("DB connection had failed.", "", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End If
 
 

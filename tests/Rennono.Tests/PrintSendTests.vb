@@ -197,6 +197,10 @@ Public Class PrintSendTests
         Assert.Equal(3, Count("SELECT COUNT(*) FROM SendLogT"))
         Assert.Equal("0", Ui.Run(Function() menu.lblOrdNotTransmittedNum.Text))
         Assert.Equal("0", Ui.Run(Function() menu.lblPkgNotTransmittedNum.Text))
+        ' Closing the menu by its window after a send still asks before exiting.
+        Ui.Messages.Clear()
+        Ui.Run(Sub() menu.Close())
+        Assert.Contains("Are you sure you want to exit?", Ui.Messages)
         ' The carrier holds the files: it knows the packages, as TRKAPI reads them (column, row) with one empty row more.
         Dim rows = History(Tracking("PST-2"))
         Assert.Equal({"006001", "Shipped", "A1", DateTime.Today.ToString("yyyyMMdd"), "LAX"}, {rows(0, 0), rows(1, 0), rows(2, 0), rows(3, 0), rows(6, 0)})
