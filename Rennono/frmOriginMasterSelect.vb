@@ -70,6 +70,8 @@ Public Class frmOriginMasterSelect
             End If
         Catch ex As Exception
             Throw New Exception(ex.Message)
+        Finally
+            If blnRet AndAlso db IsNot Nothing Then db.Disconnect()
         End Try
     End Sub
 
