@@ -166,7 +166,9 @@ Public Class frmOutputTypeSelect
             bOutErrMsg = False
 
 
+            strHeaderExcel = "FileType,DataStartLineIN,DetailColLineIN,StructureKE1ID,ImportOrder,SeparatorCH,FixedValueVC"
             strHeaderCSV = """FileType"",""DataStartLineIN"",""DetailColLineIN"",""StructureKE1ID"",""ImportOrder"",""SeparatorCH"",""FixedValueVC"""
+            strHeaderTSV = """FileType""" & vbTab & """DataStartLineIN""" & vbTab & """DetailColLineIN""" & vbTab & """StructureKE1ID""" & vbTab & """ImportOrder""" & vbTab & """SeparatorCH""" & vbTab & """FixedValueVC"""
         End If
 
         Try

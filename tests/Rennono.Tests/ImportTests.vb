@@ -205,6 +205,14 @@ Public Class ImportTests
         End Sub)
         Ui.Click(import, "btnOutPutPattern")
         Assert.Equal(lines.OrderBy(Function(s) s), File.ReadAllLines(Directory.GetFiles(strOut, "PatternList_*.csv").Single()).OrderBy(Function(s) s))
+        Answer("frmOutputTypeSelect", Sub(f)
+            Dim output = CType(f, frmOutputTypeSelect)
+            output.LocationTextBox.Text = strOut
+            output.TSVRadioButton.Checked = True
+            output.OKButton.PerformClick()
+        End Sub)
+        Ui.Click(import, "btnOutPutPattern")
+        Assert.Equal(lines(0).Replace(",", vbTab), File.ReadAllLines(Directory.GetFiles(strOut, "PatternList_*.tsv").Single())(0))
 
         Ui.Click(import, "btnDeletePattern")
         Assert.Equal(0, CInt(Ui.Scalar("SELECT COUNT(*) FROM MappingHeaderT")) + CInt(Ui.Scalar("SELECT COUNT(*) FROM MappingBodyT")))
