@@ -122,7 +122,7 @@ Public Class frmPrintLabel
                                 cDB.cDB.CommitTrans()
                             Catch ex As Exception
                                 cDB.cDB.RollbackTrans()
-                                Throw New Exception(ex.Message)
+                                Throw
                             End Try
                         End If
                         .Close()
@@ -131,7 +131,8 @@ Public Class frmPrintLabel
                 rsGet = Nothing
             End If
         Catch ex As Exception
-            Throw New Exception(ex.Message)
+            Me.Enabled = True
+            Throw
         Finally
             If cDB IsNot Nothing Then
                 cDB.Disconnect()
