@@ -142,17 +142,20 @@ Public Class frmPrinterSetting
                     (cmbLThermalDriver.SelectedItem = "")) Then
 
                     MsgBox("Please set printer information.")
+                    Exit Sub
                 End If
             Else
                 If (cmbLLeaserDriver.SelectedItem = "") Then
 
                     MsgBox("Please set printer information.")
+                    Exit Sub
                 End If
             End If
 
             If (cmbRLeaserDriver.SelectedItem = "") Then
 
                 MsgBox("Please set printer information.")
+                Exit Sub
             End If
 
             '検証後に、画面の内容からメンバ変数objWorkstationを更新する
