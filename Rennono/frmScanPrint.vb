@@ -16,6 +16,10 @@ Public Class frmScanPrint
     ''' designer text and no scan will match a row.
     ''' </summary>
     Private strPackageIDCH As String
+    ''' <summary>
+    ''' Set to True by ScanPrintLabel when it ends in an exception.
+    ''' </summary>
+    Private bScanPrintFailed As Boolean
 
 #Region "FORM LOAD"
     Private Sub frmScanPrint_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -126,17 +130,22 @@ Public Class frmScanPrint
                     ' The label text is added to an Integer, so "3" becomes 4, which is then
                     ' stored back as "4".
                     lblScanNo.Text = lblScanNo.Text.ToString + 1
+                    txtScanID.Clear()
                 Else
                     ' This must run before RemoveAt, because ScanPrintLabel reads the row's cells
                     ' by this index.
+                    bScanPrintFailed = False
                     Call ScanPrintLabel(intScanValueIndex)
+                    If bScanPrintFailed Then Exit Sub
                     dgvScanData.Rows.RemoveAt(intScanValueIndex)
                     lblScanNo.Text = lblScanNo.Text.ToString + 1
+                    txtScanID.Clear()
                 End If
             Else
                 ' In reprint mode the grid is not consulted. Only packages already in ScanLogT can
                 ' match.
                 Call ScanReprintLabel()
+                txtScanID.Clear()
             End If
         End If
     End Sub
@@ -381,6 +390,7 @@ Public Class frmScanPrint
         Catch Ex As Exception
             MsgBox(Ex.Message)
             Call basStandard.WriteErrorLog("frmScanPrint", "ScanPrintLabel", 0, gCheckNull(Ex.Message), gCheckNull(Ex.StackTrace), WSIDCH, strWsMsg, clsDB)
+            bScanPrintFailed = True
         Finally
             If Not clsDB Is Nothing Then
                 clsDB.Disconnect()

@@ -314,6 +314,8 @@ Public Class PrintSendTests
                                                         Dim grid = Ui.Ctl(Of DataGridView)(f, "dgvScanData")
                                                         Scan(f, "PSC")
                                                         strScanned = Ui.Ctl(Of Label)(f, "lblTrackingNO").Text
+                                                        ' The box is emptied for the next scan.
+                                                        rows.Add(Ui.Ctl(Of TextBox)(f, "txtScanID").TextLength)
                                                         rows.Add(grid.Rows.Count)
                                                         Scan(f, "PSX")
                                                         rows.Add(grid.Rows.Count)
@@ -327,7 +329,7 @@ Public Class PrintSendTests
                                                         Ui.Ctl(Of Button)(f, "btnBack").PerformClick()
                                                     End Sub)
         Ui.Click(print, "btnPrint")
-        Assert.Equal({1, 1}, rows.ToArray())
+        Assert.Equal({0, 1, 1}, rows.ToArray())
         Assert.Equal({"There is no data."}, Ui.Messages.ToArray())
         Dim text = Printed(since, strScanned, 2)
         Assert.Equal(2, Pages(text))
