@@ -336,6 +336,7 @@ Public Class frmSendData
             MsgBox(ex.Message)
             Call WriteErrorLog("frmSendData", "SendingData", 0,
                               strTmp, ex.StackTrace, clsSystemYSHIP.WSIDCH, strLogMsg, objDB)
+            Return False
         Finally
             ' Early returns above already disconnect and set objDB to Nothing; this check keeps
             ' Finally from disconnecting twice.
@@ -411,6 +412,8 @@ Public Class frmSendData
                     Throw New Exception(arrData(1))
                 Case "2"
                     Throw New Exception(arrData(1))
+                Case Else
+                    Throw New Exception("Unexpected server response.")
             End Select
 
         Catch ex As Exception
@@ -438,6 +441,7 @@ Public Class frmSendData
         ' next double quote. The page is HTML-decoded before this call, so a decoded quote inside
         ' the message ends it there.
         Dim arrResponse(1) As String
+        If intStartIdx < 0 Then Return arrResponse
         '' Extracted result code
         arrResponse(0) = strResponse.Substring(intStartIdx + 39, 1)
         '' Extracted error message code
