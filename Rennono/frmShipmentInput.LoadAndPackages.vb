@@ -283,8 +283,17 @@ Partial Public Class frmShipmentInput
                             'release recordset
                             .Close()
                         End With
+                    Else
+                        Exit Sub
                     End If
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message, "", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Exit Sub
+                Finally
+                    If objRecSet IsNot Nothing AndAlso objRecSet.State <> 0 Then
+                        objRecSet.Close()
+                    End If
+                    YSHIPDB.Disconnect()
                 End Try
 
                 If blnFind Then
