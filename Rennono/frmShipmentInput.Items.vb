@@ -7,7 +7,7 @@ Partial Public Class frmShipmentInput
     Private Sub btnEditItem_Click(sender As Object, e As EventArgs) Handles btnEditItem.Click
         Try
             Dim sum As New Double
-            Dim itemEntry As New frmItemEntry
+            Using itemEntry As New frmItemEntry
             Dim dial As DialogResult
             'Fill all fields:
             itemEntry.txtItemCode.Text = dgvItem.CurrentRow.Cells(1).Value.ToString
@@ -94,6 +94,7 @@ Partial Public Class frmShipmentInput
                 ' "112.50"; a blank or non-numeric handling charge throws.
                 txtTotalInvoice.Text = (CDbl(txtTotalHC.Text) + sum).ToString("0.00")
             End If
+            End Using
         Catch ex As Exception
             MessageBox.Show("Database Error")
             WriteErrorLog("frmShipjmentInput", "btnEditItem_Click", 1, ex.Message, DBCONN.gCheckNull(ex.StackTrace), clsSystemYSHIP.WSIDCH, "", Nothing)
