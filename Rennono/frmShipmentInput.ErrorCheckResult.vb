@@ -110,6 +110,7 @@ Partial Public Class frmShipmentInput
             For Each dgvrow As DataGridViewRow In dgvPackage.Rows
                 ' A package row is matched to its import line by shipment ID and the package
                 ' number in column 1. The ID is embedded as a quoted literal.
+                strLineNo = ""
                 strSQL = "SELECT LineNoIN FROM tmpPackageT " & _
                          "WHERE ShipmentID = '" & intShipmentID & "' "
                 strSQL = strSQL & " AND PackageNumberCH = '" & Replace(dgvrow.Cells(1).Value.ToString, "'", "''") & "'"
@@ -173,6 +174,7 @@ Partial Public Class frmShipmentInput
             For Each dgvrow As DataGridViewRow In dgvItem.Rows
                 ' An item row is matched by shipment ID, the package ID in column 8 and the item
                 ' value in column 1.
+                strLineNo = ""
                 strSQL = "SELECT LineNoIN FROM tmpDetailT " & _
                          "WHERE ShipmentID = '" & intShipmentID & "' "
                 strSQL = strSQL & " AND PackageID = '" & Replace(dgvrow.Cells(8).Value.ToString, "'", "''") & "'"
