@@ -99,7 +99,7 @@ Partial Public Class frmShipmentInput
                         ElseIf strDeliveryTime = "19" OrElse strDeliveryTime = "20" Then
                             cmbDeliveryTime.SelectedIndex = cmbDeliveryTime.FindString("19-21")
                         Else
-                            cmbDeliveryTime.SelectedIndex = cmbDeliveryTime.FindString("")
+                            cmbDeliveryTime.SelectedIndex = -1
                         End If
                         ' SelectedValue matches the combo's value member, not the prefix of the
                         ' displayed text as FindString does in CreateShipment.

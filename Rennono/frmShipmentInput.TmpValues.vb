@@ -170,7 +170,7 @@ Partial Public Class frmShipmentInput
                             Case "19"
                                 cmbDeliveryTime.SelectedIndex = cmbDeliveryTime.FindString("19-21")
                             Case Else
-                                cmbDeliveryTime.SelectedIndex = cmbDeliveryTime.FindString("")
+                                cmbDeliveryTime.SelectedIndex = -1
                         End Select
 
                         'Invoice Currency
