@@ -62,7 +62,7 @@ Partial Public Class frmShipmentInput
 
                     ' Parameter values must follow the order of the ? markers: shipper, date as
                     ' yyyyMMdd, reference number. If the query cannot be opened, the function
-                    ' returns False and the duplicate check is skipped without a message.
+                    ' returns False and a message is added in place of the duplicate check.
                     If OpenParameterizedRecordset(objYsDB.cDB, objRS, sSQL, clsSystemYSHIP.ShipperCode, comFun.convertDateString(Me.dtpShippingDate.Text, clsSystemYSHIP.DateFormat, "yyyyMMdd"), Me.txtRefNo.Text) = True Then
                         With objRS
                             ' BOF and EOF are both True only when the recordset is empty, so this
@@ -78,6 +78,8 @@ Partial Public Class frmShipmentInput
                             End If
                             .Close()
                         End With
+                    Else
+                        strErrMsg = strErrMsg & "REFERENCE NO. could not be checked for duplicates." & vbCrLf
                     End If
                 End If
 
@@ -103,12 +105,14 @@ Partial Public Class frmShipmentInput
                         End If
                         .Close()
                     End With
+                Else
+                    strErrMsg = strErrMsg & "REFERENCE NO. could not be checked for duplicates." & vbCrLf
                 End If
             End If
 
             'Shipment Date - [1.2]
             If Trim(Me.dtpShippingDate.Text) = String.Empty Then
-                strErrMsg = "SHIP DATE is not entered." & vbCrLf
+                strErrMsg = strErrMsg & "SHIP DATE is not entered." & vbCrLf
             Else
                 Dim dateNow As Date = Now.Date
                 strDate = comFun.convertDateString(Me.dtpShippingDate.Text, clsSystemYSHIP.DateFormat, "yyyyMMdd")
@@ -390,9 +394,8 @@ Partial Public Class frmShipmentInput
                         ' checked here. Exit For stops at the first red cell, so each row reports
                         ' at most once.
                         If Me.dgvPackage.Rows(row).Cells(col).Style.BackColor = Color.Red Then
-                            ' Cells(1) must hold a value. Nothing there raises an exception that
-                            ' ends the checks in the Catch below.
-                            strErrMsg = strErrMsg & "(PACKAGE) " & Me.dgvPackage.Rows(row).Cells(1).Value.ToString & " is not entered with accurate data." & vbCrLf
+                            ' An empty Cells(1) is shown as an empty name in the message.
+                            strErrMsg = strErrMsg & "(PACKAGE) " & Convert.ToString(Me.dgvPackage.Rows(row).Cells(1).Value) & " is not entered with accurate data." & vbCrLf
                             Exit For
                         End If
                     Next
@@ -411,7 +414,7 @@ Partial Public Class frmShipmentInput
                         ' Same rule as for packages: one message per item row, named by the value
                         ' in its second column.
                         If Me.dgvItem.Rows(row).Cells(col).Style.BackColor = Color.Red Then
-                            strErrMsg = strErrMsg & "(ITEM) " & Me.dgvItem.Rows(row).Cells(1).Value.ToString & " is not entered with accurate data." & vbCrLf
+                            strErrMsg = strErrMsg & "(ITEM) " & Convert.ToString(Me.dgvItem.Rows(row).Cells(1).Value) & " is not entered with accurate data." & vbCrLf
                             Exit For
                         End If
                     Next
