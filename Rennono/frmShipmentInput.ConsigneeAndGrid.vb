@@ -42,6 +42,7 @@ Partial Public Class frmShipmentInput
             ' The quoted name is appended after gCheckSQL has run, so the typed text passes only
             ' through QuoteSqlText.
             strSQL = strSQL & QuoteSqlText(DBCONN.gCheckNull(txtConsigneeName.Text))
+            strSQL = strSQL & DBCONN.gCheckSQL(" AND ConsigneeT.DeletionTimeCH = ^^^^ ")
             If DBCONN.gADOMakeRecordset(cYSHIPDB.cDB, rsADO, strSQL, False, False) = True Then
                 With rsADO
                     If .BOF = False And .EOF = False Then
