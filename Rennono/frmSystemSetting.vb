@@ -117,6 +117,7 @@ Public Class frmSystemSetting
         Dim strCheckstr As String = ""
         Dim blnFlg As Boolean = False
         Dim chkmul As Boolean = False
+        Dim blnTrans As Boolean = False
         If mstrMultiChecked <> chkMult.Checked Then
             If chkMult.Checked = True Then
                 chkmul = True
@@ -129,6 +130,7 @@ Public Class frmSystemSetting
         If rdoThermalPrinter.Checked = True Then
             If gCheckNullNumeric(cmbThermalModel.SelectedValue) = 0 Or cmbLThermalDriver.SelectedItem = "" Then
                 MsgBox("Please set printer information.")
+                Exit Sub
             End If
 
             '----------------------------------------------------------------
@@ -136,6 +138,7 @@ Public Class frmSystemSetting
             '----------------------------------------------------------------
         ElseIf cmbLLeaserDriver.SelectedItem = "" Then
             MsgBox("Please set printer information.")
+            Exit Sub
         End If
 
         '----------------------------------------------------------------
@@ -143,6 +146,7 @@ Public Class frmSystemSetting
         '----------------------------------------------------------------
         If cmbRLeaserDriver.SelectedItem = "" Then
             MsgBox("Please set printer information.")
+            Exit Sub
         End If
 
         Try
@@ -240,6 +244,7 @@ Public Class frmSystemSetting
                 End If
 
                 YSHIPDB.cDB.BeginTrans()
+                blnTrans = True
                 .UpdateRecordByCode()
 
 
@@ -277,6 +282,7 @@ Public Class frmSystemSetting
                 End If
 
                 YSHIPDB.cDB.CommitTrans()
+                blnTrans = False
                 If .DatabaseInfo <> "localhost" Then
                     common.SetConfigValue("folder", "tmp_master_folder", "value", "\\" & txtDateBase.Text & "\Galdenex-ship_Folder\")
 
@@ -319,7 +325,7 @@ Public Class frmSystemSetting
                             Me.Close()
                             frmMenu.Close()
                         Catch ex As Exception
-                            YSHIPDB.cDB.RollbackTrans()
+                            If blnTrans Then YSHIPDB.cDB.RollbackTrans()
                             WriteErrorLog("frmSystemSetting", "btnSave_Click_otherDB", 1, ex.Message, gCheckNull(ex.StackTrace), WSIDCH, "", Nothing)
                             MsgBox(ex.Message)
                         Finally
@@ -359,7 +365,7 @@ Public Class frmSystemSetting
                             Me.Close()
                             frmMenu.Close()
                         Catch ex As Exception
-                            YSHIPDB.cDB.RollbackTrans()
+                            If blnTrans Then YSHIPDB.cDB.RollbackTrans()
                             WriteErrorLog("frmSystemSetting", "btnSave_Click_otherDB", 1, ex.Message, gCheckNull(ex.StackTrace), WSIDCH, "", Nothing)
                             MsgBox(ex.Message)
                         Finally
@@ -374,7 +380,7 @@ Public Class frmSystemSetting
 
             End With
         Catch ex As Exception
-            YSHIPDB.cDB.RollbackTrans()
+            If blnTrans Then YSHIPDB.cDB.RollbackTrans()
             WriteErrorLog("frmSystemSetting", "btnSave_Click", 1, ex.Message, gCheckNull(ex.StackTrace), WSIDCH, "", Nothing)
             MsgBox(ex.Message)
         Finally
@@ -554,9 +560,11 @@ Public Class frmSystemSetting
             cmbLLeaserDriver.Items.Add(installedPrinter)
             cmbRLeaserDriver.Items.Add(installedPrinter)
         Next
-        cmbLThermalDriver.SelectedIndex = 0
-        cmbLLeaserDriver.SelectedIndex = 0
-        cmbRLeaserDriver.SelectedIndex = 0
+        If cmbLThermalDriver.Items.Count > 0 Then
+            cmbLThermalDriver.SelectedIndex = 0
+            cmbLLeaserDriver.SelectedIndex = 0
+            cmbRLeaserDriver.SelectedIndex = 0
+        End If
 
         '----------------------------------------------------------------
         '日付表示方式

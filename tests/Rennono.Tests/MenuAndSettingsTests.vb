@@ -129,8 +129,6 @@ Public Class MenuAndSettingsTests
         Assert.Equal({"Please set printer information."}, Ui.Messages.ToArray())
         Ui.Messages.Clear()
 
-        Ui.Click(Session.WaitFor(Of frmMenu)(), "btnSystemSetting")
-        f = Session.WaitFor(Of frmSystemSetting)()
         Ui.Run(Sub()
                    f.cmbRLeaserDriver.SelectedItem = "PDF"
                    f.cmbDateType.SelectedValue = "dd/MM/yyyy"
