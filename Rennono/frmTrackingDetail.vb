@@ -115,7 +115,7 @@ Public Class frmTrackingDetail
                     sDeliverPackageDate = saryRet(3, o)
                     sDeliverPackageTime = saryRet(4, o)
                     sServiceCd = saryRet(0, o)
-                    If Not (sServiceCd = "006001" And sServiceCd = "001001") Then
+                    If Not (sServiceCd = "006001" Or sServiceCd = "001001") Then
                         sHasDeliverEvent = True
                         If saryRet(2, o) = "05" Then
                             Continue For
