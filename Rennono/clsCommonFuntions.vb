@@ -383,11 +383,11 @@ Public Class clsCommonFuntions
         Dim doc As New System.Xml.XmlDocument()
         Dim strResult As String = ""
         ' A missing file shows a message and gives an empty result.
-        If System.IO.File.Exists("Galdenex-ship.config") = False Then
+        If System.IO.File.Exists(RENNONO_CONFIG) = False Then
             MsgBox("File doesn't exit.")
             Return strResult
         End If
-        doc.Load("Galdenex-ship.config")
+        doc.Load(RENNONO_CONFIG)
         'root要素を取得する
         Dim root As System.Xml.XmlNode = doc.DocumentElement
         'parent要素を検索する
@@ -415,10 +415,10 @@ Public Class clsCommonFuntions
     Public Function SetConfigValue(ByVal strSectionName As String, ByVal strKeyName As String, ByVal strItemName As String, ByVal strSetValue As String) As String
         Dim doc As New System.Xml.XmlDocument()
         Dim strResult As String = ""
-        If System.IO.File.Exists("Galdenex-ship.config") = False Then
+        If System.IO.File.Exists(RENNONO_CONFIG) = False Then
             MsgBox("File doesn't exit.")
         End If
-        doc.Load("Galdenex-ship.config")
+        doc.Load(RENNONO_CONFIG)
         'root要素を取得する
         Dim root As System.Xml.XmlNode = doc.DocumentElement
         'parent要素を検索する
@@ -429,17 +429,17 @@ Public Class clsCommonFuntions
         For Each child As System.Xml.XmlNode In children
             child.Attributes.GetNamedItem(strItemName).Value = strSetValue
         Next
-        doc.Save("Galdenex-ship.config")
+        doc.Save(RENNONO_CONFIG)
         ' Always returns an empty string.
         Return strResult
     End Function
     Public Function SetConfigValue2(ByVal strSectionName As String, ByVal strKeyName As String, ByVal strItemName As String, ByVal strSetValue As String) As String
         Dim doc As New System.Xml.XmlDocument()
         Dim strResult As String = ""
-        If System.IO.File.Exists("Galdenex-ship.config") = False Then
+        If System.IO.File.Exists(RENNONO_CONFIG) = False Then
             MsgBox("File doesn't exit.")
         End If
-        doc.Load("Galdenex-ship.config")
+        doc.Load(RENNONO_CONFIG)
         'root要素を取得する
         Dim root As System.Xml.XmlNode = doc.DocumentElement
         'parent要素を検索する
@@ -454,7 +454,7 @@ Public Class clsCommonFuntions
         For Each child As System.Xml.XmlNode In children
             child.Attributes.GetNamedItem(strItemName).Value = strSetValue
         Next
-        doc.Save("Galdenex-ship.config")
+        doc.Save(RENNONO_CONFIG)
         Return strResult
     End Function
     ''' <summary>
