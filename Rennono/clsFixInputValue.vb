@@ -482,10 +482,6 @@ END_KAKUNIN:
 
 
         Catch ex As Exception
-            Try
-                oDB.cDB.RollbackTrans()
-            Catch
-            End Try
             ' Only the message is kept, so the caller receives a plain Exception and not the
             ' original exception type. A non-numeric ID makes CLng in the first query throw and
             ' lands here.

@@ -290,7 +290,7 @@ Partial Public Class frmShipmentInput
                     MessageBox.Show(ex.Message, "", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub
                 Finally
-                    If objRecSet IsNot Nothing AndAlso objRecSet.State <> 0 Then
+                    If objRecSet IsNot Nothing AndAlso objRecSet.State = ADODB.ObjectStateEnum.adStateOpen Then
                         objRecSet.Close()
                     End If
                     YSHIPDB.Disconnect()
