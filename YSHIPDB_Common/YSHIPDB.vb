@@ -128,9 +128,9 @@ Public Class YSHIPDB
     End Function
 
     ''' <summary>
-    ''' If gADOMakeRecordset returns False, the 2x2 starting grid comes back, rowCnt and colCnt are
-    ''' left unchanged, and sErrorMsg is empty. On an exception an empty grid is returned with the
-    ''' message.
+    ''' If gADOMakeRecordset returns False (it has shown its own message), an empty grid comes back
+    ''' with rowCnt and colCnt 0 and an error in sErrorMsg. On an exception an empty grid is
+    ''' returned with the message.
     ''' </summary>
     Function DbSelect(ByVal strSQL As String, ByRef rowCnt As Integer, ByRef colCnt As Integer, ByRef sErrorMsg As String) As String(,)
         Dim rs As New ADODB.Recordset
@@ -165,6 +165,11 @@ Public Class YSHIPDB
                 End If
                 obj.Close()
                 obj = Nothing
+            Else
+                rowCnt = 0
+                colCnt = 0
+                sErrorMsg = "The recordset could not be opened."
+                Return dataSet
             End If
         Catch ex As Exception
             sErrorMsg = ex.Message

@@ -12,6 +12,10 @@ Public Class YshipdbTests
         Dim data = db.DbSelect("SELECT WSIDCH, CompanyNameCH FROM WorkStationT ORDER BY WSIDCH", intRows, intCols, strErr)
         Assert.Equal({2, 2}, {intRows, intCols})
         Assert.Equal({"WS0007", "", "WS0008", "ACME"}, {data(0, 0), data(0, 1), data(1, 0), data(1, 1)})
+        ' A query that cannot be opened comes back empty and with a message, not as a grid of blanks.
+        data = Ui.Run(Function() db.DbSelect("SELECT * FROM NoSuchT", intRows, intCols, strErr))
+        Assert.Equal({0, 0, 0}, {intRows, intCols, data.Length})
+        Assert.NotEqual("", strErr)
 
         ' A failing statement rolls back the whole batch, and the server's message reaches the caller.
         Assert.False(db.DbExecute("DELETE FROM WorkStationT; INSERT INTO NoSuchT VALUES (1)", strErr))
