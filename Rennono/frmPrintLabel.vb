@@ -390,7 +390,7 @@ Public Class frmPrintLabel
             '-------------------------------------------------
             strSQL = "SELECT "
             strSQL = strSQL & "  ShipmentT.*  "
-            strSQL = strSQL & "  ,rTrim(ShipmentT.ShipperAddress2CH) + rTrim(^^ ^^ + ShipmentT.ShipperAddress3CH) + rTrim(^^ ^^ + ShipmentT.ShipperAddress3CH) + ^^ ^^ + rTrim(ShipmentT.ShipperPostalCodeCH) as ShipperAddress2  "
+            strSQL = strSQL & "  ,rTrim(ShipmentT.ShipperAddress2CH) + rTrim(^^ ^^ + ShipmentT.ShipperAddress3CH) + rTrim(^^ ^^ + ShipmentT.ShipperAddress4CH) + ^^ ^^ + rTrim(ShipmentT.ShipperPostalCodeCH) as ShipperAddress2  "
             strSQL = strSQL & " ,Case PaymentTermCH   "
             strSQL = strSQL & "   When ^^1^^ Then ^^All Collect^^   "
             strSQL = strSQL & "   When ^^2^^ Then ^^Duties Collect^^   "

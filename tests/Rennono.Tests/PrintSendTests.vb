@@ -286,6 +286,7 @@ Public Class PrintSendTests
         Dim menu = Start(strCompanyName:="WEST COAST TRADING")
         AddShipment("PSE", 1)
         AddShipment("PSF", 1)
+        Ui.Scalar("UPDATE ShipmentT SET ShipperAddress2CH = 'SUITE 5', ShipperAddress3CH = 'FLOOR 2', ShipperAddress4CH = 'BLDG C', ShipperPostalCodeCH = '90001'")
         Call New clsCommonFuntions().SetConfigValue2("app", "PackingList", "value", "true")
         Dim search = SearchAll(menu)
         Ui.Run(Sub()
@@ -298,6 +299,7 @@ Public Class PrintSendTests
         Assert.True(text.IndexOf("CONSIGNEE PSF") < text.IndexOf("CONSIGNEE PSE"), text)
         ' SHIPPER is the logged-in workstation's company name.
         Assert.Matches("SHIPPER.*\n\s*WEST COAST TRADING\b", text)
+        Assert.Contains("SUITE 5 FLOOR 2 BLDG C 90001", text)
         Assert.Equal("REFERENCE NUMBER", YSHIPDB_Common.basRennoNo.GetConfigValue("app", "SortKey", "value"))
     End Sub
 
