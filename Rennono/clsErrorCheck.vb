@@ -899,7 +899,7 @@ Public Class clsErrorCheck
                 strSqlErr += "VALUES (^^" & clsSystemYSHIP.ShipperID & "^^,^^" & intLineNoIN & "^^,N^^" & strRefNo & "^^,^^" & strShpDate & "^^,^^"
                 strSqlErr += strKE1ID & "^^,^^PCS is not entered correctly. Value: [" & strVal & "]^^,^^2^^,^^" & clsSystemYSHIP.WSIDCH & "^^);"
                 strVal = "0"
-            ElseIf StrArr.Length = 2 And StrArr(0) = "0" Then
+            ElseIf StrArr.Length = 2 And Val(StrArr(0)) = 0 Then
                 strSqlErr = strSqlErr + "INSERT INTO tmpImportErrorT (ShipperID,LineNoIN,ReferenceNumberCH, ShipDateCH, StructureKE1ID,ErrorMessageCH,ErrorTypeCH,LogNameCH) "
                 strSqlErr += "VALUES (^^" & clsSystemYSHIP.ShipperID & "^^,^^" & intLineNoIN & "^^,N^^" & strRefNo & "^^,^^" & strShpDate & "^^,^^"
                 strSqlErr += strKE1ID & "^^,^^PCS is not entered correctly. Value: [" & strVal & "]^^,^^2^^,^^" & clsSystemYSHIP.WSIDCH & "^^);"

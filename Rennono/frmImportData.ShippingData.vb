@@ -347,10 +347,9 @@ Partial Public Class frmImportData
                                         strFieldValue = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
                                         clsErrChk.CheckPCS(strFieldValue, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
                                         strErr, mobjShipment.ShipDate)
-                                        ' The check only logs errors. CShort still throws on text
-                                        ' that is not a number or is outside -32768 to 32767, and
-                                        ' that exception ends the whole import through the Catch
-                                        ' below. Fractions are rounded.
+                                        ' The check logs a value it rejects and turns it into "0",
+                                        ' and cuts a fraction off, so CShort gets at most four
+                                        ' digits.
                                         mobjDetail.QuantityShipped = CShort(strFieldValue)
                                     Case "UnitOfMeasureCH"
                                         strFieldValue = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
@@ -361,8 +360,8 @@ Partial Public Class frmImportData
                                         strFieldValue = DBCONN.gCheckNull(.Fields("FieldValueVC")).ToUpper()
                                         clsErrChk.CheckItemValue(strFieldValue, mobjShipment.ReferenceNumber, intPorcess, DBCONN.gCheckNull(.Fields("StructureKE1ID")),
                                         strErr, mobjShipment.ShipDate)
-                                        ' CDbl throws on non-numeric text, including an empty
-                                        ' value, with the same effect as above.
+                                        ' As above, an empty or non-numeric value comes back as
+                                        ' "0".
                                         mobjDetail.UnitPrice = CDbl(strFieldValue)
                                 End Select
                                 .MoveNext()

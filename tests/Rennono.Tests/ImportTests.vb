@@ -382,19 +382,21 @@ Public Class ImportTests
         Dim strNotice As String = "", strType As String = ""
         chk.CheckConsigneeEmail("TARO@EXAMPLE.COM", strNotice, "16", "REF", 1, "17", strErr, "")
         chk.CheckNotifyType(strType, "TARO@EXAMPLE.COM", "REF", 2, "18", strErr, "")
-        ' PCS keeps its whole part; a fraction below 1 is an error. ITEM VALUE and weights round up.
-        Dim pcs = {"2.7", "0.5"}, strValue As String = "10.555", strGWT As String = "1.25", strVWT As String = ""
+        ' PCS keeps its whole part; a fraction below 1, with or without its 0, is an error. ITEM VALUE
+        ' and weights round up.
+        Dim pcs = {"2.7", "0.5", ".5"}, strValue As String = "10.555", strGWT As String = "1.25", strVWT As String = ""
         chk.CheckPCS(pcs(0), "REF", 3, "30", strErr, "")
         chk.CheckPCS(pcs(1), "REF", 4, "30", strErr, "")
+        chk.CheckPCS(pcs(2), "REF", 5, "30", strErr, "")
         chk.CheckItemValue(strValue, "REF", 5, "32", strErr, "")
         chk.CheckWeight(strGWT, "24", strVWT, "REF", 6, "25", strErr, "")
         ' A JP postal code loses its hyphen; one not in the list becomes 9999999.
         Dim zips = {"100-0005", "1234567"}
         chk.CheckConsigneePostalCode(zips(0), "REF", 7, "11", strErr, Nothing, New List(Of String) From {"1000005"}, "")
         chk.CheckConsigneePostalCode(zips(1), "REF", 8, "11", strErr, Nothing, New List(Of String) From {"1000005"}, "")
-        Assert.Equal({"1", "1", "2", "0", "10.56", "1.3", "1000005", "9999999"}, {strNotice, strType, pcs(0), pcs(1), strValue, strGWT, zips(0), zips(1)})
+        Assert.Equal({"1", "1", "2", "0", "0", "10.56", "1.3", "1000005", "9999999"}, {strNotice, strType, pcs(0), pcs(1), pcs(2), strValue, strGWT, zips(0), zips(1)})
         Assert.Equal({"1 [1] was set as a default value.", "1 [1] was set as a default value.",
-                      "2 PCS is not entered correctly. Value: [0.5]",
+                      "2 PCS is not entered correctly. Value: [0.5]", "2 PCS is not entered correctly. Value: [.5]",
                       "1 The input POSTAL CODE is not correct. It converts it into 9999999."}, Logged(strErr))
     End Sub
 
