@@ -273,7 +273,7 @@ Public Class frmSystemSetting
                         RunCommandCom("netsh advfirewall firewall add rule name=""SQL Server Express"" dir=in action=allow program=""C:\Program Files\Microsoft SQL Server\MSSQL12.SQLEXPRESS\MSSQL\Binn\sqlservr.exe"" enable=yes", "", False)
                         RunCommandCom("netsh advfirewall firewall add rule name=""SQL Server Browser"" protocol=UDP dir=in localport=1434 action=allow ", "", False)
                         RunCommandCom("net share " & """Galdenex-ship_Folder"" /delete ", "", False)
-                        RunCommandCom("net share " & """Galdenex-ship_Folder""=""" & Application.StartupPath & "\TMP\MASTER" & """ /grant:everyone,full", "", False)
+                        RunCommandCom("net share " & """Galdenex-ship_Folder""=""" & Application.StartupPath & "\TMP\MASTER" & """ /grant:everyone,read", "", False)
                     Else
                         strCheckstr = "$false"
                         blnFlg = False
